@@ -1,0 +1,50 @@
+Partial Class layout1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents layout_menu As MenuStrip
+    Friend WithEvents ToolStrip1 As ToolStrip
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents vorschau As PictureBox
+    Friend WithEvents PrintDocument1 As Drawing.Printing.PrintDocument
+    Friend WithEvents PrintDialog1 As PrintDialog
+    Friend WithEvents seitendialog As ToolStripButton
+    Friend WithEvents PageSetupDialog1 As System.Windows.Forms.PageSetupDialog
+    Friend WithEvents Datei As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LayoutLadenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LayoutSpeichernToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents einfügen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents bewegen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents löschen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents oben As System.Windows.Forms.ToolStripButton
+    Friend WithEvents drucken_auswahl As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents DruckerdialogAufrufen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MitGegebenenEistellungenDruckenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LayoutContextMenuBild As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents rechts90 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents links90 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dreh180 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents flippvertikal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents flipphorizontal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents anzeige As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents nachoben As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents NachUnten As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LayoutansichtToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OriginalgrößeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BildschirmAnpassenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents textauswahl As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents grafik As ToolStripDropDownButton
+    Friend WithEvents RechteckToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LinieToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EllipseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GefülltesRechteckToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GefüllteEllipseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents grafikfarbe As ToolStripDropDownButton
+    Friend WithEvents füllfarbe As ToolStripMenuItem
+    Friend WithEvents LayoutContextMenuText As ContextMenuStrip
+    Friend WithEvents TextBearbeitenToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TextKopierenToolStripMenuItem As ToolStripMenuItem
+End Class

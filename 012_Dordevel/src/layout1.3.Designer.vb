@@ -1,0 +1,50 @@
+Partial Class layout1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TextLöschenToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TextNachObenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TextNachHintenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LayoutContextMenuGrafik As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ElementNachVorneBringenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ElementNachHintenBringenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ElementfarbeFestlegenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ElementLinienmusterFestlegenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ElementLiniendickeFestlegenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents DenGanzenLayoutInhaltLöschenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AlleImLayoutEnthalteneBilderInFensternAnzeigenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents hintergrundfarbe As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BildTransparentAnzeigenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BildTransparenzAufhebenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TextImEditorBearbeitenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents element_art As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents element_breite As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents element_x As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents element_höhe As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents element_dicke As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents gitter As System.Windows.Forms.ToolStripButton
+    Friend WithEvents KreisToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GefüllterKreisToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BildInProzentZoomenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents papierformat As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents LayoutPerEMailVerschickenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents layoutbildspeichern As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MehrereLayoutseitenZuEinerMappeVerbindenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LayoutSpeichernUndInEineMappeEinfügenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents shortcut As System.Windows.Forms.ToolStripButton
+    Friend WithEvents element_winkel As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents DrehwinkelAuf0SetzenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BildNachGradangabeDrehenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LinienRanddickeInPixelnToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents liniendicke As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents LinienmusterAuswählenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents linienmuster As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents pdfdrucker As System.Windows.Forms.ToolStripButton
+    Friend WithEvents prozentzoom As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents undo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents redo As System.Windows.Forms.ToolStripButton
+End Class
