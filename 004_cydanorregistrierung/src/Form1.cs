@@ -204,9 +204,8 @@ namespace cydanor_registrierung {
                     // Parts that Val reads as zero or less, including empty or non-numeric ones,
                     // are skipped and use up no divisor.
                     if ((Conversion.Val(aufgeteilt[i]) > 0)) {
-                        // A sixth positive part would index past the five divisors and throw
-                        // IndexOutOfRangeException.
-                        if ((Conversion.Val(aufgeteilt[i]) % multi[zaehler] != 0)) {
+                        // A sixth positive part has no divisor left: the number is not valid.
+                        if ((zaehler >= multi.Length) || ((Conversion.Val(aufgeteilt[i]) % multi[zaehler] != 0))) {
                             return false;
                         }
                         zaehler = (zaehler + 1);
