@@ -755,14 +755,14 @@ Public Class diashow
 
                         Case "BMP"
                             bild1.Save(actualpath, Imaging.ImageFormat.Bmp)
-                        Case "JPG"
+                        Case "JPG", "JPEG"
 
                             bild1.Save(actualpath, Imaging.ImageFormat.Jpeg)
                         Case "PNG"
                             bild1.Save(actualpath, Imaging.ImageFormat.Png)
                         Case "GIF"
                             bild1.Save(actualpath, Imaging.ImageFormat.Gif)
-                        Case "TIFF"
+                        Case "TIFF", "TIF"
                             bild1.Save(actualpath, Imaging.ImageFormat.Tiff)
 
                     End Select
