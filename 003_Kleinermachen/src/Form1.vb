@@ -50,16 +50,16 @@ Public Class Form1
         Dim bndOrg As Bitmap = CType(Image.FromFile(Filenamen), System.Drawing.Bitmap)
         Dim grd As Single = bndOrg.Width * bndOrg.Height
         Dim vaufl As Single = bndOrg.HorizontalResolution
-        ' Each side is scaled by facaufl, so the pixel count becomes grd × facaufl². For example,
-        ' 6000×4000 gives grd 24,000,000, facaufl 1.25 and a new size of 7500×5000.
-        Dim facaufl As Single = 30000000 / grd
+        ' Each side is scaled by facaufl, the square root of the area ratio, so the pixel count
+        ' becomes 30,000,000. For example, 7000×5000 gives facaufl 0.926 and a new size of 6481×4629.
+        Dim facaufl As Single = Math.Sqrt(30000000 / grd)
         Dim neubr As Single = bndOrg.Width * facaufl
         Dim neuhö As Single = bndOrg.Height * facaufl
         ' The resolution is scaled by the same factor, so width divided by dpi, the printed size,
-        ' stays the same. For example, 72 dpi becomes 90.
+        ' stays the same. For example, 72 dpi becomes 66.7.
         vaufl = vaufl * facaufl
         Dim bndNew As Bitmap = New Bitmap(CInt(neubr), CInt(neuhö))
-        bndNew.SetResolution(vaufl, vaufl)
+        If vaufl > 0 Then bndNew.SetResolution(vaufl, vaufl)
         rosrc.Width = bndOrg.Width
         rosrc.Height = bndOrg.Height
         rosrc.X = 0

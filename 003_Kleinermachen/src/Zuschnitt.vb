@@ -6,6 +6,7 @@ Public Class Zuschnitt
     Private Getroffen As String
     Private auflösungx, auflösungy As Single
     Private deltax, deltay As Integer
+    Private Gespeichert As Boolean
     Private ReadOnly tempbild As String = SpecialDirectories.MyDocuments & "\cydanor_ini\temp_bmp.bmp"
     Private Sub Zuschnitt_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
 
@@ -226,7 +227,7 @@ Public Class Zuschnitt
 
         ' This keeps the source DPI in the saved file. With GraphicsUnit.Pixel the selection is
         ' copied pixel for pixel into the new bitmap.
-        Image1.SetResolution(auflösungx, auflösungy)
+        If auflösungx > 0 Then Image1.SetResolution(auflösungx, auflösungy)
         With Graphics.FromImage(Image1)
             .DrawImage(PictureBox1.Image, New Rectangle(0, 0, Image1.Width,
                                                         Image1.Height), Ausschnitt, GraphicsUnit.Pixel)

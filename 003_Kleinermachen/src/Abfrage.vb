@@ -1,0 +1,2 @@
+Public Class Abfrage
+End Class
