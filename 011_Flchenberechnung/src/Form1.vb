@@ -193,6 +193,8 @@ Public Class Form1
         gesehen = True
         If astr.Length > 1 Then
             Bild_Laden(astr(1))
+            geladen = True
+            Ansichtsgröße.Enabled = True
         End If
         ' The Cydanor button is available only if Rückgabefile exists at startup.
         Cydanor.Enabled = IO.File.Exists(Rückgabefile)

@@ -1,0 +1,3 @@
+Public Class Angaben
+
+End Class

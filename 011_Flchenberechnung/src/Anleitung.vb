@@ -1,0 +1,3 @@
+Public Class Anleitung
+
+End Class
