@@ -45,7 +45,7 @@ Public Class Form1
     ''' </summary>
     Dim gepinkt As Boolean = False : Dim Gespeichert As Boolean = True : Dim Auswahl As Rectangle : Dim Rettungspfad As String = FileIO.SpecialDirectories.MyDocuments & "\Freisteller_Rettungsdateien"
     Dim Cursor_alt As Cursor : Dim Malen_verboten As Boolean = False : Dim Zoomer As Boolean
-    Dim Rettungsbild As String = Rettungspfad & "\temp.bmp" : Dim Rettungsfile As String = Rettungspfad & "\Bildnummer"
+    Dim Rettungsbild As String = Rettungspfad & "\temp.bmp" : Dim Rettungsfile As String = Rettungspfad & Path.DirectorySeparatorChar & "Bildnummer"
     Dim Seite As Byte : Dim Last_Vieleck As RadioButton : Dim RettungsbildOS As String = Rettungspfad & "\tempOS.bmp"
     Dim RettungsbildA As String = Rettungspfad & "\tempA.bmp"
     Dim Kcode As Keys : Dim Übernahme As String : Dim Originallänge, Obrulaenge, Originalsteuerlänge, Abbildungsbildlänge As Integer
@@ -138,7 +138,7 @@ Public Class Form1
                     quelle.Close()
                 End Using
             Case ".bmp", ".jpg", ".jpeg", ".tif", ".tiff", ".gif", ".png"
-                Dim gif As Bitmap = Image.FromFile(Bild_laden.FileName)
+                Dim gif As Bitmap = Image.FromFile(Pfad)
                 Dim tiff As New Bitmap(gif.Width, gif.Height)
                 'Greift auf in tiff dargestelltes gif zu und kopiert es nach tiff
                 Using Grap As Graphics = Graphics.FromImage(tiff)
@@ -373,9 +373,10 @@ Public Class Form1
                         PAr1 = Ränder(x).Split("|")
                         ' A border string is "a|" or "b|", then the brush width, then "x,y|"
                         ' points. The trailing "|" leaves an empty last element, so points run
-                        ' from index 2 to Length - 2. Length > 3 means at least two points.
+                        ' from index 2 to Length - 2. Length > 6 means at least four points, as in
+                        ' Paint, which makes the pen.
                         rE = PAr1(0) : stark = PAr1(1)
-                        If PAr1.Length > 3 Then
+                        If PAr1.Length > 6 Then
                             For nr As Integer = 2 To PAr1.Length - 2
                                 PAr2 = PAr1(nr).Split(",")
 
@@ -1350,7 +1351,7 @@ Public Class Form1
     Private Sub anfang()
         Const filename As String = "Freisteller.xml"
         If IO.File.Exists(Allgemeines.tempfolder & "\" & filename) Then
-            Using reader As XmlReader = New XmlTextReader(Allgemeines.tempfolder & "\" & filename) With {.DtdProcessing = DtdProcessing.Prohibit}
+            Using reader As XmlReader = New XmlTextReader(File.OpenRead(Allgemeines.tempfolder & "\" & filename)) With {.DtdProcessing = DtdProcessing.Prohibit}
                 While reader.Read()
                     Select Case reader.NodeType
                         Case XmlNodeType.Element
