@@ -52,8 +52,8 @@ Public Class Form1
         End If
         If Not (IO.File.Exists(s1 & "\cursors\Vignette_Rechteck.cur")) And Not (IO.File.Exists(s1 & "\cursors\Vignette_Ellipse.cur")) Then
             Try
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Vignette_Rechteck.cur", s1 & "\cursors\Vignette_Rechteck.cur")
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Vignette_Ellipse.cur", s1 & "\cursors\Vignette_Ellipse.cur")
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Vignette_Rechteck.cur", s1 & "\cursors\Vignette_Rechteck.cur")
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Vignette_Ellipse.cur", s1 & "\cursors\Vignette_Ellipse.cur")
             Catch ex As Exception
                 MsgBox("Leider fehlen für das Update zwei Mauscursors. Sie können die Optionen vignettiertes Rechteck oder vignettierte Ellipse nicht benutzen. Bitte wenden Sie sich an den Programmierer." & ex.Message)
             End Try
@@ -65,7 +65,7 @@ Public Class Form1
                 Dim newDateO As DateTime = IO.File.GetLastWriteTime(s1 & "\help\cydanor-2.chm")
                 vorwort = newDateO.ToString
                 If IO.File.Exists(s1 & "\help\help_text.txt") Then : IO.File.Delete(s1 & "\help\help_text.txt") : End If
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/help-text.txt", s1 & "\help\help_text.txt")
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/help-text.txt", s1 & "\help\help_text.txt")
                 Dim str As FileStream = New FileStream(s1 & "\help\help_text.txt", FileMode.Open)
                 Dim bArr(CInt(str.Length - 1)) As Byte
                 Dim temp As String = ""
@@ -84,7 +84,7 @@ Public Class Form1
                     If IO.File.Exists(s1 & "\help\cydanor-2.back") Then : IO.File.Delete(s1 & "\help\cydanor-2.back") : End If
                     IO.File.Move(s1 & "\help\cydanor-2.chm", s1 & "\help\cydanor-2.back")
                     verschoben = True
-                    My.Computer.Network.DownloadFile("https://downloads.example/cydanor/cydanor-2.chm", s1 & "\help\cydanor-2.chm", "", "", True, 500, True)
+                    My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/cydanor-2.chm", s1 & "\help\cydanor-2.chm", "", "", True, 500, True)
                     Me.TextBox1.Text &= "Installation der Cydanor-Hilfe erfolgreich!" & vbCrLf
                     Me.Refresh()
                 End If
@@ -98,8 +98,8 @@ Public Class Form1
         End If
         If Not (IO.File.Exists(s1 & "\Eimerfüllung.exe")) Then
             Try
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Eimerfuellung.exe", s1 & "\Eimerfüllung.exe", "", "", True, 500, True)
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/eimerfuellung.txt", s1 & "\eimerfuellung.txt", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Eimerfuellung.exe", s1 & "\Eimerfüllung.exe", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/eimerfuellung.txt", s1 & "\eimerfuellung.txt", "", "", True, 500, True)
                 TextBox1.Text &= "Herunterladen und Installation von Eimerfüllung.Exe erfolgreich." & vbCrLf
             Catch ex As Exception
                 MsgBox("Das Herunterladen von Eimerfüllung.Exe hat leider nicht geklappt. Bitte wenden Sie sich an den Programmierer." & vbCrLf & ex.Message)
@@ -111,13 +111,13 @@ Public Class Form1
             fehl = True
             Try
                 If IO.File.Exists(s1 & "\eimerfuellung.txt") Then : IO.File.Delete(s1 & "\eimerfuellung.txt") : End If
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/eimerfuellung.txt", s1 & "\eimerfuellung.txt")
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/eimerfuellung.txt", s1 & "\eimerfuellung.txt")
                 Dim objReader As StreamReader
                 objReader = New StreamReader(s1 & "\eimerfuellung.txt")
                 Dim version2 As String = objReader.ReadToEnd
                 If IO.File.Exists(s1 & "\Eimerfüllung.bak") Then : IO.File.Delete(s1 & "\Eimerfüllung.bak") : End If
                 If version2 <> version Then
-                    My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Eimerfuellung.exe", s1 & "\Eimerfüllung.bak", "", "", True, 500, True)
+                    My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Eimerfuellung.exe", s1 & "\Eimerfüllung.bak", "", "", True, 500, True)
                     TextBox1.Text &= "Herunterladen von Eimerfüllung.Exe erfolgreich." & vbCrLf
                     fehl = False
                 End If
@@ -133,9 +133,9 @@ Public Class Form1
         End If
         If Not (IO.File.Exists(s1 & "\Verzerre.exe")) Then
             Try
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Verzerre.exe", s1 & "\Verzerre.exe", "", "", True, 500, True)
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Verzerre.txt", s1 & "\Verzerre.txt", "", "", True, 500, True)
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Verzerrer.chm", s1 & "\help\Verzerrer.chm", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Verzerre.exe", s1 & "\Verzerre.exe", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Verzerre.txt", s1 & "\Verzerre.txt", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Verzerrer.chm", s1 & "\help\Verzerrer.chm", "", "", True, 500, True)
                 TextBox1.Text &= "Herunterladen und Installation von Verzerre.Exe erfolgreich." & vbCrLf & "Installation der Verzerre-Hilfe erfolgreich" & vbCrLf
             Catch ex As Exception
                 MsgBox("Das Herunterladen von Verzerre.Exe hat leider nicht geklappt. Bitte wenden Sie sich an den Programmierer." & vbCrLf & ex.Message)
@@ -147,14 +147,14 @@ Public Class Form1
             fehl = True
             Try
                 If IO.File.Exists(s1 & "\Verzerre.txt") Then : IO.File.Delete(s1 & "\Verzerre.txt") : End If
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Verzerre.txt", s1 & "\Verzerre.txt")
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Verzerre.txt", s1 & "\Verzerre.txt")
                 Dim objReader As StreamReader
                 objReader = New StreamReader(s1 & "\Verzerre.txt")
                 Dim version2 As String = objReader.ReadToEnd
                 If IO.File.Exists(s1 & "\Verzerre.bak") Then : IO.File.Delete(s1 & "\Verzerre.bak") : End If
                 If version2 <> version Then
-                    My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Verzerre.exe", s1 & "\Verzerre.bak", "", "", True, 500, True)
-                    My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Verzerrer.chm", s1 & "\help\Verzerrer.chm", "", "", True, 500, True)
+                    My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Verzerre.exe", s1 & "\Verzerre.bak", "", "", True, 500, True)
+                    My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Verzerrer.chm", s1 & "\help\Verzerrer.chm", "", "", True, 500, True)
                     TextBox1.Text &= "Herunterladen von Verzerre.Exe erfolgreich." & vbCrLf
                     fehl = False
                 End If
@@ -168,10 +168,10 @@ Public Class Form1
                 TextBox1.Text &= "Installation von Verzerre.Exe erfolgreich." & vbCrLf
             End If
         End If
-        If Not (IO.File.Exists(s1 & "\putzer.exe")) Then
+        If Not (IO.File.Exists(s1 & "\Putzer.exe")) Then
             Try
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Putzer.exe", s1 & "\Putzer.exe", "", "", True, 500, True)
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Putzer.txt", s1 & "\Putzer.txt", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Putzer.exe", s1 & "\Putzer.exe", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Putzer.txt", s1 & "\Putzer.txt", "", "", True, 500, True)
                 TextBox1.Text &= "Herunterladen und Installation von Putzer.Exe erfolgreich." & vbCrLf
             Catch ex As Exception
                 MsgBox("Das Herunterladen von Putzer.Exe hat leider nicht geklappt. Bitte wenden Sie sich an den Programmierer." & vbCrLf & ex.Message)
@@ -183,13 +183,13 @@ Public Class Form1
             fehl = True
             Try
                 If IO.File.Exists(s1 & "\Putzer.txt") Then : IO.File.Delete(s1 & "\Putzer.txt") : End If
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Putzer.txt", s1 & "\Putzer.txt")
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Putzer.txt", s1 & "\Putzer.txt")
                 Dim objReader As StreamReader
                 objReader = New StreamReader(s1 & "\Putzer.txt")
                 Dim version2 As String = objReader.ReadToEnd
                 If IO.File.Exists(s1 & "\Putzer.bak") Then : IO.File.Delete(s1 & "\Putzer.bak") : End If
                 If version2 <> version Then
-                    My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Putzer.exe", s1 & "\Putzer.bak", "", "", True, 500, True)
+                    My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Putzer.exe", s1 & "\Putzer.bak", "", "", True, 500, True)
                     TextBox1.Text &= "Herunterladen von Putzer.Exe erfolgreich." & vbCrLf
                     fehl = False
                 End If
@@ -205,9 +205,9 @@ Public Class Form1
         End If
         If Not (IO.File.Exists(s1 & "\katalogdruck.exe")) Then
             Try
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/katalogdruck.exe", s1 & "\katalogdruck.exe", "", "", True, 500, True)
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/katalogdruck.txt", s1 & "\katalogdruck.txt", "", "", True, 500, True)
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/katalogdruckhilfe.chm", s1 & "\help\katalogdruckhilfe.chm", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/katalogdruck.exe", s1 & "\katalogdruck.exe", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/katalogdruck.txt", s1 & "\katalogdruck.txt", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/katalogdruckhilfe.chm", s1 & "\help\katalogdruckhilfe.chm", "", "", True, 500, True)
                 TextBox1.Text &= "Herunterladen und Installation von katalogdruck.Exe erfolgreich." & vbCrLf
             Catch ex As Exception
                 MsgBox("Das Herunterladen von katalogdruck.Exe hat leider nicht geklappt. Bitte wenden Sie sich an den Programmierer." & vbCrLf & ex.Message)
@@ -219,15 +219,15 @@ Public Class Form1
             fehl = True
             Try
                 If IO.File.Exists(s1 & "\katalogdruck.txt") Then : IO.File.Delete(s1 & "\katalogdruck.txt") : End If
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/katalogdruck.txt", s1 & "\katalogdruck.txt")
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/katalogdruck.txt", s1 & "\katalogdruck.txt")
                 Dim objReader As StreamReader
                 objReader = New StreamReader(s1 & "\katalogdruck.txt")
                 Dim version2 As String = objReader.ReadToEnd
                 If IO.File.Exists(s1 & "\katalogdruck.bak") Then : IO.File.Delete(s1 & "\katalogdruck.bak") : End If
                 If version2 <> version Then
-                    My.Computer.Network.DownloadFile("https://downloads.example/cydanor/katalogdruck_registrierung.exe", s1 & "\katalogdruck_registrierung.bak", "", "", True, 500, True)
-                    My.Computer.Network.DownloadFile("https://downloads.example/cydanor/katalogdruck.exe", s1 & "\katalogdruck.bak", "", "", True, 500, True)
-                    My.Computer.Network.DownloadFile("https://downloads.example/cydanor/katalogdruckhilfe.chm", s1 & "\katalogdruckhilfe.bak", "", "", True, 500, True)
+                    My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/katalogdruck_registrierung.exe", s1 & "\katalogdruck_registrierung.bak", "", "", True, 500, True)
+                    My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/katalogdruck.exe", s1 & "\katalogdruck.bak", "", "", True, 500, True)
+                    My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/katalogdruckhilfe.chm", s1 & "\katalogdruckhilfe.bak", "", "", True, 500, True)
                     TextBox1.Text &= "Herunterladen von katalogdruck.Exe erfolgreich." & vbCrLf
                     fehl = False
                 End If
@@ -248,9 +248,9 @@ Public Class Form1
         End If
         If Not (IO.File.Exists(s1 & "\Freisteller.exe")) Then
             Try
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Freisteller.exe", s1 & "\Freisteller.exe", "", "", True, 500, True)
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Freisteller.txt", s1 & "\Freisteller.txt", "", "", True, 500, True)
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Freistellerhilfe.chm", s1 & "\help\Freistellerhilfe.chm", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Freisteller.exe", s1 & "\Freisteller.exe", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Freisteller.txt", s1 & "\Freisteller.txt", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Freistellerhilfe.chm", s1 & "\help\Freistellerhilfe.chm", "", "", True, 500, True)
                 TextBox1.Text &= "Herunterladen und Installation von Freisteller.Exe erfolgreich." & vbCrLf
             Catch ex As Exception
                 MsgBox("Das Herunterladen von Freisteller.Exe hat leider nicht geklappt. Bitte wenden Sie sich an den Programmierer." & vbCrLf & ex.Message)
@@ -262,14 +262,14 @@ Public Class Form1
             fehl = True
             Try
                 If IO.File.Exists(s1 & "\Freisteller.txt") Then : IO.File.Delete(s1 & "\Freisteller.txt") : End If
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Freisteller.txt", s1 & "\Freisteller.txt")
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Freisteller.txt", s1 & "\Freisteller.txt")
                 Dim objReader As StreamReader
                 objReader = New StreamReader(s1 & "\Freisteller.txt")
                 Dim version2 As String = objReader.ReadToEnd
                 If IO.File.Exists(s1 & "\Freisteller.bak") Then : IO.File.Delete(s1 & "\Freisteller.bak") : End If
                 If version2 <> version Then
-                    My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Freisteller.exe", s1 & "\Freisteller.bak", "", "", True, 500, True)
-                    My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Freistellerhilfe.chm", s1 & "\Freistellerhilfe.bak", "", "", True, 500, True)
+                    My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Freisteller.exe", s1 & "\Freisteller.bak", "", "", True, 500, True)
+                    My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Freistellerhilfe.chm", s1 & "\Freistellerhilfe.bak", "", "", True, 500, True)
                     TextBox1.Text &= "Herunterladen von Freisteller.Exe erfolgreich." & vbCrLf
                     fehl = False
                 End If
@@ -287,9 +287,9 @@ Public Class Form1
         End If
         If Not (IO.File.Exists(s1 & "\Flächenberechnung.exe")) Then
             Try
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Flaechenberechnung.exe", s1 & "\Flächenberechnung.exe", "", "", True, 500, True)
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Flaechenberechnung.txt", s1 & "\Flächenberechnung.txt", "", "", True, 500, True)
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Flaechenberechnung.chm", s1 & "\help\Flaechenberechnung.chm", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Flaechenberechnung.exe", s1 & "\Flächenberechnung.exe", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Flaechenberechnung.txt", s1 & "\Flächenberechnung.txt", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Flaechenberechnung.chm", s1 & "\help\Flaechenberechnung.chm", "", "", True, 500, True)
                 TextBox1.Text &= "Herunterladen und Installation von Flächenberechnung.Exe erfolgreich." & vbCrLf
             Catch ex As Exception
                 MsgBox("Das Herunterladen von Flächenberechnung.Exe hat leider nicht geklappt. Bitte wenden Sie sich an den Programmierer." & vbCrLf & ex.Message)
@@ -301,14 +301,14 @@ Public Class Form1
             fehl = True
             Try
                 If IO.File.Exists(s1 & "\Flächenberechnung.txt") Then : IO.File.Delete(s1 & "\Flächenberechnung.txt") : End If
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Flaechenberechnung.txt", s1 & "\Flächenberechnung.txt")
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Flaechenberechnung.txt", s1 & "\Flächenberechnung.txt")
                 Dim objReader As StreamReader
                 objReader = New StreamReader(s1 & "\Flächenberechnung.txt")
                 Dim version2 As String = objReader.ReadToEnd
                 If IO.File.Exists(s1 & "\Flächenberechnung.bak") Then : IO.File.Delete(s1 & "\Flächenberechnung.bak") : End If
                 If version2 <> version Then
-                    My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Flaechenberechnung.exe", s1 & "\Flächenberechnung.bak", "", "", True, 500, True)
-                    My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Flaechenberechnung.chm", s1 & "\Flächenberechnunghilfe.bak", "", "", True, 500, True)
+                    My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Flaechenberechnung.exe", s1 & "\Flächenberechnung.bak", "", "", True, 500, True)
+                    My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Flaechenberechnung.chm", s1 & "\Flächenberechnunghilfe.bak", "", "", True, 500, True)
                     TextBox1.Text &= "Herunterladen von Flächenberechnung.Exe erfolgreich." & vbCrLf
                     fehl = False
                 End If
@@ -327,8 +327,8 @@ Public Class Form1
 
         If Not (IO.File.Exists(s1 & "\Kleiner_machen.exe")) Then
             Try
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Kleiner_machen.exe", s1 & "\Kleiner_machen.exe", "", "", True, 500, True)
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Kleiner_machen.txt", s1 & "\Kleiner_machen.txt", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Kleiner_machen.exe", s1 & "\Kleiner_machen.exe", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Kleiner_machen.txt", s1 & "\Kleiner_machen.txt", "", "", True, 500, True)
                 TextBox1.Text &= "Herunterladen und Installation von Kleiner_machen.exe erfolgreich." & vbCrLf
             Catch ex As Exception
                 MsgBox("Das Herunterladen von Kleiner_machen.exe hat leider nicht geklappt. Bitte wenden Sie sich an den Programmierer." & vbCrLf & ex.Message)
@@ -340,13 +340,13 @@ Public Class Form1
             fehl = True
             Try
                 If IO.File.Exists(s1 & "\Kleiner_machen.txt") Then : IO.File.Delete(s1 & "\Kleiner_machen.txt") : End If
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Kleiner_machen.txt", s1 & "\Kleiner_machen.txt")
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Kleiner_machen.txt", s1 & "\Kleiner_machen.txt")
                 Dim objReader As StreamReader
                 objReader = New StreamReader(s1 & "\Kleiner_machen.txt")
                 Dim version2 As String = objReader.ReadToEnd
                 If IO.File.Exists(s1 & "\Kleiner_machen.bak") Then : IO.File.Delete(s1 & "\Kleiner_machen.bak") : End If
                 If version2 <> version Then
-                    My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Kleiner_machen.exe", s1 & "\Kleiner_machen.bak", "", "", True, 500, True)
+                    My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Kleiner_machen.exe", s1 & "\Kleiner_machen.bak", "", "", True, 500, True)
                     TextBox1.Text &= "Herunterladen von Kleiner_machen.exe erfolgreich." & vbCrLf
                     fehl = False
                 End If
@@ -363,8 +363,8 @@ Public Class Form1
 
         If Not (IO.File.Exists(s1 & "\Diashow.exe")) Then
             Try
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Diashow.exe", s1 & "\Diashow.exe", "", "", True, 500, True)
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/diashow.txt", s1 & "\diashow.txt", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Diashow.exe", s1 & "\Diashow.exe", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/diashow.txt", s1 & "\diashow.txt", "", "", True, 500, True)
                 TextBox1.Text &= "Herunterladen und Installation von Diashow.Exe erfolgreich." & vbCrLf
             Catch ex As Exception
                 MsgBox("Das Herunterladen von Diashow.Exe hat leider nicht geklappt. Bitte wenden Sie sich an den Programmierer." & vbCrLf & ex.Message)
@@ -376,13 +376,13 @@ Public Class Form1
             fehl = True
             Try
                 If IO.File.Exists(s1 & "\diashow.txt") Then : IO.File.Delete(s1 & "\diashow.txt") : End If
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/diashow.txt", s1 & "\diashow.txt")
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/diashow.txt", s1 & "\diashow.txt")
                 Dim objReader As StreamReader
                 objReader = New StreamReader(s1 & "\diashow.txt")
                 Dim version2 As String = objReader.ReadToEnd
                 If IO.File.Exists(s1 & "\Diashow.bak") Then : IO.File.Delete(s1 & "\Diashow.bak") : End If
                 If version2 <> version Then
-                    My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Diashow.exe", s1 & "\Diashow.bak", "", "", True, 500, True)
+                    My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Diashow.exe", s1 & "\Diashow.bak", "", "", True, 500, True)
                     TextBox1.Text &= "Herunterladen von Diashow.Exe erfolgreich." & vbCrLf
                     fehl = False
                 End If
@@ -398,8 +398,8 @@ Public Class Form1
         End If
         If Not (IO.File.Exists(s1 & "\email.exe")) Then
             Try
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/email.exe", s1 & "\email.exe", "", "", True, 500, True)
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/email_hilfe.chm", s1 & "\help\email_hilfe.chm", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/email.exe", s1 & "\email.exe", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/email_hilfe.chm", s1 & "\help\email_hilfe.chm", "", "", True, 500, True)
                 TextBox1.Text &= "Herunterladen und Installation von Email.Exe erfolgreich." & vbCrLf
             Catch ex As Exception
                 MsgBox("Das Herunterladen von Email.Exe hat leider nicht geklappt. Bitte wenden Sie sich an den Programmierer." & vbCrLf & ex.Message)
@@ -411,7 +411,7 @@ Public Class Form1
             fehl = True
             Try
                 If IO.File.Exists(s1 & "\email.txt") Then : IO.File.Delete(s1 & "\email.txt") : End If
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/email.txt", s1 & "\email.txt")
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/email.txt", s1 & "\email.txt")
                 Dim objReader As StreamReader
                 objReader = New StreamReader(s1 & "\email.txt")
                 Dim version2 As String = objReader.ReadToEnd
@@ -419,9 +419,9 @@ Public Class Form1
                 If IO.File.Exists(s1 & "\help\email_hilfe.bak") Then : IO.File.Delete(s1 & "\help\email_hilfe.bak") : End If
                 If IO.File.Exists(s1 & "\progressbarlong.bak") Then : IO.File.Delete(s1 & "\progressbarlong.bak") : End If
                 If version2 <> version Then
-                    My.Computer.Network.DownloadFile("https://downloads.example/cydanor/email.exe", s1 & "\email.bak", "", "", True, 500, True)
-                    My.Computer.Network.DownloadFile("https://downloads.example/cydanor/progressbarlong.gif", s1 & "\progressbarlong.bak")
-                    My.Computer.Network.DownloadFile("https://downloads.example/cydanor/email_hilfe.chm", s1 & "\email_hilfe.bak", "", "", True, 500, True)
+                    My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/email.exe", s1 & "\email.bak", "", "", True, 500, True)
+                    My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/progressbarlong.gif", s1 & "\progressbarlong.bak")
+                    My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/email_hilfe.chm", s1 & "\email_hilfe.bak", "", "", True, 500, True)
                     TextBox1.Text &= "Herunterladen von Email.Exe erfolgreich." & vbCrLf
                     fehl = False
                 End If
@@ -442,8 +442,8 @@ Public Class Form1
 
         If Not (IO.File.Exists(s1 & "\ordner_drehen.exe")) Then
             Try
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/ordner_drehen.exe", s1 & "\ordner_drehen.exe", "", "", True, 500, True)
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/ordner_drehen.txt", s1 & "\ordner_drehen.txt", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/ordner_drehen.exe", s1 & "\ordner_drehen.exe", "", "", True, 500, True)
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/ordner_drehen.txt", s1 & "\ordner_drehen.txt", "", "", True, 500, True)
                 TextBox1.Text &= "Herunterladen und Installation von Ordner_drehen.Exe erfolgreich." & vbCrLf
             Catch ex As Exception
                 MsgBox("Das Herunterladen von Ordner_drehen.Exe hat leider nicht geklappt. Bitte wenden Sie sich an den Programmierer." & vbCrLf & ex.Message)
@@ -455,13 +455,13 @@ Public Class Form1
             fehl = True
             Try
                 If IO.File.Exists(s1 & "\ordner_drehen.txt") Then : IO.File.Delete(s1 & "\ordner_drehen.txt") : End If
-                My.Computer.Network.DownloadFile("https://downloads.example/cydanor/ordner_drehen.txt", s1 & "\ordner_drehen.txt")
+                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/ordner_drehen.txt", s1 & "\ordner_drehen.txt")
                 Dim objReader As StreamReader
                 objReader = New StreamReader(s1 & "\ordner_drehen.txt")
                 Dim version2 As String = objReader.ReadToEnd
                 If IO.File.Exists(s1 & "\ordner_drehen.bak") Then : IO.File.Delete(s1 & "\ordner_drehen.bak") : End If
                 If version2 <> version Then
-                    My.Computer.Network.DownloadFile("https://downloads.example/cydanor/ordner_drehen.exe", s1 & "\ordner_drehen.bak", "", "", True, 500, True)
+                    My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/ordner_drehen.exe", s1 & "\ordner_drehen.bak", "", "", True, 500, True)
                     TextBox1.Text &= "Herunterladen von Ordner_drehen.Exe erfolgreich." & vbCrLf
                     fehl = False
                 End If
@@ -482,7 +482,7 @@ Public Class Form1
 
         Try
             If IO.File.Exists(s1 & "\Cydanor 2.temp") Then : IO.File.Delete(s1 & "\Cydanor 2.temp") : End If
-            My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Cydanor 2.exe", s1 & "\Cydanor 2.temp", "", "", True, 500, True)
+            My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Cydanor 2.exe", s1 & "\Cydanor 2.temp", "", "", True, 500, True)
         Catch ex As Exception
             MsgBox(ex.Message & vbCr & "Das Herunterladen ist fehlgeschlagen. Bitte versuchen Sie es später nocheinmal!", , "Fehler")
             updaten = True
@@ -493,12 +493,12 @@ Public Class Form1
             Me.Refresh()
 
             Try
-                If IO.File.Exists(s1 & "\Cydanor 2.back") Then : IO.File.Delete(s1 & "\cydanor 2.back") : End If
+                If IO.File.Exists(s1 & "\Cydanor 2.back") Then : IO.File.Delete(s1 & "\Cydanor 2.back") : End If
                 IO.File.Move(s1 & "\Cydanor 2.exe", s1 & "\Cydanor 2.back")
                 If IO.File.Exists(s1 & "\Cydanor 2.exe") Then : IO.File.Delete(s1 & "\Cydanor 2.exe") : End If
                 IO.File.Move(s1 & "\Cydanor 2.temp", s1 & "\Cydanor 2.exe")
                 If Not IO.File.Exists(s1 & "\Interop.Shell32.dll") Then
-                    My.Computer.Network.DownloadFile("https://downloads.example/cydanor/Interop.Shell32.dll", s1 & "\Interop.Shell32.dll", "", "", True, 500, True)
+                    My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Interop.Shell32.dll", s1 & "\Interop.Shell32.dll", "", "", True, 500, True)
                 End If
                 If neustart_ok = True Then
                     TextBox1.Text &= "Die Installation von Cydanor 2 war erfolgreich!" & vbCrLf & "Wenn Sie auf Cydanor starten klicken, wird die neue Version gestartet."
@@ -570,7 +570,7 @@ Public Class Form1
             prg_datei = "0.0.0"
         End If
 
-        registrierung_datei = myWebClient.DownloadString("https://downloads.example/picdat/cydanor_updates.php?registrierung=" & Eintrag & "&version=" & prg_datei & "&rechner=" & namen)
+        registrierung_datei = myWebClient.DownloadString(My.Settings.Serveradresse & "picdat/cydanor_updates.php?registrierung=" & Eintrag & "&version=" & prg_datei & "&rechner=" & namen)
 
 
     End Sub
