@@ -428,6 +428,7 @@ Public Class Form1
             Else
                 portnummer = 25
             End If
+            schluessel = reg.GetValue("sl")
             ' Sending is enabled only when an account exists and a picture was loaded.
             If bild_geladen = True Then
                 mailer.Enabled = True
@@ -707,7 +708,7 @@ Public Class Form1
         ' Doubles the width of the animation and keeps its height.
         skala.Height = 1.0 'Skalierung für het/wid anpassen
         ladebalken.Scale(skala)
-        ladebalken.Image = Image.FromFile(Application.StartupPath & "\progressbarlong.gif") 'und Quelle festsetzen
+        ladebalken.Image = Image.FromFile(IO.Path.Combine(Application.StartupPath, "progressbarlong.gif")) 'und Quelle festsetzen
         ladebalken.Left = 374
         ladebalken.Top = 324
         ladebalken.Visible = True 'sichtbar stellen
