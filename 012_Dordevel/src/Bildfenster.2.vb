@@ -172,7 +172,7 @@ Partial Public Class Bildfenster
             ' says it was never saved.
             If info(Val(Tag)).fe_geändert = True And info(CInt(Tag)).fe_file > "" Then geändert = " wurde geändert." Else geändert = " wurde noch nicht gespeichert."
             aktuelles_Fenster_nach_Dialog = aktuelles_fenster
-            scan_aus()
+            scan_aus(False)
             zu_speichern = MsgBox("Bas Bild in " & Text & geändert & vbCr & "Wollen Sie es vor dem Beenden speichern?", vbYesNoCancel, "Speichern?")
             scan_aus(True)
             If zu_speichern <> vbCancel Then

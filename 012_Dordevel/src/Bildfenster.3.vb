@@ -90,13 +90,13 @@ Partial Public Class Bildfenster
                         Using gr As Graphics = Graphics.FromImage(bm)
                             gr.Clear(Color.White)
                             Using pp As New Pen(Brushes.Black, .parallelenbreite.Value)
-                                gr.DrawLine(pp, bm.Width / 2, 0, bm.Width / 2, .Label5.Height)
+                                gr.DrawLine(pp, CSng(bm.Width / 2), 0, CSng(bm.Width / 2), .Label5.Height)
                                 pp.Color = Color.White
                                 ' The white inner line leaves two black edges of liniendicke each,
                                 ' e.g. width 10 and thickness 3 give a white line of 4; at least 1
                                 ' pixel stays white.
                                 pp.Width = Max(1, .parallelenbreite.Value - 2 * .liniendicke.Value)
-                                gr.DrawLine(pp, bm.Width / 2, 0, bm.Width / 2, .Label5.Height)
+                                gr.DrawLine(pp, CSng(bm.Width / 2), 0, CSng(bm.Width / 2), .Label5.Height)
                             End Using
                         End Using
                         Using gr As Graphics = Graphics.FromImage(bm_temp)

@@ -479,7 +479,7 @@ Partial Module allgemeines
                     .ebene = 0
                     .breite = info(fnummer).fe_width
                     .hoehe = info(fnummer).fe_height
-                    .bild = New Bitmap(.breite, .hoehe)
+                    .bild = New Bitmap(CInt(.breite), CInt(.hoehe))
                     Using bmpGraphics As Graphics = Graphics.FromImage(.bild)
                         bmpGraphics.DrawImage(bilder(info(fnummer).fe_bild), 0, 0, .breite, .hoehe)
                     End Using

@@ -301,7 +301,7 @@ Public Function LoadCursorFromFile(ByVal lpFileName As String) As IntPtr
                 Dim bmp_source, bmp_dest As Bitmap
                 If ebenen(listpunkt).auswahl.Width > 0 And ebenen(listpunkt).auswahl.Height > 0 Then
                     Dim qd, qs As Rectangle
-                    bmp_dest = New Bitmap(ebenen(listpunkt).auswahl.Width, ebenen(listpunkt).auswahl.Height)
+                    bmp_dest = New Bitmap(CInt(ebenen(listpunkt).auswahl.Width), CInt(ebenen(listpunkt).auswahl.Height))
                     Using gr As Graphics = Graphics.FromImage(bmp_dest)
                         qs.X = ebenen(listpunkt).auswahl.X
                         qs.Y = ebenen(listpunkt).auswahl.Y

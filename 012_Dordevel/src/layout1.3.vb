@@ -54,7 +54,7 @@ Partial Public Class layout1
                             End If
                             ' If druckmasstab or auflösungskorrektur shrinks a side below one
                             ' pixel, the Bitmap constructor throws and the Catch below reports it.
-                            Dim kleines_neubild As New Bitmap(zwischenausschnitt.Width * .druckmasstab / 100 / auflösungskorrektur, zwischenausschnitt.Height * .druckmasstab / 100 / auflösungskorrektur)
+                            Dim kleines_neubild As New Bitmap(CInt(zwischenausschnitt.Width * .druckmasstab / 100 / auflösungskorrektur), CInt(zwischenausschnitt.Height * .druckmasstab / 100 / auflösungskorrektur))
                             Using gr2 As Graphics = Graphics.FromImage(kleines_neubild)
                                 gr2.DrawImage(zwischenausschnitt, 0, 0, kleines_neubild.Width, kleines_neubild.Height)
                                 ' A clone is stored because kleines_neubild is disposed a few

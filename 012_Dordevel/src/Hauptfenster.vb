@@ -1,0 +1,3 @@
+Public Class Hauptfenster
+
+End Class

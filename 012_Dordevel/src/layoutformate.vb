@@ -1,0 +1,3 @@
+Public Class layoutformate
+
+End Class

@@ -1,0 +1,3 @@
+Public Class transparente_farbe
+
+End Class
