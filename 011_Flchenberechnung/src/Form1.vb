@@ -190,6 +190,9 @@ Public Class Form1
         Korr.Text = ""
         Aufl_x = 96
         Aufl_y = 96
+        ' Until the first Paint captures the screen DPI, a picture without stored resolution gets these.
+        resx = Aufl_x
+        resy = Aufl_y
         gesehen = True
         If astr.Length > 1 Then
             Bild_Laden(astr(1))
