@@ -74,7 +74,7 @@ Public Class FreeImage
    ''' </summary>
    <StructLayout(LayoutKind.Sequential)> _
    Public Structure FIBITMAP
-      Public hand As Int32
+      Public hand As IntPtr
    End Structure
 
    <DllImport("FreeImage.dll", EntryPoint:="_FreeImage_Load@12", ExactSpelling:=True, CharSet:=CharSet.Ansi, CallingConvention:=CallingConvention.StdCall)> _

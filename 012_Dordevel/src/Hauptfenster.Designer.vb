@@ -65,7 +65,7 @@ Partial Class Hauptfenster
         Me.FensterToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.HilfeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.RegistrierungToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.wkzg = New System.Windows.Forms.ToolStrip()
+        Me.werkzeugleiste = New System.Windows.Forms.ToolStrip()
         Me.neues_bild = New System.Windows.Forms.ToolStripButton()
         Me.speichern = New System.Windows.Forms.ToolStripButton()
         Me.bild_drucken = New System.Windows.Forms.ToolStripButton()
@@ -78,7 +78,7 @@ Partial Class Hauptfenster
         Me.zoomen = New System.Windows.Forms.ToolStripButton()
         Me.UnterDemZeiger = New System.Windows.Forms.ToolStripButton()
         Me.noaction = New System.Windows.Forms.ToolStripButton()
-        Me.auswahl_aufheben = New System.Windows.Forms.ToolStripButton()
+        Me.auswahlwerkzeug = New System.Windows.Forms.ToolStrip()
         Me.auswahltool = New System.Windows.Forms.ToolStripButton()
         Me.feste_auswahl_ok = New System.Windows.Forms.ToolStripButton()
         Me.ellipsenauswahl = New System.Windows.Forms.ToolStripButton()
@@ -92,7 +92,6 @@ Partial Class Hauptfenster
         Me.farbtest = New System.Windows.Forms.ToolStripButton()
         Me.Vignette_E = New System.Windows.Forms.ToolStripButton()
         Me.Vignette_R = New System.Windows.Forms.ToolStripButton()
-        Me.ebene_verschieben = New System.Windows.Forms.ToolStripButton()
         Me.strecke = New System.Windows.Forms.ToolStrip()
         Me.ComboBox1 = New System.Windows.Forms.ToolStripComboBox()
         Me.textgroessen = New System.Windows.Forms.ToolStripComboBox()
@@ -130,7 +129,9 @@ Partial Class Hauptfenster
         Me.klonpinsel = New System.Windows.Forms.ToolStripButton()
         Me.linienfarbe = New System.Windows.Forms.ToolStripButton()
         Me.randfarbe = New System.Windows.Forms.ToolStripButton()
-        Me.ebenenwerkzeug = New System.Windows.Forms.ToolStrip()
+        Me.wkzg = New System.Windows.Forms.ToolStrip()
+        Me.ebene_verschieben = New System.Windows.Forms.ToolStripButton()
+        Me.auswahl_aufheben = New System.Windows.Forms.ToolStripButton()
         Me.neueebene = New System.Windows.Forms.ToolStripButton()
         Me.ebene_hoch = New System.Windows.Forms.ToolStripButton()
         Me.ebene_runter = New System.Windows.Forms.ToolStripButton()
@@ -458,11 +459,10 @@ Partial Class Hauptfenster
         Me.noaction.Name = "noaction"
         Me.noaction.Text = "Kein Werkzeug"
         '
-        'auswahl_aufheben
+        'werkzeugleiste
         '
-        Me.auswahl_aufheben.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
-        Me.auswahl_aufheben.Name = "auswahl_aufheben"
-        Me.auswahl_aufheben.Text = "Keine Auswahl"
+        Me.werkzeugleiste.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.neues_bild, Me.speichern, Me.bild_drucken, Me.druckausgabecopy, Me.scanner, Me.undo, Me.redo, Me.kopieren_button, Me.ausschneiden_button, Me.zoomen, Me.UnterDemZeiger, Me.noaction})
+        Me.werkzeugleiste.Name = "werkzeugleiste"
         '
         'auswahltool
         '
@@ -555,17 +555,10 @@ Partial Class Hauptfenster
         Me.Vignette_R.Name = "Vignette_R"
         Me.Vignette_R.Text = "Vignette R"
         '
-        'ebene_verschieben
+        'auswahlwerkzeug
         '
-        Me.ebene_verschieben.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
-        Me.ebene_verschieben.CheckOnClick = True
-        Me.ebene_verschieben.Name = "ebene_verschieben"
-        Me.ebene_verschieben.Text = "Ebene verschieben"
-        '
-        'wkzg
-        '
-        Me.wkzg.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.neues_bild, Me.speichern, Me.bild_drucken, Me.druckausgabecopy, Me.scanner, Me.undo, Me.redo, Me.kopieren_button, Me.ausschneiden_button, Me.zoomen, Me.UnterDemZeiger, Me.noaction, Me.auswahl_aufheben, Me.auswahltool, Me.feste_auswahl_ok, Me.ellipsenauswahl, Me.lasso1, Me.normal, Me.heften, Me.texteingabe, Me.masstabbutton, Me.Zickzack, Me.bemassung, Me.farbtest, Me.Vignette_E, Me.Vignette_R, Me.ebene_verschieben})
-        Me.wkzg.Name = "wkzg"
+        Me.auswahlwerkzeug.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.auswahltool, Me.feste_auswahl_ok, Me.ellipsenauswahl, Me.lasso1, Me.normal, Me.heften, Me.texteingabe, Me.masstabbutton, Me.Zickzack, Me.bemassung, Me.farbtest, Me.Vignette_E, Me.Vignette_R})
+        Me.auswahlwerkzeug.Name = "auswahlwerkzeug"
         '
         'ComboBox1
         '
@@ -812,6 +805,19 @@ Partial Class Hauptfenster
         Me.malwerkzeug.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
         Me.malwerkzeug.Name = "malwerkzeug"
         '
+        'ebene_verschieben
+        '
+        Me.ebene_verschieben.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.ebene_verschieben.CheckOnClick = True
+        Me.ebene_verschieben.Name = "ebene_verschieben"
+        Me.ebene_verschieben.Text = "Verschieben"
+        '
+        'auswahl_aufheben
+        '
+        Me.auswahl_aufheben.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.auswahl_aufheben.Name = "auswahl_aufheben"
+        Me.auswahl_aufheben.Text = "Keine Auswahl"
+        '
         'neueebene
         '
         Me.neueebene.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
@@ -920,12 +926,12 @@ Partial Class Hauptfenster
         Me.htext.Name = "htext"
         Me.htext.Text = "Höhe"
         '
-        'ebenenwerkzeug
+        'wkzg
         '
-        Me.ebenenwerkzeug.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.neueebene, Me.ebene_hoch, Me.ebene_runter, Me.ebenelöschen, Me.ebene_löschen, Me.einbinden, Me.einbinden_oben, Me.einbinden_unten, Me.basisbild_bearbeiten, Me.alle_ebenen, Me.spiegeln_horizontal, Me.spiegeln_vertikal, Me.ausschnitt_kopieren, Me.ausschnitt_ausschneiden, Me.bearbeitung_speichern, Me.drehwinkel, Me.btext, Me.htext})
-        Me.ebenenwerkzeug.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.ebenenwerkzeug.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
-        Me.ebenenwerkzeug.Name = "ebenenwerkzeug"
+        Me.wkzg.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ebene_verschieben, Me.auswahl_aufheben, Me.neueebene, Me.ebene_hoch, Me.ebene_runter, Me.ebenelöschen, Me.ebene_löschen, Me.einbinden, Me.einbinden_oben, Me.einbinden_unten, Me.basisbild_bearbeiten, Me.alle_ebenen, Me.spiegeln_horizontal, Me.spiegeln_vertikal, Me.ausschnitt_kopieren, Me.ausschnitt_ausschneiden, Me.bearbeitung_speichern, Me.drehwinkel, Me.btext, Me.htext})
+        Me.wkzg.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.wkzg.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
+        Me.wkzg.Name = "wkzg"
         '
         'liniendicke
         '
@@ -982,7 +988,7 @@ Partial Class Hauptfenster
         '
         'ebenenpanel
         '
-        Me.ebenenpanel.Controls.Add(Me.ebenenwerkzeug)
+        Me.ebenenpanel.Controls.Add(Me.wkzg)
         Me.ebenenpanel.Location = New System.Drawing.Point(0, 165)
         Me.ebenenpanel.Name = "ebenenpanel"
         Me.ebenenpanel.Size = New System.Drawing.Size(200, 160)
@@ -1064,7 +1070,8 @@ Partial Class Hauptfenster
         Me.Controls.Add(Me.ebenenmanager)
         Me.Controls.Add(Me.StatusStrip1)
         Me.Controls.Add(Me.strecke)
-        Me.Controls.Add(Me.wkzg)
+        Me.Controls.Add(Me.auswahlwerkzeug)
+        Me.Controls.Add(Me.werkzeugleiste)
         Me.Controls.Add(Me.MenuStrip1)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.IsMdiContainer = True
@@ -1126,7 +1133,7 @@ Partial Class Hauptfenster
     Friend WithEvents FensterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents HilfeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RegistrierungToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents wkzg As System.Windows.Forms.ToolStrip
+    Friend WithEvents werkzeugleiste As System.Windows.Forms.ToolStrip
     Friend WithEvents neues_bild As System.Windows.Forms.ToolStripButton
     Friend WithEvents speichern As System.Windows.Forms.ToolStripButton
     Friend WithEvents bild_drucken As System.Windows.Forms.ToolStripButton
@@ -1139,7 +1146,7 @@ Partial Class Hauptfenster
     Friend WithEvents zoomen As System.Windows.Forms.ToolStripButton
     Friend WithEvents UnterDemZeiger As System.Windows.Forms.ToolStripButton
     Friend WithEvents noaction As System.Windows.Forms.ToolStripButton
-    Friend WithEvents auswahl_aufheben As System.Windows.Forms.ToolStripButton
+    Friend WithEvents auswahlwerkzeug As System.Windows.Forms.ToolStrip
     Friend WithEvents auswahltool As System.Windows.Forms.ToolStripButton
     Friend WithEvents feste_auswahl_ok As System.Windows.Forms.ToolStripButton
     Friend WithEvents ellipsenauswahl As System.Windows.Forms.ToolStripButton
@@ -1153,7 +1160,6 @@ Partial Class Hauptfenster
     Friend WithEvents farbtest As System.Windows.Forms.ToolStripButton
     Friend WithEvents Vignette_E As System.Windows.Forms.ToolStripButton
     Friend WithEvents Vignette_R As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ebene_verschieben As System.Windows.Forms.ToolStripButton
     Friend WithEvents strecke As System.Windows.Forms.ToolStrip
     Friend WithEvents ComboBox1 As System.Windows.Forms.ToolStripComboBox
     Friend WithEvents textgroessen As System.Windows.Forms.ToolStripComboBox
@@ -1191,7 +1197,9 @@ Partial Class Hauptfenster
     Friend WithEvents klonpinsel As System.Windows.Forms.ToolStripButton
     Friend WithEvents linienfarbe As System.Windows.Forms.ToolStripButton
     Friend WithEvents randfarbe As System.Windows.Forms.ToolStripButton
-    Friend WithEvents ebenenwerkzeug As System.Windows.Forms.ToolStrip
+    Friend WithEvents wkzg As System.Windows.Forms.ToolStrip
+    Friend WithEvents ebene_verschieben As System.Windows.Forms.ToolStripButton
+    Friend WithEvents auswahl_aufheben As System.Windows.Forms.ToolStripButton
     Friend WithEvents neueebene As System.Windows.Forms.ToolStripButton
     Friend WithEvents ebene_hoch As System.Windows.Forms.ToolStripButton
     Friend WithEvents ebene_runter As System.Windows.Forms.ToolStripButton

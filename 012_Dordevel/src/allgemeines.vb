@@ -9,8 +9,13 @@ Partial Module allgemeines
     Public zwischenausschnitt As Bitmap
     Public ebene_zwischenbild As Bitmap
 #Region "Systemvariable für Speicherspeicherschutz"
-    <DllImport("user32", CharSet:=CharSet.Auto, SetLastError:=True)> _
+    ''' <summary>
+    ''' Loads the cursor file through the framework and keeps it, so its handle stays valid.
+    ''' </summary>
+    Private geladene_cursor As New List(Of Windows.Forms.Cursor)
 Public Function LoadCursorFromFile(ByVal lpFileName As String) As IntPtr
+        geladene_cursor.Add(New Windows.Forms.Cursor(lpFileName))
+        Return geladene_cursor(geladene_cursor.Count - 1).Handle
     End Function
     <DllImport("kernel32.dll", SetLastError:=True)> _
       Private Function SetProcessWorkingSetSize(process As IntPtr, _

@@ -27,7 +27,9 @@ Public Class MemoryStatus
     ''' numbers.
     ''' </summary>
     Public Shared Sub Refresh()
-        GlobalMemoryStatus(m_ms)
+        m_ms.dwLength = Runtime.InteropServices.Marshal.SizeOf(GetType(MEMORYSTATUS_INFO))
+        ' kernel32 exists only on Windows; elsewhere the snapshot stays empty.
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then GlobalMemoryStatus(m_ms)
     End Sub
     ''' <summary>
     ''' The shared constructor fills the snapshot once, so the properties have data on first access.

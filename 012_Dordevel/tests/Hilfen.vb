@@ -1,0 +1,24 @@
+' What the tests share: a picture written where the program takes it over, and one main window.
+Module Hilfen
+    Public Sub schreibe_bild(ByVal pfad As String, ByVal breite As Integer, ByVal höhe As Integer, ByVal farbe As Color)
+        Using b As New Bitmap(breite, höhe)
+            Using g As Graphics = Graphics.FromImage(b)
+                g.Clear(farbe)
+                g.FillRectangle(Brushes.Black, 0, 0, breite \ 2, höhe \ 2)
+            End Using
+            b.Save(pfad, Imaging.ImageFormat.Bmp)
+        End Using
+    End Sub
+
+    Public Function hauptfenster_offen() As Hauptfenster
+        If Not Dordevel.My.MyProject.Forms.Hauptfenster.Visible Then Dordevel.My.MyProject.Forms.Hauptfenster.Show()
+        Return Dordevel.My.MyProject.Forms.Hauptfenster
+    End Function
+
+    Public Function neues_bildfenster(ByVal breite As Integer, ByVal höhe As Integer) As Bildfenster
+        hauptfenster_offen()
+        schreibe_bild(tempfile, breite, höhe, Color.Red)
+        neues_fenster("")
+        Return fensterobjekt(aktuelles_fenster)
+    End Function
+End Module
