@@ -17,8 +17,7 @@ Public Class Form1
     ''' </summary>
     Dim werte2 As Single()
     ''' <summary>
-    ''' Canvas padding for the warps. It is raised by Math.Max in every profile builder, and no code
-    ''' lowers it.
+    ''' Canvas padding for the warps. Every profile builder resets it and raises it by Math.Max.
     ''' </summary>
     Dim maximum As Integer = 0
     Dim radius As Integer = 200
@@ -103,6 +102,7 @@ Public Class Form1
         Dim Amplitude1 As Integer = Val(Amplitude.Text)
         Dim Frequenz1 As Integer = Val(Frequenz.Text)
         Frequenz1 = Math.Max(1, Frequenz1)
+        maximum = 0
         For x As Int32 = 0 To punkte.Count - 1
             punkte(x).X = x
             punkte(x).Y = Math.Sin(x * Math.PI / 180 * Frequenz1) * Amplitude1 + bild0.Height
@@ -133,6 +133,7 @@ Public Class Form1
         ' Sized to the picture width. Entries beyond 2*radius2 - 1 keep whatever an earlier call
         ' left there.
         ReDim Preserve wert(bild0.Width - 1)
+        maximum = 0
         Dim y As Integer
         Dim p As Integer = 0
         Dim r As Single = radius2 ^ 2
@@ -152,6 +153,18 @@ Public Class Form1
         Using Zeichen As Graphics = Graphics.FromImage(bild)
             Zeichen.FillRectangle(New SolidBrush(Color.White), New Rectangle(0, 0, bild.Width, bild.Height))
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' Draws quelle of bild scaled into ziel, the scaling done by the transform: libgdiplus (Mono)
+    ''' leaves a target rectangle unscaled when one of its sides keeps the source size.
+    ''' </summary>
+    Private Sub zeichne(ByVal Gr As Graphics, ByVal bild As Bitmap, ByVal ziel As Rectangle, ByVal quelle As Rectangle)
+        If ziel.Width * ziel.Height = 0 Then Return
+        Gr.TranslateTransform(ziel.X, ziel.Y)
+        Gr.ScaleTransform(ziel.Width / quelle.Width, ziel.Height / quelle.Height)
+        Gr.DrawImage(bild, New Rectangle(0, 0, quelle.Width, quelle.Height), quelle, GraphicsUnit.Pixel)
+        Gr.ResetTransform()
     End Sub
 
     ''' <summary>
@@ -730,7 +743,7 @@ Public Class Form1
                 ausschnitt.Y = (p.Height - bild.Height) / 2 - maximum + wert(j)
                 ausschnitt.Width = schritt * 2
                 ausschnitt.Height = bild.Height / 2 + 2 * maximum - 2 * wert(j)
-                Gr.DrawImage(bild, ausschnitt, quader, GraphicsUnit.Pixel)
+                zeichne(Gr, bild, ausschnitt, quader)
                 Fortschritt.Value = j
             Next
             Fortschritt.Value = 0
@@ -758,7 +771,7 @@ Public Class Form1
                 ausschnitt.Y = p.Height / 2 - wert(j)
                 ausschnitt.Width = schritt * 2
                 ausschnitt.Height = 2 * wert(j)
-                Gr.DrawImage(bild, ausschnitt, quader, GraphicsUnit.Pixel)
+                zeichne(Gr, bild, ausschnitt, quader)
                 Fortschritt.Value = j
             Next
             Fortschritt.Value = 0
@@ -785,7 +798,7 @@ Public Class Form1
                 ausschnitt.Y = wert(j)
                 ausschnitt.Width = schritt * 2
                 ausschnitt.Height = p.Height - wert(j)
-                Gr.DrawImage(bild, ausschnitt, quader, GraphicsUnit.Pixel)
+                zeichne(Gr, bild, ausschnitt, quader)
                 Fortschritt.Value = j
             Next
         End Using
@@ -813,7 +826,7 @@ Public Class Form1
                 ausschnitt.Y = 0
                 ausschnitt.Width = schritt * 2
                 ausschnitt.Height = p.Height - wert(j)
-                Gr.DrawImage(bild, ausschnitt, quader, GraphicsUnit.Pixel)
+                zeichne(Gr, bild, ausschnitt, quader)
                 Fortschritt.Value = j
             Next
         End Using
@@ -842,7 +855,7 @@ Public Class Form1
                 quader.Y = j
                 quader.Width = bild.Width
                 quader.Height = schritt * 2
-                Gr.DrawImage(bild, ausschnitt, quader, GraphicsUnit.Pixel)
+                zeichne(Gr, bild, ausschnitt, quader)
                 Fortschritt.Value = j
             Next
         End Using
@@ -853,6 +866,7 @@ Public Class Form1
 
     Private Sub trapunten(ByRef wert() As Single, ByRef maxi As Single, ByVal steig As Single)
         ReDim Preserve wert(bild0.Height - 1)
+        maxi = 0
         For i As Integer = 0 To wert.Count - 1
             ' Each row widens by 2*steig, so the bottom row is widest. Example: Width 400, Height
             ' 300, steig 0.5 give row 0 at 400 px and row 299 at 699 px.
@@ -863,6 +877,7 @@ Public Class Form1
 
     Private Sub trapoben(ByRef wert() As Single, ByRef maxi As Integer, ByVal steig As Single)
         ReDim Preserve wert(bild0.Height - 1)
+        maxi = 0
         Dim d As Integer
 
         ' Filled from the last index back, so row 0 gets Width + Count*steig*2 and the bottom row
@@ -877,6 +892,7 @@ Public Class Form1
 
     Private Sub trapetz(ByRef wert() As Single, ByRef maxi As Integer, ByVal steig As Single)
         ReDim Preserve wert(bild0.Width - 1)
+        maxi = 0
 
         ' Column Width-i gets Height + i*steig, so the leftmost column is tallest. Example: Width
         ' 400, Height 300, steig 0.25 give 400 at the left and 300.25 at the right.
@@ -888,6 +904,7 @@ Public Class Form1
 
     Private Sub trapetz_rechts(ByRef wert() As Single, ByRef maxi As Integer, ByVal steig As Single)
         ReDim Preserve wert(bild0.Width - 1)
+        maxi = 0
 
         ' Column i gets Height + i*steig, so column 0 keeps the original height and the right side
         ' grows. Example: Height 300, steig 0.25, Width 400 give 399.75 for column 399.
@@ -922,7 +939,7 @@ Public Class Form1
                 quader.Y = 0
                 quader.Width = 2 * schritt
                 quader.Height = bild0.Height
-                Gr.DrawImage(bild, ausschnitt, quader, GraphicsUnit.Pixel)
+                zeichne(Gr, bild, ausschnitt, quader)
                 Fortschritt.Value = i
             Next
             Fortschritt.Value = 0
@@ -1200,9 +1217,13 @@ Public Class Form1
         If Not punkte(1).X = 0 And maximum > 0 Then
 
 
+            ' Rebuilds the points for the current picture: maximum is then its height plus the
+            ' amplitude, so the canvas is the height plus twice the amplitude, and each strip lands
+            ' between 0 and twice the amplitude.
+            sinus()
             Dim p As Bitmap
             rette_bild_b()
-            p = New Bitmap(bild0.Width, bild0.Height + 2 * maximum)
+            p = New Bitmap(bild0.Width, 2 * maximum - bild0.Height)
             machweiss(p)
             Fortschritt.Value = 0
             Fortschritt.Maximum = punkte.Count - 1
@@ -1213,7 +1234,7 @@ Public Class Form1
                 quader.Width = 2 * schritt
                 quader.Height = bild0.Height
                 ausschnitt.X = i
-                ausschnitt.Y = punkte(i).Y + maximum
+                ausschnitt.Y = punkte(i).Y + maximum - 2 * bild0.Height
                 ausschnitt.Width = 2 * schritt
                 ausschnitt.Height = bild0.Height
 
