@@ -26,23 +26,35 @@ Partial Class Hauptfenster
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Hauptfenster))
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
         Me.DateiToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.NeuToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ÖffnenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ZuletztGeöffnetToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.speichernToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SpeichernUnterToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SpeichernUnterAktuellesBildToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.BildDruckenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AktuellesBildPerEmailSendenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SpeicherformatToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ScannenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SchließenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.BeendenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.BearbeitenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.RückgängigToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.WiederholenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.KopierenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AusschneidenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.EinfügenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.EinfügenAlsNeuesBildToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.LöschenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AllesAuswählenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.Auswahl = New System.Windows.Forms.ToolStripMenuItem()
         Me.ZuschneidenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AuswahlAufhebenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.KeinWerkzeugToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.UntermZeigerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AnsichtToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AnFensterAnpassenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.MalmodusToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.BildToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.BildDrehenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.DrehenNachBezugslinieToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -62,9 +74,34 @@ Partial Class Hauptfenster
         Me.AusdruckgrößeFestlegen = New System.Windows.Forms.ToolStripMenuItem()
         Me.AusdruckgrößeFürAlleBilderFestlegenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.GrafikZurFlächenbestimmungÜbergebenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ArbeitsunterlageToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.VignetteToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ProzentschieberToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HerzToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SternToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RadToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PfeilToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RechteckToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.BildtextToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TexteditorToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ZierschriftToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ExtrasToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.LayoutToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DiashowToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UmwandelnToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.StapelzoomerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.StapeldruckToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.WebmakerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.BetitelerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.EinstellungenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UpdateToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.FensterToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.HilfeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.RegistrierungToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog()
+        Me.SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog()
+        Me.PrintDialog1 = New System.Windows.Forms.PrintDialog()
+        Me.PrintDocument1 = New System.Drawing.Printing.PrintDocument()
         Me.werkzeugleiste = New System.Windows.Forms.ToolStrip()
         Me.neues_bild = New System.Windows.Forms.ToolStripButton()
         Me.speichern = New System.Windows.Forms.ToolStripButton()
@@ -78,6 +115,7 @@ Partial Class Hauptfenster
         Me.zoomen = New System.Windows.Forms.ToolStripButton()
         Me.UnterDemZeiger = New System.Windows.Forms.ToolStripButton()
         Me.noaction = New System.Windows.Forms.ToolStripButton()
+        Me.auswahl_aufheben = New System.Windows.Forms.ToolStripButton()
         Me.auswahlwerkzeug = New System.Windows.Forms.ToolStrip()
         Me.auswahltool = New System.Windows.Forms.ToolStripButton()
         Me.feste_auswahl_ok = New System.Windows.Forms.ToolStripButton()
@@ -131,7 +169,6 @@ Partial Class Hauptfenster
         Me.randfarbe = New System.Windows.Forms.ToolStripButton()
         Me.wkzg = New System.Windows.Forms.ToolStrip()
         Me.ebene_verschieben = New System.Windows.Forms.ToolStripButton()
-        Me.auswahl_aufheben = New System.Windows.Forms.ToolStripButton()
         Me.neueebene = New System.Windows.Forms.ToolStripButton()
         Me.ebene_hoch = New System.Windows.Forms.ToolStripButton()
         Me.ebene_runter = New System.Windows.Forms.ToolStripButton()
@@ -177,6 +214,21 @@ Partial Class Hauptfenster
         CType(Me.FileSystemWatcher1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
+        'NeuToolStripMenuItem
+        '
+        Me.NeuToolStripMenuItem.Name = "NeuToolStripMenuItem"
+        Me.NeuToolStripMenuItem.Text = "Neu"
+        '
+        'ÖffnenToolStripMenuItem
+        '
+        Me.ÖffnenToolStripMenuItem.Name = "ÖffnenToolStripMenuItem"
+        Me.ÖffnenToolStripMenuItem.Text = "Öffnen"
+        '
+        'ZuletztGeöffnetToolStripMenuItem
+        '
+        Me.ZuletztGeöffnetToolStripMenuItem.Name = "ZuletztGeöffnetToolStripMenuItem"
+        Me.ZuletztGeöffnetToolStripMenuItem.Text = "Zuletzt geöffnet"
+        '
         'speichernToolStripMenuItem
         '
         Me.speichernToolStripMenuItem.Name = "speichernToolStripMenuItem"
@@ -202,14 +254,29 @@ Partial Class Hauptfenster
         Me.AktuellesBildPerEmailSendenToolStripMenuItem.Name = "AktuellesBildPerEmailSendenToolStripMenuItem"
         Me.AktuellesBildPerEmailSendenToolStripMenuItem.Text = "Aktuelles Bild per E-Mail senden"
         '
+        'SpeicherformatToolStripMenuItem
+        '
+        Me.SpeicherformatToolStripMenuItem.Name = "SpeicherformatToolStripMenuItem"
+        Me.SpeicherformatToolStripMenuItem.Text = "Speicherformat"
+        '
+        'ScannenToolStripMenuItem
+        '
+        Me.ScannenToolStripMenuItem.Name = "ScannenToolStripMenuItem"
+        Me.ScannenToolStripMenuItem.Text = "Scannen"
+        '
         'SchließenToolStripMenuItem
         '
         Me.SchließenToolStripMenuItem.Name = "SchließenToolStripMenuItem"
         Me.SchließenToolStripMenuItem.Text = "Schließen"
         '
+        'BeendenToolStripMenuItem
+        '
+        Me.BeendenToolStripMenuItem.Name = "BeendenToolStripMenuItem"
+        Me.BeendenToolStripMenuItem.Text = "Beenden"
+        '
         'DateiToolStripMenuItem
         '
-        Me.DateiToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.speichernToolStripMenuItem, Me.SpeichernUnterToolStripMenuItem, Me.SpeichernUnterAktuellesBildToolStripMenuItem, Me.BildDruckenToolStripMenuItem, Me.AktuellesBildPerEmailSendenToolStripMenuItem, Me.SchließenToolStripMenuItem})
+        Me.DateiToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NeuToolStripMenuItem, Me.ÖffnenToolStripMenuItem, Me.ZuletztGeöffnetToolStripMenuItem, Me.speichernToolStripMenuItem, Me.SpeichernUnterToolStripMenuItem, Me.SpeichernUnterAktuellesBildToolStripMenuItem, Me.BildDruckenToolStripMenuItem, Me.AktuellesBildPerEmailSendenToolStripMenuItem, Me.SpeicherformatToolStripMenuItem, Me.ScannenToolStripMenuItem, Me.SchließenToolStripMenuItem, Me.BeendenToolStripMenuItem})
         Me.DateiToolStripMenuItem.Name = "DateiToolStripMenuItem"
         Me.DateiToolStripMenuItem.Text = "&Datei"
         '
@@ -227,6 +294,21 @@ Partial Class Hauptfenster
         '
         Me.KopierenToolStripMenuItem.Name = "KopierenToolStripMenuItem"
         Me.KopierenToolStripMenuItem.Text = "Kopieren"
+        '
+        'AusschneidenToolStripMenuItem
+        '
+        Me.AusschneidenToolStripMenuItem.Name = "AusschneidenToolStripMenuItem"
+        Me.AusschneidenToolStripMenuItem.Text = "Ausschneiden"
+        '
+        'EinfügenToolStripMenuItem
+        '
+        Me.EinfügenToolStripMenuItem.Name = "EinfügenToolStripMenuItem"
+        Me.EinfügenToolStripMenuItem.Text = "Einfügen"
+        '
+        'EinfügenAlsNeuesBildToolStripMenuItem
+        '
+        Me.EinfügenAlsNeuesBildToolStripMenuItem.Name = "EinfügenAlsNeuesBildToolStripMenuItem"
+        Me.EinfügenAlsNeuesBildToolStripMenuItem.Text = "Einfügen als neues Bild"
         '
         'LöschenToolStripMenuItem
         '
@@ -248,6 +330,16 @@ Partial Class Hauptfenster
         Me.ZuschneidenToolStripMenuItem.Name = "ZuschneidenToolStripMenuItem"
         Me.ZuschneidenToolStripMenuItem.Text = "Zuschneiden"
         '
+        'AuswahlAufhebenToolStripMenuItem
+        '
+        Me.AuswahlAufhebenToolStripMenuItem.Name = "AuswahlAufhebenToolStripMenuItem"
+        Me.AuswahlAufhebenToolStripMenuItem.Text = "Keine Auswahl"
+        '
+        'KeinWerkzeugToolStripMenuItem
+        '
+        Me.KeinWerkzeugToolStripMenuItem.Name = "KeinWerkzeugToolStripMenuItem"
+        Me.KeinWerkzeugToolStripMenuItem.Text = "Kein Werkzeug"
+        '
         'UntermZeigerToolStripMenuItem
         '
         Me.UntermZeigerToolStripMenuItem.Name = "UntermZeigerToolStripMenuItem"
@@ -255,7 +347,7 @@ Partial Class Hauptfenster
         '
         'BearbeitenToolStripMenuItem
         '
-        Me.BearbeitenToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RückgängigToolStripMenuItem, Me.WiederholenToolStripMenuItem, Me.KopierenToolStripMenuItem, Me.LöschenToolStripMenuItem, Me.AllesAuswählenToolStripMenuItem, Me.Auswahl, Me.ZuschneidenToolStripMenuItem, Me.UntermZeigerToolStripMenuItem})
+        Me.BearbeitenToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RückgängigToolStripMenuItem, Me.WiederholenToolStripMenuItem, Me.KopierenToolStripMenuItem, Me.AusschneidenToolStripMenuItem, Me.EinfügenToolStripMenuItem, Me.EinfügenAlsNeuesBildToolStripMenuItem, Me.LöschenToolStripMenuItem, Me.AllesAuswählenToolStripMenuItem, Me.Auswahl, Me.ZuschneidenToolStripMenuItem, Me.AuswahlAufhebenToolStripMenuItem, Me.KeinWerkzeugToolStripMenuItem, Me.UntermZeigerToolStripMenuItem})
         Me.BearbeitenToolStripMenuItem.Name = "BearbeitenToolStripMenuItem"
         Me.BearbeitenToolStripMenuItem.Text = "&Bearbeiten"
         '
@@ -264,9 +356,14 @@ Partial Class Hauptfenster
         Me.AnFensterAnpassenToolStripMenuItem.Name = "AnFensterAnpassenToolStripMenuItem"
         Me.AnFensterAnpassenToolStripMenuItem.Text = "An Fenster anpassen"
         '
+        'MalmodusToolStripMenuItem
+        '
+        Me.MalmodusToolStripMenuItem.Name = "MalmodusToolStripMenuItem"
+        Me.MalmodusToolStripMenuItem.Text = "Malwerkzeuge und Ebenen"
+        '
         'AnsichtToolStripMenuItem
         '
-        Me.AnsichtToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AnFensterAnpassenToolStripMenuItem})
+        Me.AnsichtToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AnFensterAnpassenToolStripMenuItem, Me.MalmodusToolStripMenuItem})
         Me.AnsichtToolStripMenuItem.Name = "AnsichtToolStripMenuItem"
         Me.AnsichtToolStripMenuItem.Text = "&Ansicht"
         '
@@ -360,11 +457,117 @@ Partial Class Hauptfenster
         Me.GrafikZurFlächenbestimmungÜbergebenToolStripMenuItem.Name = "GrafikZurFlächenbestimmungÜbergebenToolStripMenuItem"
         Me.GrafikZurFlächenbestimmungÜbergebenToolStripMenuItem.Text = "Grafik zur Flächenbestimmung übergeben"
         '
+        'ArbeitsunterlageToolStripMenuItem
+        '
+        Me.ArbeitsunterlageToolStripMenuItem.Name = "ArbeitsunterlageToolStripMenuItem"
+        Me.ArbeitsunterlageToolStripMenuItem.Text = "Arbeitsfläche vergrößern"
+        '
+        'VignetteToolStripMenuItem
+        '
+        Me.VignetteToolStripMenuItem.Name = "VignetteToolStripMenuItem"
+        Me.VignetteToolStripMenuItem.Text = "Vignette"
+        '
+        'ProzentschieberToolStripMenuItem
+        '
+        Me.ProzentschieberToolStripMenuItem.Name = "ProzentschieberToolStripMenuItem"
+        Me.ProzentschieberToolStripMenuItem.Text = "Auswahl in Prozent zoomen"
+        '
+        'HerzToolStripMenuItem
+        '
+        Me.HerzToolStripMenuItem.Name = "HerzToolStripMenuItem"
+        Me.HerzToolStripMenuItem.Text = "Herz"
+        '
+        'SternToolStripMenuItem
+        '
+        Me.SternToolStripMenuItem.Name = "SternToolStripMenuItem"
+        Me.SternToolStripMenuItem.Text = "Stern"
+        '
+        'RadToolStripMenuItem
+        '
+        Me.RadToolStripMenuItem.Name = "RadToolStripMenuItem"
+        Me.RadToolStripMenuItem.Text = "Rad"
+        '
+        'PfeilToolStripMenuItem
+        '
+        Me.PfeilToolStripMenuItem.Name = "PfeilToolStripMenuItem"
+        Me.PfeilToolStripMenuItem.Text = "Pfeil"
+        '
+        'RechteckToolStripMenuItem
+        '
+        Me.RechteckToolStripMenuItem.Name = "RechteckToolStripMenuItem"
+        Me.RechteckToolStripMenuItem.Text = "Rechteck"
+        '
+        'BildtextToolStripMenuItem
+        '
+        Me.BildtextToolStripMenuItem.Name = "BildtextToolStripMenuItem"
+        Me.BildtextToolStripMenuItem.Text = "Text ins Bild"
+        '
+        'TexteditorToolStripMenuItem
+        '
+        Me.TexteditorToolStripMenuItem.Name = "TexteditorToolStripMenuItem"
+        Me.TexteditorToolStripMenuItem.Text = "Texteditor"
+        '
+        'ZierschriftToolStripMenuItem
+        '
+        Me.ZierschriftToolStripMenuItem.Name = "ZierschriftToolStripMenuItem"
+        Me.ZierschriftToolStripMenuItem.Text = "Zierschrift"
+        '
         'BildToolStripMenuItem
         '
-        Me.BildToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.BildDrehenToolStripMenuItem, Me.DrehenNachBezugslinieToolStripMenuItem, Me.BildSpiegelnToolStripMenuItem, Me.BildEinramenToolStripMenuItem, Me.BildEntzerrenToolStripMenuItem, Me.BildVerzerren, Me.InSchwarzWeißBildWandeln, Me.SchwarzweißBildSäubernToolStripMenuItem, Me.FarbenErsetzen, Me.farbaendern, Me.HKG, Me.DatenformatÄndern, Me.TransparenteFarbeFestlegenToolStripMenuItem, Me.LinienVerdickenToolStripMenuItem, Me.ObjekteImBildFreistellen, Me.AusdruckgrößeFestlegen, Me.AusdruckgrößeFürAlleBilderFestlegenToolStripMenuItem, Me.GrafikZurFlächenbestimmungÜbergebenToolStripMenuItem})
+        Me.BildToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.BildDrehenToolStripMenuItem, Me.DrehenNachBezugslinieToolStripMenuItem, Me.BildSpiegelnToolStripMenuItem, Me.BildEinramenToolStripMenuItem, Me.BildEntzerrenToolStripMenuItem, Me.BildVerzerren, Me.InSchwarzWeißBildWandeln, Me.SchwarzweißBildSäubernToolStripMenuItem, Me.FarbenErsetzen, Me.farbaendern, Me.HKG, Me.DatenformatÄndern, Me.TransparenteFarbeFestlegenToolStripMenuItem, Me.LinienVerdickenToolStripMenuItem, Me.ObjekteImBildFreistellen, Me.AusdruckgrößeFestlegen, Me.AusdruckgrößeFürAlleBilderFestlegenToolStripMenuItem, Me.GrafikZurFlächenbestimmungÜbergebenToolStripMenuItem, Me.ArbeitsunterlageToolStripMenuItem, Me.VignetteToolStripMenuItem, Me.ProzentschieberToolStripMenuItem, Me.HerzToolStripMenuItem, Me.SternToolStripMenuItem, Me.RadToolStripMenuItem, Me.PfeilToolStripMenuItem, Me.RechteckToolStripMenuItem, Me.BildtextToolStripMenuItem, Me.TexteditorToolStripMenuItem, Me.ZierschriftToolStripMenuItem})
         Me.BildToolStripMenuItem.Name = "BildToolStripMenuItem"
         Me.BildToolStripMenuItem.Text = "B&ild"
+        '
+        'LayoutToolStripMenuItem
+        '
+        Me.LayoutToolStripMenuItem.Name = "LayoutToolStripMenuItem"
+        Me.LayoutToolStripMenuItem.Text = "Layout"
+        '
+        'DiashowToolStripMenuItem
+        '
+        Me.DiashowToolStripMenuItem.Name = "DiashowToolStripMenuItem"
+        Me.DiashowToolStripMenuItem.Text = "Diashow"
+        '
+        'UmwandelnToolStripMenuItem
+        '
+        Me.UmwandelnToolStripMenuItem.Name = "UmwandelnToolStripMenuItem"
+        Me.UmwandelnToolStripMenuItem.Text = "Bilder wandeln von-nach"
+        '
+        'StapelzoomerToolStripMenuItem
+        '
+        Me.StapelzoomerToolStripMenuItem.Name = "StapelzoomerToolStripMenuItem"
+        Me.StapelzoomerToolStripMenuItem.Text = "Alle Bilder zoomen"
+        '
+        'StapeldruckToolStripMenuItem
+        '
+        Me.StapeldruckToolStripMenuItem.Name = "StapeldruckToolStripMenuItem"
+        Me.StapeldruckToolStripMenuItem.Text = "Stapeldruck"
+        '
+        'WebmakerToolStripMenuItem
+        '
+        Me.WebmakerToolStripMenuItem.Name = "WebmakerToolStripMenuItem"
+        Me.WebmakerToolStripMenuItem.Text = "Webseiten erstellen"
+        '
+        'BetitelerToolStripMenuItem
+        '
+        Me.BetitelerToolStripMenuItem.Name = "BetitelerToolStripMenuItem"
+        Me.BetitelerToolStripMenuItem.Text = "Bilder betiteln"
+        '
+        'EinstellungenToolStripMenuItem
+        '
+        Me.EinstellungenToolStripMenuItem.Name = "EinstellungenToolStripMenuItem"
+        Me.EinstellungenToolStripMenuItem.Text = "Einstellungen"
+        '
+        'UpdateToolStripMenuItem
+        '
+        Me.UpdateToolStripMenuItem.Name = "UpdateToolStripMenuItem"
+        Me.UpdateToolStripMenuItem.Text = "Nach Updates suchen"
+        '
+        'ExtrasToolStripMenuItem
+        '
+        Me.ExtrasToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.LayoutToolStripMenuItem, Me.DiashowToolStripMenuItem, Me.UmwandelnToolStripMenuItem, Me.StapelzoomerToolStripMenuItem, Me.StapeldruckToolStripMenuItem, Me.WebmakerToolStripMenuItem, Me.BetitelerToolStripMenuItem, Me.EinstellungenToolStripMenuItem, Me.UpdateToolStripMenuItem})
+        Me.ExtrasToolStripMenuItem.Name = "ExtrasToolStripMenuItem"
+        Me.ExtrasToolStripMenuItem.Text = "E&xtras"
         '
         'FensterToolStripMenuItem
         '
@@ -384,8 +587,13 @@ Partial Class Hauptfenster
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DateiToolStripMenuItem, Me.BearbeitenToolStripMenuItem, Me.AnsichtToolStripMenuItem, Me.BildToolStripMenuItem, Me.FensterToolStripMenuItem, Me.HilfeToolStripMenuItem})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DateiToolStripMenuItem, Me.BearbeitenToolStripMenuItem, Me.AnsichtToolStripMenuItem, Me.BildToolStripMenuItem, Me.ExtrasToolStripMenuItem, Me.FensterToolStripMenuItem, Me.HilfeToolStripMenuItem})
         Me.MenuStrip1.Name = "MenuStrip1"
+        '
+        'PrintDialog1
+        '
+        Me.PrintDialog1.Document = Me.PrintDocument1
+        Me.PrintDialog1.UseEXDialog = True
         '
         'neues_bild
         '
@@ -459,9 +667,15 @@ Partial Class Hauptfenster
         Me.noaction.Name = "noaction"
         Me.noaction.Text = "Kein Werkzeug"
         '
+        'auswahl_aufheben
+        '
+        Me.auswahl_aufheben.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.auswahl_aufheben.Name = "auswahl_aufheben"
+        Me.auswahl_aufheben.Text = "Keine Auswahl"
+        '
         'werkzeugleiste
         '
-        Me.werkzeugleiste.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.neues_bild, Me.speichern, Me.bild_drucken, Me.druckausgabecopy, Me.scanner, Me.undo, Me.redo, Me.kopieren_button, Me.ausschneiden_button, Me.zoomen, Me.UnterDemZeiger, Me.noaction})
+        Me.werkzeugleiste.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.neues_bild, Me.speichern, Me.bild_drucken, Me.druckausgabecopy, Me.scanner, Me.undo, Me.redo, Me.kopieren_button, Me.ausschneiden_button, Me.zoomen, Me.UnterDemZeiger, Me.noaction, Me.auswahl_aufheben})
         Me.werkzeugleiste.Name = "werkzeugleiste"
         '
         'auswahltool
@@ -812,12 +1026,6 @@ Partial Class Hauptfenster
         Me.ebene_verschieben.Name = "ebene_verschieben"
         Me.ebene_verschieben.Text = "Verschieben"
         '
-        'auswahl_aufheben
-        '
-        Me.auswahl_aufheben.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
-        Me.auswahl_aufheben.Name = "auswahl_aufheben"
-        Me.auswahl_aufheben.Text = "Keine Auswahl"
-        '
         'neueebene
         '
         Me.neueebene.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
@@ -928,7 +1136,7 @@ Partial Class Hauptfenster
         '
         'wkzg
         '
-        Me.wkzg.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ebene_verschieben, Me.auswahl_aufheben, Me.neueebene, Me.ebene_hoch, Me.ebene_runter, Me.ebenelöschen, Me.ebene_löschen, Me.einbinden, Me.einbinden_oben, Me.einbinden_unten, Me.basisbild_bearbeiten, Me.alle_ebenen, Me.spiegeln_horizontal, Me.spiegeln_vertikal, Me.ausschnitt_kopieren, Me.ausschnitt_ausschneiden, Me.bearbeitung_speichern, Me.drehwinkel, Me.btext, Me.htext})
+        Me.wkzg.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ebene_verschieben, Me.neueebene, Me.ebene_hoch, Me.ebene_runter, Me.ebenelöschen, Me.ebene_löschen, Me.einbinden, Me.einbinden_oben, Me.einbinden_unten, Me.basisbild_bearbeiten, Me.alle_ebenen, Me.spiegeln_horizontal, Me.spiegeln_vertikal, Me.ausschnitt_kopieren, Me.ausschnitt_ausschneiden, Me.bearbeitung_speichern, Me.drehwinkel, Me.btext, Me.htext})
         Me.wkzg.Dock = System.Windows.Forms.DockStyle.Fill
         Me.wkzg.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
         Me.wkzg.Name = "wkzg"
@@ -1094,23 +1302,35 @@ Partial Class Hauptfenster
     End Sub
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents DateiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NeuToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ÖffnenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ZuletztGeöffnetToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents speichernToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SpeichernUnterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SpeichernUnterAktuellesBildToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents BildDruckenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AktuellesBildPerEmailSendenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SpeicherformatToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ScannenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SchließenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BeendenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents BearbeitenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RückgängigToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents WiederholenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents KopierenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AusschneidenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EinfügenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EinfügenAlsNeuesBildToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LöschenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AllesAuswählenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Auswahl As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ZuschneidenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AuswahlAufhebenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KeinWerkzeugToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents UntermZeigerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AnsichtToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AnFensterAnpassenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MalmodusToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents BildToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents BildDrehenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents DrehenNachBezugslinieToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -1130,9 +1350,34 @@ Partial Class Hauptfenster
     Friend WithEvents AusdruckgrößeFestlegen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AusdruckgrößeFürAlleBilderFestlegenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GrafikZurFlächenbestimmungÜbergebenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ArbeitsunterlageToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VignetteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProzentschieberToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HerzToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SternToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RadToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PfeilToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RechteckToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BildtextToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TexteditorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ZierschriftToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExtrasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LayoutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DiashowToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UmwandelnToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StapelzoomerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StapeldruckToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents WebmakerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BetitelerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EinstellungenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UpdateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents FensterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents HilfeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RegistrierungToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
+    Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
     Friend WithEvents werkzeugleiste As System.Windows.Forms.ToolStrip
     Friend WithEvents neues_bild As System.Windows.Forms.ToolStripButton
     Friend WithEvents speichern As System.Windows.Forms.ToolStripButton
@@ -1146,6 +1391,7 @@ Partial Class Hauptfenster
     Friend WithEvents zoomen As System.Windows.Forms.ToolStripButton
     Friend WithEvents UnterDemZeiger As System.Windows.Forms.ToolStripButton
     Friend WithEvents noaction As System.Windows.Forms.ToolStripButton
+    Friend WithEvents auswahl_aufheben As System.Windows.Forms.ToolStripButton
     Friend WithEvents auswahlwerkzeug As System.Windows.Forms.ToolStrip
     Friend WithEvents auswahltool As System.Windows.Forms.ToolStripButton
     Friend WithEvents feste_auswahl_ok As System.Windows.Forms.ToolStripButton
@@ -1199,7 +1445,6 @@ Partial Class Hauptfenster
     Friend WithEvents randfarbe As System.Windows.Forms.ToolStripButton
     Friend WithEvents wkzg As System.Windows.Forms.ToolStrip
     Friend WithEvents ebene_verschieben As System.Windows.Forms.ToolStripButton
-    Friend WithEvents auswahl_aufheben As System.Windows.Forms.ToolStripButton
     Friend WithEvents neueebene As System.Windows.Forms.ToolStripButton
     Friend WithEvents ebene_hoch As System.Windows.Forms.ToolStripButton
     Friend WithEvents ebene_runter As System.Windows.Forms.ToolStripButton

@@ -9,7 +9,7 @@ Partial Public Class layout1
         If h.Start Then
             ' The watcher path is set before events are enabled, so it never raises events for
             ' another folder. The menu item stays disabled while the tool counts as started.
-            Hauptfenster.FileSystemWatcher1.Path = tempfolder
+            Hauptfenster.FileSystemWatcher1.Path = IO.Path.GetDirectoryName(tempfile)
             Hauptfenster.FileSystemWatcher1.EnableRaisingEvents = True
             MehrereLayoutseitenZuEinerMappeVerbindenToolStripMenuItem.Enabled = False
             layout_katalog = True
@@ -41,7 +41,7 @@ Partial Public Class layout1
                 If h.Start Then
                     LayoutSpeichernUndInEineMappeEinfügenToolStripMenuItem.Enabled = False
                     MehrereLayoutseitenZuEinerMappeVerbindenToolStripMenuItem.Enabled = False
-                    Hauptfenster.FileSystemWatcher1.Path = tempfolder
+                    Hauptfenster.FileSystemWatcher1.Path = IO.Path.GetDirectoryName(tempfile)
                     Hauptfenster.FileSystemWatcher1.EnableRaisingEvents = True
                     katalogdruck_gestartet = True
                 End If
@@ -56,7 +56,7 @@ Partial Public Class layout1
                     If h.Start Then
                         LayoutSpeichernUndInEineMappeEinfügenToolStripMenuItem.Enabled = False
                         MehrereLayoutseitenZuEinerMappeVerbindenToolStripMenuItem.Enabled = False
-                        Hauptfenster.FileSystemWatcher1.Path = tempfolder
+                        Hauptfenster.FileSystemWatcher1.Path = IO.Path.GetDirectoryName(tempfile)
                         Hauptfenster.FileSystemWatcher1.EnableRaisingEvents = True
                         katalogdruck_gestartet = True
                     End If
