@@ -8,6 +8,10 @@ Public Class Hauptfenster
         If Not IO.Directory.Exists(tempfolder) Then IO.Directory.CreateDirectory(tempfolder)
         lade_einstellungen()
         zeige_lastfiles()
+        ' A layer slot belongs to no window while its window number is negative.
+        For i As Integer = 0 To 5000
+            ebenen(i).fensternummer = -1
+        Next
 
         Dim key As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\CYDANOR")
         If key IsNot Nothing Then
@@ -24,6 +28,7 @@ Public Class Hauptfenster
         FileSystemWatcher1.EnableRaisingEvents = True
 
         ComboBox1.Items.AddRange(FontFamily.Families)
+        ComboBox1.ComboBox.DisplayMember = "Name"
         ComboBox1.SelectedItem = FontFamily.GenericSansSerif
         textgroessen.Items.AddRange(New String() {"8", "10", "12", "16", "24", "36", "48", "72"})
         textgroessen.Text = "24"
