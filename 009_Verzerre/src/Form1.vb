@@ -64,7 +64,8 @@ Public Class Form1
             If bild0 IsNot Nothing Then
                 bild0.Dispose()
             End If
-            bild0 = Image.FromFile(OpenFileDialog1.FileName).Clone
+            ' A 32-bit copy: libgdiplus (Mono) shows a clone of a loaded 24-bit picture blank.
+            bild0 = New Bitmap(Image.FromFile(OpenFileDialog1.FileName))
             ' Keeps the arc apex at least 20 px below the top edge. Example: a height of 150
             ' allows at most 130. On a picture under 20 px tall radius turns negative, and Paint
             ' then draws no arc.
@@ -103,6 +104,8 @@ Public Class Form1
         Dim Frequenz1 As Integer = Val(Frequenz.Text)
         Frequenz1 = Math.Max(1, Frequenz1)
         maximum = 0
+        ' One point per column of the current picture, which an earlier warp may have widened.
+        ReDim Preserve punkte(bild0.Width - 1)
         For x As Int32 = 0 To punkte.Count - 1
             punkte(x).X = x
             punkte(x).Y = Math.Sin(x * Math.PI / 180 * Frequenz1) * Amplitude1 + bild0.Height
@@ -313,8 +316,8 @@ Public Class Form1
         rec1.Height = 24
         PictureBox1.Image = bild_extra
         erledigt = False
-        Panel1.VerticalScroll.Value = Panel1.VerticalScroll.Maximum
-        Panel1.VerticalScroll.Value = Panel1.VerticalScroll.Maximum
+        Panel1.AutoScrollPosition = New Point(0, Panel1.VerticalScroll.Maximum)
+        Panel1.AutoScrollPosition = New Point(0, Panel1.VerticalScroll.Maximum)
         PictureBox1.Refresh()
     End Sub
 
@@ -1317,8 +1320,8 @@ Public Class Form1
         rec1.Width = 24
         rec1.Height = 24
         PictureBox1.Image = bild_extra
-        Panel1.VerticalScroll.Value = Panel1.VerticalScroll.Maximum
-        Panel1.VerticalScroll.Value = Panel1.VerticalScroll.Maximum
+        Panel1.AutoScrollPosition = New Point(0, Panel1.VerticalScroll.Maximum)
+        Panel1.AutoScrollPosition = New Point(0, Panel1.VerticalScroll.Maximum)
         PictureBox1.Refresh()
     End Sub
 
