@@ -20,6 +20,9 @@ Public Class Hauptfenster
         End If
         registriert = register > "" AndAlso checke_registrierung(register)
         RegistrierungToolStripMenuItem.Enabled = Not registriert
+        SpeichernUnterToolStripMenuItem.Enabled = registriert
+        SpeichernUnterAktuellesBildToolStripMenuItem.Enabled = registriert
+        AktuellesBildPerEmailSendenToolStripMenuItem.Enabled = registriert
         If Not registriert Then Text = "Cydanor 2 (nicht registriert)"
 
         ' Helper programs hand files back into tempfolder. Under Mono the names joined with "\"
@@ -37,6 +40,8 @@ Public Class Hauptfenster
         textart_winkel.Text = "0"
         Randdicke.Text = "1"
         linienfarbe.BackColor = Color.Black
+        ' The layout editor's drawing colour; its transparency box reads it while the editor is made.
+        temp_grafikfarbe = New SolidBrush(Color.Black)
         textart_farbe.BackColor = Color.Black
         randfarbe.BackColor = Color.White
 
@@ -399,6 +404,20 @@ Public Class Hauptfenster
             If pfad = "" Or pfad = "Beendet" Then Exit Sub
             IO.File.Delete(e.FullPath)
             If IO.File.Exists(pfad) Then oeffne_bild(pfad)
+        ElseIf e.Name = IO.Path.GetFileName(Rückgabe_bmp) Then
+            ' Flächenberechnung's picture opens as a new picture; while it is still being
+            ' written it can't be read yet, and the next event takes it.
+            Dim bild As Bitmap
+            Try
+                bild = New Bitmap(e.FullPath)
+            Catch ex As Exception
+                Exit Sub
+            End Try
+            bild.Save(tempfile, Imaging.ImageFormat.Bmp)
+            bild.Dispose()
+            IO.File.Delete(e.FullPath)
+            neues_fenster("")
+            rette_fenster(aktuelles_fenster, 0)
         ElseIf e.Name = IO.Path.GetFileName(tempfolder & "\katalogdruck_beendet.txt") Then
             IO.File.Delete(e.FullPath)
             katalogdruck_gestartet = False

@@ -21,4 +21,23 @@ Module Hilfen
         neues_fenster("")
         Return fensterobjekt(aktuelles_fenster)
     End Function
+
+    ''' <summary>
+    ''' Acts on the next open dialog of type T once it shows, from a timer that ticks inside its
+    ''' ShowDialog loop.
+    ''' </summary>
+    Public Sub bei_dialog(Of T As Form)(ByVal aktion As Action(Of T))
+        Dim uhr As New Timer With {.Interval = 50}
+        AddHandler uhr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms
+                                     If TypeOf f Is T AndAlso f.Visible Then
+                                         uhr.Stop()
+                                         uhr.Dispose()
+                                         aktion(CType(f, T))
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        uhr.Start()
+    End Sub
 End Module
