@@ -7,6 +7,8 @@ Partial Public Class Bildfenster
     ''' </summary>
     Private Sub inhalt_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles inhalt.DoubleClick
         Dim blatt As Integer = Val(Me.Tag)
+        If Hauptfenster.Zickzack.Checked And Not Hauptfenster.malgruppe.Visible Then zickzack_fertig() : Exit Sub
+        If Hauptfenster.malgruppe.Visible And lpoint > 0 Then linienzug_fertig() : Exit Sub
         If Hauptfenster.malgruppe.Visible Then
             If Hauptfenster.kurve.Checked Or Hauptfenster.kurve_gefüllt.Checked Or Hauptfenster.Kurve_S.Checked Then
                 führe_kurve_aus(True)

@@ -2,7 +2,7 @@ Public Class bildtexteditor
 
   Private Sub bildtexteditor_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
     ' Lets the editor be opened again.
-    Bildfenster.EditorZeigenToolStripMenuItem.Enabled = True
+    DirectCast(allgemeines.fensterobjekt(allgemeines.aktuelles_fenster), Bildfenster).EditorZeigenToolStripMenuItem.Enabled = True
   End Sub
 
   Private Sub bildtexteditor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
