@@ -36,7 +36,7 @@ Partial Module allgemeines
         End If
         Try
             If File.Exists(tempfolder & "\update_version.txt") Then File.Delete(tempfolder & "\update_version.txt")
-            My.Computer.Network.DownloadFile("https://updates.example/cydanor/update.txt", tempfolder & "\update_version.txt")
+            My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/update.txt", tempfolder & "\update_version.txt")
             Dim sr As New StreamReader(tempfolder & "\update_version.txt")
             Dim l As String = sr.ReadToEnd
             sr.Close()
@@ -53,12 +53,12 @@ Partial Module allgemeines
                     If strFileSize > "" Then
                         If File.Exists(tempfolder & "\uplader_version.txt") Then File.Delete(tempfolder & "\uplader_version.txt")
                         Try
-                            My.Computer.Network.DownloadFile("https://updates.example/cydanor/updater_text.txt", tempfolder & "\uplader_version.txt")
+                            My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/updater_text.txt", tempfolder & "\uplader_version.txt")
                             Using blase As New StreamReader(tempfolder & "\uplader_version.txt")
                                 l = blase.ReadToEnd
                             End Using
                             If version1_groesser(l, strFileSize) Then
-                                My.Computer.Network.DownloadFile("https://updates.example/cydanor/Cydanor_updater.exe", tempfolder & "\Cydanor_updater.tmp")
+                                My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Cydanor_updater.exe", tempfolder & "\Cydanor_updater.tmp")
                                 If File.Exists(tempfolder & "\Cydanor_updater.bak") Then File.Delete(tempfolder & "\Cydanor_updater.bak")
                                 If File.Exists(tempfolder & "\Cydanor_updater.exe") Then File.Move(tempfolder & "\Cydanor_updater.exe", tempfolder & "\Cydanor_updater.bak")
                                 File.Move(tempfolder & "\Cydanor_updater.tmp", tempfolder & "\Cydanor_updater.exe")
