@@ -42,7 +42,7 @@ Partial Public Class Bildfenster
                         If Hauptfenster.textgroessen.Text > "" Then
                             ' The size is scaled by the print scale. A current size of 12 at a
                             ' print scale of 50 gives 24.
-                            .fontgrösse = (text_momentgröße / info(Me.Tag).fe_druckmass) * 100
+                            .fontgrösse = (momentane_ebenenfontgröße / info(Me.Tag).fe_druckmass) * 100
                         Else
                             .fontgrösse = 10
                         End If

@@ -40,6 +40,7 @@ Public Class Schwarz_weiss
         If ebenenzaehler > 1 Then
             MsgBox("Dieses Bild enthält mehrere Bearbeitungsebenen. Sie können das Basisbild nur ändern, wenn Sie die Ebenen vorher einbinden.", , "Mehrere Ebenen")
             Me.Close()
+            Exit Sub
         End If
 
         If info(aktuelles_fenster).fe_gif = True Then

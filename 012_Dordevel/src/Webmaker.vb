@@ -161,7 +161,7 @@ Public Class webmaker
                         If IO.File.Exists(quelle) Then
                             ' Strips the folder and the last extension. "C:\bilder\foto.1.png"
                             ' gives "foto.1". Listed files always have a dot.
-                            dateiname = quelle.Substring(quelle.LastIndexOf("\") + 1)
+                            dateiname = quelle.Substring(quelle.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
                             dateiname = dateiname.Substring(0, dateiname.LastIndexOf("."))
                             Select Case ext(quelle).ToUpper
                                 Case ".PCZ", ".PPZ"
@@ -229,7 +229,7 @@ Public Class webmaker
                                     ' htmpfad is only the file name, so the page links to the
                                     ' picture relative to its own folder. Both are written to
                                     ' zielordner.
-                                    htmpfad = ziel.Substring(ziel.LastIndexOf("\") + 1)
+                                    htmpfad = ziel.Substring(ziel.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
                                     ' The base name is taken again from the numbered target, so
                                     ' foto1.jpg gets foto1.html.
                                     dateiname = htmpfad.Substring(0, htmpfad.LastIndexOf("."))
@@ -253,7 +253,7 @@ Public Class webmaker
 
                                     ' An existing page with this name is overwritten. Only the
                                     ' .jpg name is made unique.
-                                    Using e_out = New IO.StreamWriter(zielordner.Text & "\" & dateiname & ".html")
+                                    Using e_out = New IO.StreamWriter(zielordner.Text & IO.Path.DirectorySeparatorChar & dateiname & ".html")
                                         e_out.Write(html)
                                     End Using
 
@@ -261,7 +261,7 @@ Public Class webmaker
                                     orgbild = Bitmap.FromFile(quelle)
                                     newbild = zoom(orgbild)
                                     ziel = neuer_name(zielordner.Text, dateiname, ext(quelle))
-                                    htmpfad = ziel.Substring(ziel.LastIndexOf("\") + 1)
+                                    htmpfad = ziel.Substring(ziel.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
                                     dateiname = htmpfad.Substring(0, htmpfad.LastIndexOf("."))
                                     newbild.Save(ziel, Imaging.ImageFormat.Jpeg)
                                     orgbild.Dispose()
@@ -280,7 +280,7 @@ Public Class webmaker
                                     html &= "</body>" & lb
                                     html &= "</html>"
 
-                                    Using e_out = New IO.StreamWriter(zielordner.Text & "\" & dateiname & ".html")
+                                    Using e_out = New IO.StreamWriter(zielordner.Text & IO.Path.DirectorySeparatorChar & dateiname & ".html")
                                         e_out.Write(html)
                                     End Using
 
@@ -316,10 +316,10 @@ Public Class webmaker
     Private Function neuer_name(ordner As String, namen As String, ext As String) As String
         Dim anh As Integer = 0
         Dim pfad As String
-        pfad = ordner & "\" & namen & ".jpg"
+        pfad = ordner & IO.Path.DirectorySeparatorChar & namen & ".jpg"
         If IO.File.Exists(pfad) Then
-            pfad = ordner & "\" & namen & anh.ToString & ".jpg"
-            While IO.File.Exists(pfad) : anh += 1 : pfad = ordner & "\" & namen & anh.ToString & ".jpg" : End While
+            pfad = ordner & IO.Path.DirectorySeparatorChar & namen & anh.ToString & ".jpg"
+            While IO.File.Exists(pfad) : anh += 1 : pfad = ordner & IO.Path.DirectorySeparatorChar & namen & anh.ToString & ".jpg" : End While
         End If
         neuer_name = pfad
     End Function

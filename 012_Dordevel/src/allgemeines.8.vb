@@ -577,7 +577,8 @@ Partial Module allgemeines
         If teile.Length = 9 Then
             For k = 0 To teile.Length - 1 Step 1
                 If Val(teile(k)) > 0 Then
-                    If Val(teile(k)) Mod faktoren(stelle) <> 0 Then
+                    ' A sixth positive part has no factor left: the key is not valid.
+                    If stelle > 4 OrElse Val(teile(k)) Mod faktoren(stelle) <> 0 Then
                         Return False
                     End If
                     stelle = stelle + 1

@@ -57,8 +57,6 @@ Public Function LoadCursorFromFile(ByVal lpFileName As String) As IntPtr
     Public temppcz As String = tempfolder & "\temp_pcz.pcz"
     Public temporaire_malebenen As String = tempfolder & "\temp_malebenen"
     Public Const layoutkennung As Integer = 1155677
-    Public temporärer_rettungsfile As String
-    Public momentan_geretteter_pfad As String
     Public ersatzfarbe As Color = Color.White
     Public colneu As Color
     Public frisch_gezeigt As Integer = 1
@@ -91,7 +89,6 @@ Public Function LoadCursorFromFile(ByVal lpFileName As String) As IntPtr
     Public layoutfenster_gewählt As Boolean
     Public aktfilename As String
     Public momentane_auflösungx, momentane_auflösungy As Single
-    Public text_momentgröße As Single
     Public prini As programm_ini
     Public erneuert, per_kommandozeile, registriert As Boolean
     Public temporaires_bild As Image

@@ -142,11 +142,11 @@ Public Class betiteler
                     aa.DrawString(titel.Text, schrift, ff, pos)
 
                     ' Dateinamen ohne Pfad extrahieren:
-                    dateiohnepfad = datei.Substring(datei.LastIndexOf("\"))
+                    dateiohnepfad = datei.Substring(datei.LastIndexOf(IO.Path.DirectorySeparatorChar))
 
 
-                    ' The name keeps its leading backslash from LastIndexOf, so it joins the
-                    ' target folder with a separator: "C:\a\b.jpg" becomes "\b.jpg".
+                    ' The name keeps its leading separator from LastIndexOf, so it joins the
+                    ' target folder with it: "C:\a\b.jpg" becomes "\b.jpg".
                     dateimitpfad = zielordner.Text & dateiohnepfad
 
                     ' save file

@@ -90,10 +90,10 @@ Public Class stapelzoomer
             Label2.Text = "Zielpfad"
             Dim quell As String
             Dim ziel As String
-            With temporärer_rettungsfile
+            With momentaner_rettungspfad
                 Dim lage As Integer = .LastIndexOf(".")
-                quell = temporärer_rettungsfile
-                ziel = .Substring(0, lage - 1) + "_klein" + .Substring(lage)
+                quell = momentaner_rettungspfad
+                ziel = .Substring(0, lage) + "_klein" + .Substring(lage)
                 ' A leftover target from an earlier run is removed before the dialog starts.
                 If IO.File.Exists(ziel) Then
                     Call System.IO.File.Delete(ziel)
@@ -153,21 +153,21 @@ Public Class stapelzoomer
                             Dim zählt As Integer = 0
                             Dim barray() As Byte
                             Dim einzelname As String = allfiles(i).Substring( _
-                                    allfiles(i).LastIndexOf("\") + 1, _
-                                    allfiles(i).Length - allfiles(i).LastIndexOf("\") - 1)
+                                    allfiles(i).LastIndexOf(IO.Path.DirectorySeparatorChar) + 1, _
+                                    allfiles(i).Length - allfiles(i).LastIndexOf(IO.Path.DirectorySeparatorChar) - 1)
                             ' Upper-cased so that extensions match the Select Case labels
                             ' regardless of their case.
                             Dim endung As String = einzelname.Substring( _
                                     einzelname.LastIndexOf(".") + 1, _
                                     einzelname.Length - einzelname.LastIndexOf(".") - 1).ToUpper()
                             If momentaner_rettungspfad = leer Then
-                                ziel = zielordner.Text + "\" + einzelname
+                                ziel = zielordner.Text + IO.Path.DirectorySeparatorChar + einzelname
                                 If IO.File.Exists(ziel) Then
                                     ' Existing files are never overwritten. A counter prefix is
                                     ' tried until a name is free: 0_bild.jpg, then 1_bild.jpg, and
                                     ' so on.
                                     While IO.File.Exists(ziel)
-                                        ziel = zielordner.Text + "\" + CStr(zählt) + "_" + einzelname
+                                        ziel = zielordner.Text + IO.Path.DirectorySeparatorChar + CStr(zählt) + "_" + einzelname
                                         zählt += 1
                                     End While
                                 End If
@@ -336,11 +336,6 @@ Public Class stapelzoomer
                             neuebild.Dispose()
                             ProgressBar1.Value = i
                         Next
-                        ' The final target name, after any counter was added, is passed on as the
-                        ' rescued path.
-                        If momentaner_rettungspfad > leer Then
-                            momentan_geretteter_pfad = ziel
-                        End If
                         ' The rescue request is cleared on success and in the Catch, so it applies
                         ' to one run only.
                         momentaner_rettungspfad = leer

@@ -80,7 +80,7 @@ Public Class umwandeln
                 ffilter = "*.ico"
         End Select
 
-        quellverzeichnis = quellordnertext.Text & "\"
+        quellverzeichnis = quellordnertext.Text & IO.Path.DirectorySeparatorChar
         Call sammle_files(ffile, quellordnertext.Text, ffilter)
         If ffile.Length > 0 Then
             ' Value runs from 0 to Length-1, so the last file fills the bar. With 5 files, Maximum
@@ -88,7 +88,7 @@ Public Class umwandeln
             ProgressBar1.Maximum = ffile.Length - 1
             ProgressBar1.Value = 0
 
-            Dim zielverzeichnis As String = zielordnertext.Text & "\"
+            Dim zielverzeichnis As String = zielordnertext.Text & IO.Path.DirectorySeparatorChar
             Dim neuname As String, dateinendung As String, dateinamenlänge As Integer
             Dim restdateiname As String, indexd As Integer
 
@@ -103,7 +103,7 @@ Public Class umwandeln
                             ' upper-cased) and restdateiname is foto.neu. A name without a dot
                             ' gives a Substring length of -1 for restdateiname, which throws and
                             ' ends in the error dialog for that file.
-                            indexd = ffile(xx).LastIndexOf("\") + 1
+                            indexd = ffile(xx).LastIndexOf(IO.Path.DirectorySeparatorChar) + 1
                             dateinamenlänge = ffile(xx).Length - indexd
                             dateiname = ffile(xx).Substring(indexd, dateinamenlänge)
                             dateinendung = dateiname.Substring(dateiname.LastIndexOf(".") + 1, dateiname.Length - dateiname.LastIndexOf(".") - 1).ToUpper
@@ -308,7 +308,7 @@ Public Class umwandeln
                 Case "PPZ"
                     For xx = 0 To ffile.Length - 1
                         Try
-                            indexd = ffile(xx).LastIndexOf("\") + 1
+                            indexd = ffile(xx).LastIndexOf(IO.Path.DirectorySeparatorChar) + 1
                             dateinamenlänge = ffile(xx).Length - indexd
                             dateiname = ffile(xx).Substring(indexd, dateinamenlänge)
                             dateinendung = dateiname.Substring(dateiname.LastIndexOf(".") + 1, dateiname.Length - dateiname.LastIndexOf(".") - 1).ToUpper
@@ -459,7 +459,7 @@ Public Class umwandeln
                 Case "BMP (Windows Bitmap)"
                     For xx = 0 To ffile.Length - 1
                         Try
-                            indexd = ffile(xx).LastIndexOf("\") + 1
+                            indexd = ffile(xx).LastIndexOf(IO.Path.DirectorySeparatorChar) + 1
                             dateinamenlänge = ffile(xx).Length - indexd
                             dateiname = ffile(xx).Substring(indexd, dateinamenlänge)
                             dateinendung = dateiname.Substring(dateiname.LastIndexOf(".") + 1, dateiname.Length - dateiname.LastIndexOf(".") - 1).ToUpper
@@ -553,7 +553,7 @@ Public Class umwandeln
                 Case "JPG, JPEG"
                     For xx = 0 To ffile.Length - 1
                         Try
-                            indexd = ffile(xx).LastIndexOf("\") + 1
+                            indexd = ffile(xx).LastIndexOf(IO.Path.DirectorySeparatorChar) + 1
                             dateinamenlänge = ffile(xx).Length - indexd
                             dateiname = ffile(xx).Substring(indexd, dateinamenlänge)
                             dateinendung = dateiname.Substring(dateiname.LastIndexOf(".") + 1, dateiname.Length - dateiname.LastIndexOf(".") - 1).ToUpper
@@ -640,7 +640,7 @@ Public Class umwandeln
                 Case "TIF,TIFF"
                     For xx = 0 To ffile.Length - 1
                         Try
-                            indexd = ffile(xx).LastIndexOf("\") + 1
+                            indexd = ffile(xx).LastIndexOf(IO.Path.DirectorySeparatorChar) + 1
                             dateinamenlänge = ffile(xx).Length - indexd
                             dateiname = ffile(xx).Substring(indexd, dateinamenlänge)
                             dateinendung = dateiname.Substring(dateiname.LastIndexOf(".") + 1, dateiname.Length - dateiname.LastIndexOf(".") - 1).ToUpper
@@ -716,7 +716,7 @@ Public Class umwandeln
                 Case "GIF"
                     For xx = 0 To ffile.Length - 1
                         Try
-                            indexd = ffile(xx).LastIndexOf("\") + 1
+                            indexd = ffile(xx).LastIndexOf(IO.Path.DirectorySeparatorChar) + 1
                             dateinamenlänge = ffile(xx).Length - indexd
                             dateiname = ffile(xx).Substring(indexd, dateinamenlänge)
                             dateinendung = dateiname.Substring(dateiname.LastIndexOf(".") + 1, dateiname.Length - dateiname.LastIndexOf(".") - 1).ToUpper
@@ -791,7 +791,7 @@ Public Class umwandeln
                 Case "PNG"
                     For xx = 0 To ffile.Length - 1
                         Try
-                            indexd = ffile(xx).LastIndexOf("\") + 1
+                            indexd = ffile(xx).LastIndexOf(IO.Path.DirectorySeparatorChar) + 1
                             dateinamenlänge = ffile(xx).Length - indexd
                             dateiname = ffile(xx).Substring(indexd, dateinamenlänge)
                             dateinendung = dateiname.Substring(dateiname.LastIndexOf(".") + 1, dateiname.Length - dateiname.LastIndexOf(".") - 1).ToUpper
@@ -864,7 +864,7 @@ Public Class umwandeln
                 Case "WMF"
                     For xx = 0 To ffile.Length - 1
                         Try
-                            indexd = ffile(xx).LastIndexOf("\") + 1
+                            indexd = ffile(xx).LastIndexOf(IO.Path.DirectorySeparatorChar) + 1
                             dateinamenlänge = ffile(xx).Length - indexd
                             dateiname = ffile(xx).Substring(indexd, dateinamenlänge)
                             dateinendung = dateiname.Substring(dateiname.LastIndexOf(".") + 1, dateiname.Length - dateiname.LastIndexOf(".") - 1).ToUpper
@@ -933,7 +933,7 @@ Public Class umwandeln
                 Case "ICO"
                     For xx = 0 To ffile.Length - 1
                         Try
-                            indexd = ffile(xx).LastIndexOf("\") + 1
+                            indexd = ffile(xx).LastIndexOf(IO.Path.DirectorySeparatorChar) + 1
                             dateinamenlänge = ffile(xx).Length - indexd
                             dateiname = ffile(xx).Substring(indexd, dateinamenlänge)
                             dateinendung = dateiname.Substring(dateiname.LastIndexOf(".") + 1, dateiname.Length - dateiname.LastIndexOf(".") - 1).ToUpper
@@ -1011,7 +1011,7 @@ Public Class umwandeln
                     Dim fischwarzweiss As FreeImage.FIBITMAP, gespeichert As Boolean
                     For xx = 0 To ffile.Length - 1
                         Try
-                            indexd = ffile(xx).LastIndexOf("\") + 1
+                            indexd = ffile(xx).LastIndexOf(IO.Path.DirectorySeparatorChar) + 1
                             dateinamenlänge = ffile(xx).Length - indexd
                             dateiname = ffile(xx).Substring(indexd, dateinamenlänge)
                             dateinendung = dateiname.Substring(dateiname.LastIndexOf(".") + 1, dateiname.Length - dateiname.LastIndexOf(".") - 1).ToUpper
