@@ -34,7 +34,6 @@ Partial Class Abfrage
         '
         'Abfrage
         '
-        Me.CancelButton = Me.Verkleinern
         Me.ClientSize = New System.Drawing.Size(384, 102)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.Ausschnitt)
