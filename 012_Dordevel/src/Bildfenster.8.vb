@@ -76,6 +76,10 @@ Partial Public Class Bildfenster
         End If
         temptext = Nothing
         TextBox1.Text = ""
+        ' The size chosen in the main window, measured in the chosen font, for the next text.
+        Using f As New Font(CStr(Hauptfenster.ComboBox1.SelectedItem.Name), 12)
+            neue_fontgröße(f)
+        End Using
     End Sub
 
     ''' <summary>
@@ -265,6 +269,7 @@ Partial Public Class Bildfenster
             ElseIf .texteingabe.Checked Then
                 textfeldnummer = text_unter(e.X, e.Y)
                 If textfeldnummer < 0 Then text_ablegen() : mausx = e.X : mausy = e.Y
+                Focus()
             ElseIf .farbtest.Checked Then
                 colneu = bilder(info(i).fe_bild).GetPixel(Math.Min(e.X / z, info(i).fe_width - 1), Math.Min(e.Y / z, info(i).fe_height - 1))
                 farbinfo.ShowDialog()
@@ -384,6 +389,15 @@ Partial Public Class Bildfenster
         End With
         inhalt.Refresh()
     End Sub
+
+    ''' <summary>
+    ''' While text is typed, letters go to KeyPress; Mono would otherwise take them as menu
+    ''' mnemonics of the main window without Alt.
+    ''' </summary>
+    Protected Overrides Function ProcessDialogChar(ByVal charCode As Char) As Boolean
+        If Hauptfenster.texteingabe.Checked Or Hauptfenster.textangabe.Checked Then Return False
+        Return MyBase.ProcessDialogChar(charCode)
+    End Function
 
     Private Sub inhalt_MouseClick(ByVal sender As Object, ByVal e As MouseEventArgs) Handles inhalt.MouseClick
         If e.Button = MouseButtons.Left And Hauptfenster.Zickzack.Checked And Not Hauptfenster.malgruppe.Visible Then

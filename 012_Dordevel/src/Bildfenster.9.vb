@@ -134,7 +134,7 @@ Partial Public Class Bildfenster
             ebene_fertig(eb)
         End If
         temptext = Nothing
-        TextBox1.Text = ""
+        text_ablegen()
     End Sub
 
     ''' <summary>
@@ -226,6 +226,7 @@ Partial Public Class Bildfenster
             ElseIf .textangabe.Checked Then
                 ebene_text(eb)
                 mausx = e.X : mausy = e.Y
+                Focus()
             ElseIf .eimer.Checked Then
                 eimer_füllen(eb, x, y)
             ElseIf .freihand.Checked Or .radiergummi.Checked Or .Sprühdoose.Checked Then
