@@ -13,7 +13,7 @@ Partial Public Class layout1
 
 #Region "layout laden"
 
-    Private Sub layout_laden(ByVal datei As String)
+    Friend Sub layout_laden(ByVal datei As String)
 
         Dim zählvar As Integer
         Dim layout_endzeiger As Integer

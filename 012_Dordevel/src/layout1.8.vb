@@ -200,7 +200,7 @@ Partial Public Class layout1
         PrintDocument1.Print()
     End Sub
 
-    Private Sub PrintDocument1_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
+    Friend Sub PrintDocument1_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         Dim i As Integer
         Dim path As New GraphicsPath()
         Dim matrix As New Matrix()
