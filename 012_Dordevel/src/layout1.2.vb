@@ -101,6 +101,11 @@ Partial Public Class layout1
 
         End If
 
+        ' Paper sizes are in hundredths of an inch. A page not set yet is the printer's page at
+        ' screen resolution.
+        druckseitenfaktorx = 0.01F : druckseitenfaktory = 0.01F
+        If momentane_auflösungx = 0 Then momentane_auflösungx = 96 : momentane_auflösungy = 96
+        If druckseite.Width = 0 Then Stelle_Seite_ein()
         'bitmap laden
         Dim bm As New System.Drawing.Bitmap(CInt(druckseite.Width * fenstermasstab), CInt(druckseite.Height * fenstermasstab), PixelFormat.Format24bppRgb)
         ' The preview bitmap is the page size times the zoom, and it is released when the window
