@@ -323,7 +323,11 @@ Public Class diashow
             PictureBox1.Height = y
 
         End If
-        PictureBox1.Image = bild
+        ' libgdiplus draws a loaded 24-bit picture blank when it is not scaled; a copy shows on
+        ' every system. The previous copy is freed once replaced.
+        Dim altbild As Image = PictureBox1.Image
+        PictureBox1.Image = New Bitmap(bild)
+        If Not altbild Is Nothing Then altbild.Dispose()
         PictureBox1.Visible = True
         fertig = True
 
@@ -824,7 +828,7 @@ Public Class diashow
         If File.Exists(tempfolder & "\diashow_inf.xml") Then
             Dim binw As System.Xml.XmlReader
             ' With no resolver, external entities and DTDs referenced by the file are not fetched.
-            binw = New System.Xml.XmlTextReader(tempfolder & "\diashow_inf.xml") With {.XmlResolver = Nothing}
+            binw = New System.Xml.XmlTextReader(File.OpenRead(tempfolder & "\diashow_inf.xml")) With {.XmlResolver = Nothing}
             With binw
 
                 Do While .Read
