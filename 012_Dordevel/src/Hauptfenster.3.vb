@@ -207,6 +207,8 @@ Partial Class Hauptfenster
     ''' <summary>
     ''' Hands the current picture to a helper program through a file, waits for its end and takes
     ''' back what it wrote there. A helper that cancelled leaves the file untouched or deletes it.
+    ''' The menu holds the mouse until its click returns (under Mono the helper's window could then
+    ''' not be clicked), so the menu items start this afterwards.
     ''' </summary>
     Private Sub über_hilfsprogramm(ByVal exe As String, ByVal datei As String, ByVal argumente As String)
         bilder(info(aktuelles_fenster).fe_bild).Save(datei, Imaging.ImageFormat.Bmp)
@@ -226,16 +228,16 @@ Partial Class Hauptfenster
     End Sub
 
     Private Sub SchwarzweißBildSäubernToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SchwarzweißBildSäubernToolStripMenuItem.Click
-        über_hilfsprogramm("Putzer.exe", tempfile, "")
+        BeginInvoke(Sub() über_hilfsprogramm("Putzer.exe", tempfile, ""))
     End Sub
 
     Private Sub BildVerzerren_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BildVerzerren.Click
-        über_hilfsprogramm("Verzerre.exe", tempfile, "")
+        BeginInvoke(Sub() über_hilfsprogramm("Verzerre.exe", tempfile, ""))
     End Sub
 
     ' Freisteller reads only picture extensions, so the hand-over is the BMP tempbmp.
     Private Sub ObjekteImBildFreistellen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ObjekteImBildFreistellen.Click
-        über_hilfsprogramm("Freisteller.exe", tempbmp, Chr(34) & tempbmp & Chr(34))
+        BeginInvoke(Sub() über_hilfsprogramm("Freisteller.exe", tempbmp, Chr(34) & tempbmp & Chr(34)))
     End Sub
 
     ''' <summary>
