@@ -93,7 +93,19 @@ Partial Public Class Bildfenster
         Dim ganz As Boolean = ebenen(eb).veränderungsbild Is Nothing And ebenen(eb).auswahl.Width = 0
         schweben_lassen(eb)
         With ebenen(eb)
-            .veränderungsbild.RotateFlip(art)
+            ' Drawn anew onto three corner points: libgdiplus's RotateFlip leaves a bitmap that
+            ' was drawn on unchanged.
+            Dim alt As Bitmap = .veränderungsbild
+            Dim w As Integer = alt.Width
+            Dim h As Integer = alt.Height
+            Dim ecken() As PointF = {New PointF(h, 0), New PointF(h, w), New PointF(0, 0)}
+            If art = RotateFlipType.RotateNoneFlipX Then ecken = New PointF() {New PointF(w, 0), New PointF(0, 0), New PointF(w, h)}
+            If art = RotateFlipType.RotateNoneFlipY Then ecken = New PointF() {New PointF(0, h), New PointF(w, h), New PointF(0, 0)}
+            If art = RotateFlipType.Rotate90FlipNone Then .veränderungsbild = New Bitmap(h, w) Else .veränderungsbild = New Bitmap(w, h)
+            Using g As Graphics = Graphics.FromImage(.veränderungsbild)
+                g.DrawImage(alt, ecken)
+            End Using
+            alt.Dispose()
             .veränderung.Size = .veränderungsbild.Size
             .auswahl = .veränderung
         End With
