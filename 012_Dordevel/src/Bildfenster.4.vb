@@ -3,7 +3,7 @@ Partial Public Class Bildfenster
 
     Private Sub Bildfenster_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         If Hauptfenster.texteingabe.Enabled Then
-            If Hauptfenster.texteingabe.Checked Then
+            If Hauptfenster.texteingabe.Checked Or Hauptfenster.textangabe.Checked Then
                 ' At the start of a new text the brush kind is cleared, so below it falls back to
                 ' a solid brush in the chosen text colour.
                 If temptext.inhalt = "" Then 'die Brushgröße auffrischen!
