@@ -761,8 +761,8 @@ Public Class Form1
 
     Private Sub Kopie_Click(sender As Object, e As EventArgs) Handles Kopie.Click
         Dim kopiebild As Bitmap = PictureBox1.Image.Clone
+        ' Not disposed: under Mono the clipboard reads kopiebild only when it is pasted.
         Clipboard.SetImage(kopiebild)
-        kopiebild.Dispose()
         Paste.Enabled = True
 
     End Sub
@@ -826,10 +826,10 @@ Public Class Form1
     End Sub
 
     Private Sub PrintDocument1_PrintPage(sender As Object, e As Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
-        Using g As Graphics = e.Graphics
-            Dim druckbild As Bitmap = PictureBox1.Image
-            g.DrawImage(druckbild, New Point(0, 0))
-        End Using
+        ' e.Graphics belongs to the print controller, which still needs it after this page.
+        Dim g As Graphics = e.Graphics
+        Dim druckbild As Bitmap = PictureBox1.Image
+        g.DrawImage(druckbild, New Point(0, 0))
     End Sub
 
     ''' <summary>
