@@ -141,6 +141,8 @@ Partial Class Hauptfenster
         Me.Textart_outlined = New System.Windows.Forms.ToolStripButton()
         Me.textart_farbe = New System.Windows.Forms.ToolStripButton()
         Me.Randdicke = New System.Windows.Forms.ToolStripTextBox()
+        Me.linienfarbe = New System.Windows.Forms.ToolStripButton()
+        Me.randfarbe = New System.Windows.Forms.ToolStripButton()
         Me.malwerkzeug = New System.Windows.Forms.ToolStrip()
         Me.freihand = New System.Windows.Forms.ToolStripButton()
         Me.pinsel = New System.Windows.Forms.ToolStripButton()
@@ -164,12 +166,10 @@ Partial Class Hauptfenster
         Me.Polygon_s = New System.Windows.Forms.ToolStripButton()
         Me.farbprobe = New System.Windows.Forms.ToolStripButton()
         Me.radiergummi = New System.Windows.Forms.ToolStripButton()
-        Me.klonpinsel = New System.Windows.Forms.ToolStripButton()
-        Me.linienfarbe = New System.Windows.Forms.ToolStripButton()
-        Me.randfarbe = New System.Windows.Forms.ToolStripButton()
+        Me.ebenenanlage = New System.Windows.Forms.ToolStrip()
+        Me.neueebene = New System.Windows.Forms.ToolStripButton()
         Me.wkzg = New System.Windows.Forms.ToolStrip()
         Me.ebene_verschieben = New System.Windows.Forms.ToolStripButton()
-        Me.neueebene = New System.Windows.Forms.ToolStripButton()
         Me.ebene_hoch = New System.Windows.Forms.ToolStripButton()
         Me.ebene_runter = New System.Windows.Forms.ToolStripButton()
         Me.ebenelöschen = New System.Windows.Forms.ToolStripButton()
@@ -187,6 +187,7 @@ Partial Class Hauptfenster
         Me.drehwinkel = New System.Windows.Forms.ToolStripButton()
         Me.btext = New System.Windows.Forms.ToolStripButton()
         Me.htext = New System.Windows.Forms.ToolStripButton()
+        Me.klonpinsel = New System.Windows.Forms.ToolStripButton()
         Me.malgruppe = New System.Windows.Forms.Panel()
         Me.liniendicke = New System.Windows.Forms.NumericUpDown()
         Me.parallelenbreite = New System.Windows.Forms.NumericUpDown()
@@ -833,9 +834,22 @@ Partial Class Hauptfenster
         Me.Randdicke.Name = "Randdicke"
         Me.Randdicke.Size = New System.Drawing.Size(30, 23)
         '
+        'linienfarbe
+        '
+        Me.linienfarbe.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.linienfarbe.Name = "linienfarbe"
+        Me.linienfarbe.Text = "Linienfarbe"
+        '
+        'randfarbe
+        '
+        Me.randfarbe.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.randfarbe.CheckOnClick = True
+        Me.randfarbe.Name = "randfarbe"
+        Me.randfarbe.Text = "Randfarbe"
+        '
         'strecke
         '
-        Me.strecke.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ComboBox1, Me.textgroessen, Me.texteinheit, Me.textart_winkel, Me.textart_fett, Me.textart_italic, Me.textart_underline, Me.Textart_outlined, Me.textart_farbe, Me.Randdicke})
+        Me.strecke.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ComboBox1, Me.textgroessen, Me.texteinheit, Me.textart_winkel, Me.textart_fett, Me.textart_italic, Me.textart_underline, Me.Textart_outlined, Me.textart_farbe, Me.Randdicke, Me.linienfarbe, Me.randfarbe})
         Me.strecke.Name = "strecke"
         '
         'freihand
@@ -992,32 +1006,27 @@ Partial Class Hauptfenster
         Me.radiergummi.Name = "radiergummi"
         Me.radiergummi.Text = "Radiergummi"
         '
-        'klonpinsel
-        '
-        Me.klonpinsel.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
-        Me.klonpinsel.CheckOnClick = True
-        Me.klonpinsel.Name = "klonpinsel"
-        Me.klonpinsel.Text = "Klonpinsel"
-        '
-        'linienfarbe
-        '
-        Me.linienfarbe.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
-        Me.linienfarbe.Name = "linienfarbe"
-        Me.linienfarbe.Text = "Linienfarbe"
-        '
-        'randfarbe
-        '
-        Me.randfarbe.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
-        Me.randfarbe.CheckOnClick = True
-        Me.randfarbe.Name = "randfarbe"
-        Me.randfarbe.Text = "Randfarbe"
-        '
         'malwerkzeug
         '
-        Me.malwerkzeug.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.freihand, Me.pinsel, Me.Sprühdoose, Me.linienzug, Me.parallele, Me.kurve, Me.kurve_gefüllt, Me.Kurve_S, Me.auswählen, Me.lasso, Me.textangabe, Me.eimer, Me.kreis, Me.Ellipse_s, Me.gefüllte_ellipse, Me.rechteck, Me.Rechteck_s, Me.gefülltes_rechteck, Me.Poli, Me.Polygon_s, Me.farbprobe, Me.radiergummi, Me.klonpinsel, Me.linienfarbe, Me.randfarbe})
+        Me.malwerkzeug.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.freihand, Me.pinsel, Me.Sprühdoose, Me.linienzug, Me.parallele, Me.kurve, Me.kurve_gefüllt, Me.Kurve_S, Me.auswählen, Me.lasso, Me.textangabe, Me.eimer, Me.kreis, Me.Ellipse_s, Me.gefüllte_ellipse, Me.rechteck, Me.Rechteck_s, Me.gefülltes_rechteck, Me.Poli, Me.Polygon_s, Me.farbprobe, Me.radiergummi})
+        Me.malwerkzeug.AutoSize = False
+        Me.malwerkzeug.CanOverflow = False
         Me.malwerkzeug.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.malwerkzeug.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
+        Me.malwerkzeug.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.VerticalStackWithOverflow
+        Me.malwerkzeug.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.0!)
         Me.malwerkzeug.Name = "malwerkzeug"
+        '
+        'neueebene
+        '
+        Me.neueebene.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.neueebene.Name = "neueebene"
+        Me.neueebene.Text = "Neue Ebene"
+        '
+        'ebenenanlage
+        '
+        Me.ebenenanlage.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.neueebene})
+        Me.ebenenanlage.Name = "ebenenanlage"
+        Me.ebenenanlage.Dock = System.Windows.Forms.DockStyle.Bottom
         '
         'ebene_verschieben
         '
@@ -1025,12 +1034,6 @@ Partial Class Hauptfenster
         Me.ebene_verschieben.CheckOnClick = True
         Me.ebene_verschieben.Name = "ebene_verschieben"
         Me.ebene_verschieben.Text = "Verschieben"
-        '
-        'neueebene
-        '
-        Me.neueebene.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
-        Me.neueebene.Name = "neueebene"
-        Me.neueebene.Text = "Neue Ebene"
         '
         'ebene_hoch
         '
@@ -1134,16 +1137,26 @@ Partial Class Hauptfenster
         Me.htext.Name = "htext"
         Me.htext.Text = "Höhe"
         '
+        'klonpinsel
+        '
+        Me.klonpinsel.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.klonpinsel.CheckOnClick = True
+        Me.klonpinsel.Name = "klonpinsel"
+        Me.klonpinsel.Text = "Klonpinsel"
+        '
         'wkzg
         '
-        Me.wkzg.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ebene_verschieben, Me.neueebene, Me.ebene_hoch, Me.ebene_runter, Me.ebenelöschen, Me.ebene_löschen, Me.einbinden, Me.einbinden_oben, Me.einbinden_unten, Me.basisbild_bearbeiten, Me.alle_ebenen, Me.spiegeln_horizontal, Me.spiegeln_vertikal, Me.ausschnitt_kopieren, Me.ausschnitt_ausschneiden, Me.bearbeitung_speichern, Me.drehwinkel, Me.btext, Me.htext})
+        Me.wkzg.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ebene_verschieben, Me.ebene_hoch, Me.ebene_runter, Me.ebenelöschen, Me.ebene_löschen, Me.einbinden, Me.einbinden_oben, Me.einbinden_unten, Me.basisbild_bearbeiten, Me.alle_ebenen, Me.spiegeln_horizontal, Me.spiegeln_vertikal, Me.ausschnitt_kopieren, Me.ausschnitt_ausschneiden, Me.bearbeitung_speichern, Me.drehwinkel, Me.btext, Me.htext, Me.klonpinsel})
+        Me.wkzg.AutoSize = False
+        Me.wkzg.CanOverflow = False
         Me.wkzg.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.wkzg.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
+        Me.wkzg.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.VerticalStackWithOverflow
+        Me.wkzg.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.0!)
         Me.wkzg.Name = "wkzg"
         '
         'liniendicke
         '
-        Me.liniendicke.Location = New System.Drawing.Point(4, 330)
+        Me.liniendicke.Location = New System.Drawing.Point(130, 490)
         Me.liniendicke.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
         Me.liniendicke.Name = "liniendicke"
         Me.liniendicke.Size = New System.Drawing.Size(50, 20)
@@ -1151,7 +1164,7 @@ Partial Class Hauptfenster
         '
         'parallelenbreite
         '
-        Me.parallelenbreite.Location = New System.Drawing.Point(60, 330)
+        Me.parallelenbreite.Location = New System.Drawing.Point(190, 490)
         Me.parallelenbreite.Name = "parallelenbreite"
         Me.parallelenbreite.Size = New System.Drawing.Size(50, 20)
         Me.parallelenbreite.Value = New Decimal(New Integer() {10, 0, 0, 0})
@@ -1159,14 +1172,14 @@ Partial Class Hauptfenster
         '
         'Label5
         '
-        Me.Label5.Location = New System.Drawing.Point(120, 330)
+        Me.Label5.Location = New System.Drawing.Point(130, 515)
         Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(40, 20)
         '
         'Label6
         '
         Me.Label6.AutoSize = True
-        Me.Label6.Location = New System.Drawing.Point(4, 355)
+        Me.Label6.Location = New System.Drawing.Point(130, 545)
         Me.Label6.Name = "Label6"
         Me.Label6.Text = "Winkel"
         Me.Label6.Visible = False
@@ -1174,7 +1187,7 @@ Partial Class Hauptfenster
         'Label7
         '
         Me.Label7.AutoSize = True
-        Me.Label7.Location = New System.Drawing.Point(59, 355)
+        Me.Label7.Location = New System.Drawing.Point(170, 545)
         Me.Label7.Name = "Label7"
         Me.Label7.Text = "Breite"
         Me.Label7.Visible = False
@@ -1182,7 +1195,7 @@ Partial Class Hauptfenster
         'Label8
         '
         Me.Label8.AutoSize = True
-        Me.Label8.Location = New System.Drawing.Point(114, 355)
+        Me.Label8.Location = New System.Drawing.Point(210, 545)
         Me.Label8.Name = "Label8"
         Me.Label8.Text = "Höhe"
         Me.Label8.Visible = False
@@ -1192,17 +1205,18 @@ Partial Class Hauptfenster
         Me.malwerkzeugpanel.Controls.Add(Me.malwerkzeug)
         Me.malwerkzeugpanel.Location = New System.Drawing.Point(0, 0)
         Me.malwerkzeugpanel.Name = "malwerkzeugpanel"
-        Me.malwerkzeugpanel.Size = New System.Drawing.Size(200, 165)
+        Me.malwerkzeugpanel.Size = New System.Drawing.Size(125, 560)
         '
         'ebenenpanel
         '
         Me.ebenenpanel.Controls.Add(Me.wkzg)
-        Me.ebenenpanel.Location = New System.Drawing.Point(0, 165)
+        Me.ebenenpanel.Location = New System.Drawing.Point(128, 0)
         Me.ebenenpanel.Name = "ebenenpanel"
-        Me.ebenenpanel.Size = New System.Drawing.Size(200, 160)
+        Me.ebenenpanel.Size = New System.Drawing.Size(125, 480)
         '
         'malgruppe
         '
+        Me.malgruppe.Controls.Add(Me.ebenenanlage)
         Me.malgruppe.Controls.Add(Me.malwerkzeugpanel)
         Me.malgruppe.Controls.Add(Me.ebenenpanel)
         Me.malgruppe.Controls.Add(Me.liniendicke)
@@ -1213,7 +1227,7 @@ Partial Class Hauptfenster
         Me.malgruppe.Controls.Add(Me.Label8)
         Me.malgruppe.Dock = System.Windows.Forms.DockStyle.Right
         Me.malgruppe.Name = "malgruppe"
-        Me.malgruppe.Size = New System.Drawing.Size(200, 400)
+        Me.malgruppe.Size = New System.Drawing.Size(255, 600)
         Me.malgruppe.Visible = False
         '
         'ebenenliste
@@ -1417,6 +1431,8 @@ Partial Class Hauptfenster
     Friend WithEvents Textart_outlined As System.Windows.Forms.ToolStripButton
     Friend WithEvents textart_farbe As System.Windows.Forms.ToolStripButton
     Friend WithEvents Randdicke As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents linienfarbe As System.Windows.Forms.ToolStripButton
+    Friend WithEvents randfarbe As System.Windows.Forms.ToolStripButton
     Friend WithEvents malwerkzeug As System.Windows.Forms.ToolStrip
     Friend WithEvents freihand As System.Windows.Forms.ToolStripButton
     Friend WithEvents pinsel As System.Windows.Forms.ToolStripButton
@@ -1440,12 +1456,10 @@ Partial Class Hauptfenster
     Friend WithEvents Polygon_s As System.Windows.Forms.ToolStripButton
     Friend WithEvents farbprobe As System.Windows.Forms.ToolStripButton
     Friend WithEvents radiergummi As System.Windows.Forms.ToolStripButton
-    Friend WithEvents klonpinsel As System.Windows.Forms.ToolStripButton
-    Friend WithEvents linienfarbe As System.Windows.Forms.ToolStripButton
-    Friend WithEvents randfarbe As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ebenenanlage As System.Windows.Forms.ToolStrip
+    Friend WithEvents neueebene As System.Windows.Forms.ToolStripButton
     Friend WithEvents wkzg As System.Windows.Forms.ToolStrip
     Friend WithEvents ebene_verschieben As System.Windows.Forms.ToolStripButton
-    Friend WithEvents neueebene As System.Windows.Forms.ToolStripButton
     Friend WithEvents ebene_hoch As System.Windows.Forms.ToolStripButton
     Friend WithEvents ebene_runter As System.Windows.Forms.ToolStripButton
     Friend WithEvents ebenelöschen As System.Windows.Forms.ToolStripButton
@@ -1463,6 +1477,7 @@ Partial Class Hauptfenster
     Friend WithEvents drehwinkel As System.Windows.Forms.ToolStripButton
     Friend WithEvents btext As System.Windows.Forms.ToolStripButton
     Friend WithEvents htext As System.Windows.Forms.ToolStripButton
+    Friend WithEvents klonpinsel As System.Windows.Forms.ToolStripButton
     Friend WithEvents malgruppe As System.Windows.Forms.Panel
     Friend WithEvents liniendicke As System.Windows.Forms.NumericUpDown
     Friend WithEvents parallelenbreite As System.Windows.Forms.NumericUpDown

@@ -368,6 +368,7 @@ Public Class Hauptfenster
     Private Sub MalmodusToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MalmodusToolStripMenuItem.Click
         malgruppe.Visible = Not malgruppe.Visible
         MalmodusToolStripMenuItem.Checked = malgruppe.Visible
+        If malgruppe.Visible And MdiChildren.Length > 0 Then suche_layer(aktuelles_fenster)
     End Sub
 #End Region
 
