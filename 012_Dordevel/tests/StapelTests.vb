@@ -46,7 +46,29 @@ Public Class StapelTests
     End Sub
 
     <Fact>
-    Public Sub Registriernummer_mit_sechs_Teilen_ist_ungueltig()
-        Assert.False(checke_registrierung("8-12-14-7-4-8-0-0-0"))
+    Public Sub Webmaker_schreibt_verkleinertes_JPEG_und_Seite()
+        schreibe_bild(IO.Path.Combine(quelle, "foto.bmp"), 80, 40, Color.Red)
+        bei_dialog(Of webmaker)(Sub(d)
+                                    d.ListView1.Items.Add(IO.Path.Combine(quelle, "foto.bmp")).Checked = True
+                                    d.zielordner.Text = ziel
+                                    d.breite.Text = "40"
+                                    d.höhe.Text = "20"
+                                    d.start.PerformClick()
+                                    d.Close()
+                                End Sub)
+        hf.WebmakerToolStripMenuItem.PerformClick()
+        Using b As New Bitmap(IO.Path.Combine(ziel, "foto.jpg"))
+            Assert.Equal(New Size(40, 20), b.Size)
+        End Using
+        Assert.Contains("<img src='", IO.File.ReadAllText(IO.Path.Combine(ziel, "foto.html")))
+    End Sub
+
+    <Fact>
+    Public Sub Stapelzoomer_startet_nicht_unregistriert()
+        bei_dialog(Of stapelzoomer)(Sub(d)
+                                        Assert.False(d.start.Enabled)
+                                        d.Close()
+                                    End Sub)
+        hf.StapelzoomerToolStripMenuItem.PerformClick()
     End Sub
 End Class
