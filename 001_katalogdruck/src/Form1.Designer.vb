@@ -43,7 +43,7 @@ Partial Class Form1
         Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ListeÖffnen, Me.LayoutHinzufügen, Me.LayoutEntfernen, Me.ListeSpeichern, Me.Seiten, Me.Drucken, Me.AlsBilderSpeichern})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
-        Me.MenuStrip1.Size = New System.Drawing.Size(704, 24)
+        Me.MenuStrip1.Size = New System.Drawing.Size(880, 24)
         Me.MenuStrip1.TabIndex = 0
         '
         'ListeÖffnen
@@ -88,7 +88,7 @@ Partial Class Form1
         Me.Layoutliste.FormattingEnabled = True
         Me.Layoutliste.Location = New System.Drawing.Point(0, 24)
         Me.Layoutliste.Name = "Layoutliste"
-        Me.Layoutliste.Size = New System.Drawing.Size(704, 290)
+        Me.Layoutliste.Size = New System.Drawing.Size(880, 290)
         Me.Layoutliste.TabIndex = 1
         '
         'PrintDialog1
@@ -99,7 +99,7 @@ Partial Class Form1
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(704, 314)
+        Me.ClientSize = New System.Drawing.Size(880, 314)
         Me.Controls.Add(Me.Layoutliste)
         Me.Controls.Add(Me.MenuStrip1)
         Me.MainMenuStrip = Me.MenuStrip1
