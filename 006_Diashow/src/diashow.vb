@@ -719,15 +719,15 @@ Public Class diashow
 
             fototimer.Enabled = False
             If File.Exists(actualpath) Then
+                ' The copy lets bild be disposed, which releases the lock on actualpath before
+                ' the save. The copy is turned: libgdiplus crashes turning a shown 24-bit picture.
+                Dim bild1 As New Bitmap(bild)
                 If richtung = "links" Then
-                    bild.RotateFlip(RotateFlipType.Rotate270FlipNone)
+                    bild1.RotateFlip(RotateFlipType.Rotate270FlipNone)
                 Else
-                    bild.RotateFlip(RotateFlipType.Rotate90FlipNone)
+                    bild1.RotateFlip(RotateFlipType.Rotate90FlipNone)
                 End If
                 Try
-                    ' The copy lets bild be disposed, which releases the lock on actualpath before
-                    ' the save.
-                    Dim bild1 As New Bitmap(bild)
                     bild.Dispose()
                     Select Case t
                         Case "PCZ", "PPZ"

@@ -87,4 +87,83 @@ Public Class DiashowTests
         Assert.Equal(File.ReadAllBytes(p), File.ReadAllBytes(ziel))
         f.Close()
     End Sub
+
+    <Fact>
+    Public Sub Rechts_drehen_schreibt_jpeg_neu()
+        Dim p As String = Bild("a.jpeg", 40, 20, Imaging.ImageFormat.Jpeg)
+        Dim f = Starte()
+        f.rechtsherum.PerformClick()
+        Using b As New Bitmap(New MemoryStream(File.ReadAllBytes(p)))
+            Assert.Equal(New Size(20, 40), b.Size)
+            Assert.True(b.GetPixel(10, 5).B > 200)
+        End Using
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Links_drehen_schreibt_pcz_mit_Kopf_neu()
+        Dim bmp As String = Bild("x.bmp", 40, 20, Imaging.ImageFormat.Bmp)
+        Dim p As String = Path.Combine(ordner, "a.pcz")
+        Dim kopf(63) As Byte
+        BitConverter.GetBytes(50.0F).CopyTo(kopf, 0)
+        File.WriteAllBytes(p, kopf.Concat(File.ReadAllBytes(bmp)).ToArray())
+        File.Delete(bmp)
+        Dim f = Starte()
+        f.linksherum.PerformClick()
+        Dim neu As Byte() = File.ReadAllBytes(p)
+        Assert.Equal(50.0F, BitConverter.ToSingle(neu, 0))
+        Assert.Equal(20.0F, BitConverter.ToSingle(neu, 24))
+        Assert.Equal(40.0F, BitConverter.ToSingle(neu, 28))
+        Using b As New Bitmap(New MemoryStream(neu, 64, neu.Length - 64))
+            Assert.Equal(New Size(20, 40), b.Size)
+            Assert.Equal(Color.Blue.ToArgb(), b.GetPixel(10, 35).ToArgb())
+        End Using
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Weiter_zurueck_und_zum_Anfang()
+        Dim a As String = Bild("a.png", 30, 20, Imaging.ImageFormat.Png)
+        File.WriteAllText(Path.Combine(ordner, "b.txt"), "kein Bild")
+        Dim c As String = Bild("c.png", 30, 20, Imaging.ImageFormat.Png)
+        Dim f = Starte()
+        f.nächster.PerformClick()
+        Assert.Equal("Diashow (" & c & ")", f.Text)
+        Assert.False(f.fototimer.Enabled)
+        f.before.PerformClick()
+        Assert.Equal("Diashow (" & a & ")", f.Text)
+        f.nächster.PerformClick()
+        f.anfang.PerformClick()
+        Assert.Equal("Diashow (" & a & ")", f.Text)
+        Assert.False(f.before.Enabled)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Stopp_und_Start()
+        Bild("a.png", 30, 20, Imaging.ImageFormat.Png)
+        Dim f = Starte()
+        f.stopp.PerformClick()
+        Assert.False(f.fototimer.Enabled)
+        Assert.True(f.los.Enabled)
+        f.los.PerformClick()
+        Assert.True(f.fototimer.Enabled)
+        Assert.False(f.los.Enabled)
+        f.Close()
+    End Sub
+
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub Am_Ende_haelt_die_Show_nur_ohne_Schleife(schleife As Boolean)
+        Dim a As String = Bild("a.png", 30, 20, Imaging.ImageFormat.Png)
+        Bild("b.png", 30, 20, Imaging.ImageFormat.Png)
+        Dim f = Starte()
+        If schleife Then f.schleife.PerformClick()
+        f.fototimer.Interval = 100
+        Warte(Function() f.ToolStripProgressBar1.Value = 1)
+        Warte(Function() f.Text.Contains(a))
+        Assert.Equal(schleife, f.fototimer.Enabled)
+        f.Close()
+    End Sub
 End Class
