@@ -22,6 +22,8 @@ Public Class gitterform
     End Sub
 
     Private Sub ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ok.Click
+        gitterbreite = breite.Text
+        gitterhoehe = höhe.Text
         If (ausrichten.Checked = True) Then
             layout1.AlleElementeAnDasGitterAnpassenToolStripMenuItem.Checked = True
             ' Converts the grid size from millimetres to pixels at the current resolution, at 25.4
@@ -91,10 +93,6 @@ Public Class gitterform
             Loop Until i > 5000
         End If
 
-        ' The typed sizes are stored only after snapping, so the snapping above uses the grid size
-        ' held before this click.
-        gitterbreite = breite.Text
-        gitterhoehe = höhe.Text
         layout1.vorschau.Refresh()
         layout1.vorschau.Refresh()
         Me.Close()

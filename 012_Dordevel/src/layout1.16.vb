@@ -79,6 +79,9 @@ Partial Public Class layout1
                                 ' Auflösung holen
                                 .horizontale_auflösung = FreeImage.FreeImage_GetDotsPerMeterX(ret) * 0.0254
                                 .vertikale_auflösung = FreeImage.FreeImage_GetDotsPerMeterY(ret) * 0.0254
+                                ' A file without a stored resolution counts as screen resolution.
+                                If .horizontale_auflösung = 0 Then .horizontale_auflösung = momentane_auflösungx
+                                If .vertikale_auflösung = 0 Then .vertikale_auflösung = momentane_auflösungy
                                 ' Breite & höhe holen
                                 .breite = FreeImage.FreeImage_GetWidth(ret)
                                 .höhe = FreeImage.FreeImage_GetHeight(ret)

@@ -303,7 +303,8 @@ Partial Public Class layout1
                 schreibe_vorschautext(ti_temp, vorschau.Image, fenstermasstab, 2)
             End If
 
-            If gitter.Checked Then
+            ' The grid is drawn once it has a size; before its dialog is confirmed the size is 0.
+            If gitter.Checked And gitterbreite > 0 And gitterhoehe > 0 Then
                 ' XOR with &HFFFFFF flips the RGB bits and keeps alpha, so the grid contrasts with
                 ' the background. For example, opaque white FFFFFFFF becomes opaque black
                 ' FF000000.
@@ -319,8 +320,7 @@ Partial Public Class layout1
                         Dim y_gitter As Single = gitterhoehe * momentane_auflösungy / 25.4 * fenstermasstab
                         ' The Single quotient is rounded into an Integer, and the loop runs from 0
                         ' to anz_gitter inclusive, so the last line may fall at or just past the
-                        ' edge. If gitterbreite is 0, x_gitter is 0 and the conversion throws an
-                        ' OverflowException.
+                        ' edge.
                         Dim anz_gitter As Integer = vorschau.Width / x_gitter
 
                         For element = 0 To anz_gitter

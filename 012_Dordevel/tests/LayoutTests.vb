@@ -204,4 +204,40 @@ Public Class LayoutTests
         f.LayoutSpeichernUndInEineMappeEinfügenToolStripMenuItem.PerformClick()
         Assert.Equal({"Neu", pcv}, argumente(liste))
     End Sub
+    <Fact>
+    Public Sub Bild_aus_Datei_ohne_Aufloesung_kommt_in_Bildschirmgroesse()
+        Dim f As layout1 = Dordevel.My.MyProject.Forms.layout1
+        If Not f.Visible Then f.Show()
+        leeren(f)
+        Dim bmp As String = IO.Path.Combine(ordner, "ohne_dpi.bmp")
+        schreibe_bild(bmp, 30, 20, Color.Red)
+        ' No pixels per metre in the header (bytes 38 to 45), as many files have.
+        Dim bytes() As Byte = IO.File.ReadAllBytes(bmp)
+        Array.Clear(bytes, 38, 8)
+        IO.File.WriteAllBytes(bmp, bytes)
+        bei_dateidialog(f.OpenFileDialog1, bmp)
+        f.EinzelnesBildAusDateiZumLayoutHinzufügenToolStripMenuItem.PerformClick()
+        Assert.Equal(New Size(30, 20), layout_feld(0).kleines_bild.Size)
+        Assert.Equal(Color.Black.ToArgb(), CType(f.vorschau.Image, Bitmap).GetPixel(5, 5).ToArgb())
+    End Sub
+
+    <Fact>
+    Public Sub Gitter_ohne_Groesse_zeichnet_nichts_bis_zur_Eingabe_und_richtet_dann_aus()
+        Dim f As layout1 = layout_mit_drei_elementen()
+        gitterbreite = 0
+        gitterhoehe = 0
+        f.gitter.Checked = False
+        bei_dialog(Of gitterform)(Sub(d)
+                                      f.vorschau.Refresh()
+                                      d.breite.Text = "10"
+                                      d.höhe.Text = "10"
+                                      d.ausrichten.Checked = True
+                                      d.ok.PerformClick()
+                                  End Sub)
+        f.gitter.PerformClick()
+        Dim schritt As Single = 10 * 96 / 25.4F
+        Assert.Equal(Int(400 / schritt) * schritt, layout_feld(1).x, 3)
+        Assert.True(f.Visible)
+        f.gitter.PerformClick()
+    End Sub
 End Class
