@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Windows.Forms
 
 Public Class DiashowTests
-    Private ReadOnly ordner As String = Path.Combine(Path.GetTempPath(), "diashow_" & Guid.NewGuid().ToString("N"))
+    Private ordner As String = Path.Combine(Path.GetTempPath(), "diashow_" & Guid.NewGuid().ToString("N"))
 
     ' A w x h picture, left half blue, right half red.
     Private Function Bild(name As String, w As Integer, h As Integer, format As Imaging.ImageFormat) As String
@@ -29,9 +29,10 @@ Public Class DiashowTests
         t.Start()
     End Sub
 
-    ' Starts the show the way the program does: the folder dialog on Shown, answered with OK.
+    ' Starts the show the way the program does: its default instance, the folder dialog on
+    ' Shown, answered with OK.
     Private Function Starte() As Global.Diashow.diashow
-        Dim f As New Global.Diashow.diashow()
+        Dim f = Global.Diashow.My.MyProject.Forms.diashow
         f.FolderBrowserDialog1.SelectedPath = ordner
         Antworte(Sub(d) d.AcceptButton.PerformClick())
         f.Show()
@@ -165,5 +166,61 @@ Public Class DiashowTests
         Warte(Function() f.Text.Contains(a))
         Assert.Equal(schleife, f.fototimer.Enabled)
         f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Geschwindigkeit_und_Fensterplatz_bleiben_erhalten()
+        Bild("a.png", 30, 20, Imaging.ImageFormat.Png)
+        Dim f = Starte()
+        Antworte(Sub(d)
+                     Dim g = DirectCast(d, Global.Diashow.geschwingkeit_einstellen)
+                     g.TextBox1.Text = "3"
+                     g.ok.PerformClick()
+                 End Sub)
+        f.geschwindigkeit.PerformClick()
+        Assert.Equal(3000, f.fototimer.Interval)
+        f.Left = 40
+        f.Close()
+        Global.Diashow.allgemein.pause = 2000
+        Dim f2 = Starte()
+        Assert.Equal(3000, f2.fototimer.Interval)
+        Assert.Equal(40, f2.Left)
+        f2.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Anderen_Ordner_oeffnen()
+        Bild("a.png", 30, 20, Imaging.ImageFormat.Png)
+        Dim f = Starte()
+        ordner &= "_2"
+        Dim b As String = Bild("b.png", 30, 20, Imaging.ImageFormat.Png)
+        Antworte(Sub(d)
+                     f.FolderBrowserDialog1.SelectedPath = ordner
+                     d.AcceptButton.PerformClick()
+                 End Sub)
+        f.öffnen.PerformClick()
+        Assert.Equal("Diashow (" & b & ")", f.Text)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Uebergabe_an_Cydanor()
+        Dim p As String = Bild("a.png", 30, 20, Imaging.ImageFormat.Png)
+        Dim ini As String = FileIO.SpecialDirectories.MyDocuments & "\cydanor_ini"
+        Directory.CreateDirectory(ini & "\temp_malebenen")
+        Dim f = Starte()
+        Dim gelesen As String = Nothing
+        Dim leser As New Threading.Thread(Sub()
+                                              Dim datei As String = ini & "\uebernahmebildpfad.txt"
+                                              Do Until File.Exists(datei) : Threading.Thread.Sleep(20) : Loop
+                                              Threading.Thread.Sleep(100)
+                                              gelesen = File.ReadAllText(datei).Trim()
+                                              File.Delete(datei)
+                                          End Sub)
+        leser.Start()
+        f.übernehmen.PerformClick()
+        Assert.Equal(p, gelesen)
+        f.Close()
+        Directory.Delete(ini & "\temp_malebenen")
     End Sub
 End Class
