@@ -126,6 +126,11 @@ Partial Module allgemeines
                     ' layers, and a negative value reads none.
                     Dim anz As Integer = breader.ReadInt32
                     If anz >= 0 Then
+                        ' In painting mode the new window made a base layer on loading; the stored
+                        ' layers take its place.
+                        For i As Integer = 0 To 5000
+                            If ebenen(i).fensternummer = nr Then ebenen(i).fensternummer = -1
+                        Next
                         Dim wo As Integer
                         For n = 0 To anz 'Layerbilder
                             ' Resets wo to 0. The search then takes the first slot whose

@@ -218,7 +218,6 @@ Public Class MalmodusTests
         ziehen(f, New Point(10, 10), New Point(30, 10))
         Dim pfad As String = IO.Path.Combine(IO.Path.GetTempPath, "cydanor_ebenen.pcz")
         speichere_arbeit(aktuelles_fenster, pfad)
-        hf.malgruppe.Visible = False
         restauriere_arbeit(pfad)
         Dim plätze(5000) As Integer
         Assert.Equal(2, finde_layer(plätze, aktuelles_fenster))
