@@ -13,7 +13,7 @@ Public Class registrierung
             register = MaskedTextBox1.Text
             registriert = True
             MsgBox("Vielen Dank für die Registrierung von Cydanor 2!", , "Registrierung")
-            Hauptfenster.Text = "Hauptfenster"
+            Hauptfenster.Text = "Cydanor 2"
         Else
             MsgBox("Cydanor 2 konnte nicht registriert werden, es liegt ein ungültiger Schlüssel vor!", , "Registrierung")
         End If
