@@ -215,7 +215,7 @@ Public Class Form1
         ' the same index, so drawing and stored data stay in step.
         If e.Button = Windows.Forms.MouseButtons.Left And Ziehen >= 0 Then
             po(Ziehen) = New Point(e.X, e.Y)
-            Datenfeld(Ziehen) = New Point(e.X, e.Y)
+            Datenfeld(Ziehen) = New Point(e.X / Ansicht, e.Y / Ansicht)
 
             PictureBox1.Refresh()
 
@@ -271,15 +271,15 @@ Public Class Form1
                     ' A position set by the insert menu items is used for one click, after which
                     ' new corners are appended again.
                     If Index >= 0 Then
-                        Datenfeld.Insert(Index, New Point(e.X, e.Y))
+                        Datenfeld.Insert(Index, New Point(e.X / Ansicht, e.Y / Ansicht))
                         Auswahl = -1
                         Index = -1
                     Else
 
-                        Datenfeld.Add(New Point(e.X, e.Y))
+                        Datenfeld.Add(New Point(e.X / Ansicht, e.Y / Ansicht))
 
                     End If
-                    po = Datenfeld.ToArray
+                    po = Datenfeld.ConvertAll(Function(p) New Point(p.X * Ansicht, p.Y * Ansicht)).ToArray
                     PictureBox1.Refresh()
                     PictureBox1.Refresh()
 
@@ -310,7 +310,7 @@ Public Class Form1
     Private Sub GewähltenEckpunktLöschenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GewähltenEckpunktLöschenToolStripMenuItem.Click
         Index = Auswahl
         Datenfeld.RemoveAt(Index)
-        po = Datenfeld.ToArray
+        po = Datenfeld.ConvertAll(Function(p) New Point(p.X * Ansicht, p.Y * Ansicht)).ToArray
         menu_an = False
 
         PictureBox1.Refresh()

@@ -138,4 +138,18 @@ Public Class FlaechenberechnungTests
             Assert.True(b.GetPixel(290, 290).B > 200 And b.GetPixel(290, 290).R < 60)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Ecken_bei_200_gesetzt_messen_bei_100_dieselbe_Flaeche()
+        Dim f = Starte()
+        f.Ansichtsgröße.SelectedItem = "200"
+        For Each p As Point In {New Point(100, 100), New Point(300, 100), New Point(300, 500), New Point(100, 500)}
+            Maus(f, "OnMouseDown", MouseButtons.Left, p.X, p.Y)
+        Next
+        f.Ansichtsgröße.SelectedItem = "100"
+        f.Mstb_wert.Text = "100"
+        f.Berechnen.PerformClick()
+        Assert.InRange(Wert(f), 1.96, 2.04)
+        f.Close()
+    End Sub
 End Class
