@@ -46,11 +46,11 @@ Public Class emailkonto
             With ListView1.Items
                 Dim tmp() As String
                 tmp = listarray(i).Split(";")
-                .Add(tmp(0))
-                ListView1.Items(i).SubItems.Add(tmp(1))
-                ListView1.Items(i).SubItems.Add(tmp(2))
+                Dim zeile As ListViewItem = .Add(tmp(0))
+                zeile.SubItems.Add(tmp(1))
+                zeile.SubItems.Add(tmp(2))
                 ' Only rows that have a fourth cell get an encryption entry.
-                If tmp.Length > 3 Then ListView1.Items(i).SubItems.Add(tmp(3))
+                If tmp.Length > 3 Then zeile.SubItems.Add(tmp(3))
             End With
         Next
         fertig = True

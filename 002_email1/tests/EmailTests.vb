@@ -137,4 +137,17 @@ Public Class EmailTests
         senden(f)
         Assert.Equal({"Erledigt", "Fehlerhafte Adresse"}, meldungen)
     End Sub
+
+    <Fact>
+    Public Sub Konto_zweimal_einrichten_und_AOL_waehlen()
+        konto_einrichten("ich@beispiel.de", 25, 0)
+        Dim f = starte()
+        For n As Integer = 1 To 2
+            f.konto.PerformClick()
+            Dim k = email1.My.MyProject.Forms.emailkonto
+            k.ListView1.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "AOL").Selected = True
+            Assert.Equal({"smtp.de.aol.com", "587"}, {k.server.Text, k.port.Text})
+            k.abbruch.PerformClick()
+        Next
+    End Sub
 End Class
