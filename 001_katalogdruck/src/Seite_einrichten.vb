@@ -26,7 +26,7 @@ Public Class Seite_einrichten
 
     Private Sub Ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Ok.Click
         Selfont = Fonts.SelectedItem 'Schriftname
-        FontSize = Val(Schriftgrößen.SelectedItem) 'Schriftgröße
+        FontSize = Val(Schriftgrößen.Text) 'Schriftgröße
         ' Val reads only leading digits, so "3x" gives 3 and empty text gives 0.
         Schrstart = Val(Start.Text) 'Schriftgröße beginnt mit
         FontWidth = Val(Schrittweite.Text) 'Schriftgößer wächst um

@@ -113,4 +113,25 @@ Public Class KatalogdruckTests
         f.Close()
         Assert.True(IO.File.Exists(ende))
     End Sub
+
+    <Fact>
+    Public Sub Getippte_Schriftgroesse_fuer_die_Seitenzahl()
+        Dim f As New katalogdruck.Form1
+        f.Layoutliste.Items.AddRange({mache_layout("a", Color.Blue), mache_layout("b", Color.Lime)})
+        Using beantworte(Sub(d)
+                             Dim einrichten As katalogdruck.Seite_einrichten = d
+                             einrichten.Schriftgrößen.Text = "130"
+                             einrichten.Textfarbe.BackColor = Color.Red
+                             einrichten.Ok.PerformClick()
+                         End Sub)
+            f.Seiten.PerformClick()
+        End Using
+        Dim seite As New Rectangle(0, 0, 400, 300)
+        Using bild As New Bitmap(400, 300), g As Graphics = Graphics.FromImage(bild)
+            f.lade_seite(1)
+            f.male_seite(1, New PrintPageEventArgs(g, seite, seite, New PageSettings))
+            ' A size beyond the list (6 to 128): about 170 pixels high, the red digit at the bottom right reaches up past y 200.
+            Assert.True(Enumerable.Range(0, 400).Any(Function(x) bild.GetPixel(x, 200).R > 200 AndAlso bild.GetPixel(x, 200).G < 100))
+        End Using
+    End Sub
 End Class
