@@ -44,11 +44,10 @@ Public Class Updatelauf
         Return Process.Start(New ProcessStartInfo(programm, args) With {.UseShellExecute = False})
     End Function
 
-    ' an existing install: Cydanor 2 with its help, and Interop.Shell32.dll
+    ' an existing install: Cydanor 2 with its help (Interop.Shell32.dll is not there, as after a build)
     Public Sub NeuerOrdner(pfad As String)
         IO.Directory.CreateDirectory(pfad)
         IO.File.WriteAllText(Datei(pfad, "Cydanor 2.exe"), "alt")
-        IO.File.WriteAllText(Datei(pfad, "Interop.Shell32.dll"), "")
         IO.File.WriteAllText(Datei(pfad, "help\cydanor-2.chm"), "alt")
         IO.File.SetLastWriteTime(Datei(pfad, "help\cydanor-2.chm"), #1/1/2001#)
         IO.File.WriteAllText(Datei(Ordner & "/upd", "neustartbild_oder_neustartlayout.txt"), "/tmp/bild.png")
@@ -100,6 +99,11 @@ Public Class UpdaterTests
     <Fact>
     Public Sub Fehlende_Cursors_werden_geholt()
         Assert.True(IO.File.Exists(Updatelauf.Datei(u.Inst, "cursors\Vignette_Ellipse.cur")))
+    End Sub
+
+    <Fact>
+    Public Sub Fehlende_Interop_Shell32_wird_geholt()
+        Assert.True(IO.File.Exists(Updatelauf.Datei(u.Inst, "Interop.Shell32.dll")))
     End Sub
 
     <Fact>

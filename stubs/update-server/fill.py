@@ -24,7 +24,7 @@ programme = {'Eimerfüllung.exe': ('Eimerfuellung.exe', 'eimerfuellung.txt'), 'V
              'Flächenberechnung.exe': ('Flaechenberechnung.exe', 'Flaechenberechnung.txt'),
              'Kleiner_machen.exe': ('Kleiner_machen.exe', 'Kleiner_machen.txt'), 'Diashow.exe': ('Diashow.exe', 'diashow.txt'),
              'email.exe': ('email.exe', 'email.txt'), 'Cydanor 2.exe': ('Cydanor 2.exe', 'update.txt'),
-             'Cydanor_updater.exe': ('Cydanor_updater.exe', 'updater_text.txt'), 'Interop.Shell32.dll': ('Interop.Shell32.dll', None)}
+             'Cydanor_updater.exe': ('Cydanor_updater.exe', 'updater_text.txt')}
 for name, (server, txt) in programme.items():
     if os.path.exists(os.path.join(bin_, name)):
         shutil.copyfile(os.path.join(bin_, name), os.path.join(ziel, server))
@@ -35,6 +35,7 @@ for name, (server, txt) in programme.items():
 for name, platzhalter in (('Vignette_Rechteck.cur', 'blank.cur'), ('Vignette_Ellipse.cur', 'blank.cur'), ('progressbarlong.gif', 'blank.gif')):
     shutil.copyfile(os.path.join(repo, 'placeholders', platzhalter), os.path.join(ziel, name))
 # The help files are not in the repo either: an empty file stands in for each; help-text.txt holds their date.
-for name in ('cydanor-2.chm', 'Verzerrer.chm', 'katalogdruckhilfe.chm', 'Freistellerhilfe.chm', 'Flaechenberechnung.chm', 'email_hilfe.chm'):
+# So for Interop.Shell32.dll, which the updater fetches with Cydanor 2: the build makes none (stubs/shell32 is inside 012).
+for name in ('cydanor-2.chm', 'Verzerrer.chm', 'katalogdruckhilfe.chm', 'Freistellerhilfe.chm', 'Flaechenberechnung.chm', 'email_hilfe.chm', 'Interop.Shell32.dll'):
     open(os.path.join(ziel, name), 'w').close()
 open(os.path.join(ziel, 'help-text.txt'), 'w').write(datetime.datetime.now().strftime('%Y-%m-%d %H:%M:%S'))
