@@ -1043,12 +1043,13 @@ Public Class Form1
             'Das Original
             mü2 = New IO.MemoryStream(OOriginal)
             bild = DirectCast(Image.FromStream(mü2), Bitmap)
-            Original = bild.Clone
+            ' A copy, not bild.Clone: libgdiplus aborts in RotateFlip on a drawn-on Clone of a decoded BMP (Windows GDI+ does not).
+            Original = New Bitmap(bild)
             bild.Dispose()
             'Die Originalsteuerbilddatei
             mü3 = New IO.MemoryStream(BOriginal)
             bild = DirectCast(Image.FromStream(mü3), Bitmap)
-            Originalsteuer = bild.Clone
+            Originalsteuer = New Bitmap(bild)
             bild.Dispose()
 
             'Das Abbild

@@ -131,6 +131,16 @@ Public Class FreistellerTests
     End Sub
 
     <Fact>
+    Public Sub Drehen_nach_Undo_und_Reset()
+        Dim f As Form1 = Fenster(Bild(".png"))
+        f.Drehe_rechts.PerformClick() : f.Undo.PerformClick()
+        f.Drehe_links.PerformClick()
+        Assert.Equal(New Size(30, 40), f.Abbildung.Image.Size)
+        f.Reset.PerformClick() : f.Drehe_180.PerformClick()
+        Assert.Equal(New Size(40, 30), f.Abbildung.Image.Size)
+    End Sub
+
+    <Fact>
     Public Sub Formen_verbergen_Tooltips_und_Vorgaben_bleiben_erhalten()
         Dim f As Form1 = Fenster(Bild(".png"))
         Maus(f, "Down", 1, 1)
