@@ -19,9 +19,10 @@ Partial Public Class Bildfenster
     End Sub
 
     ''' <summary>
-    ''' Marks the picture changed, shows it again and takes an undo snapshot.
+    ''' Marks the picture changed, shows it again and takes an undo snapshot (retten False: the
+    ''' snapshot was taken already, or the change is an undo step).
     ''' </summary>
-    Friend Sub bild_geändert()
+    Friend Sub bild_geändert(Optional ByVal retten As Boolean = True)
         Dim i As Integer = Val(Tag)
         info(i).fe_geändert = True
         info(i).fe_width = bilder(info(i).fe_bild).Width
@@ -29,7 +30,7 @@ Partial Public Class Bildfenster
         Hauptfenster.speichernToolStripMenuItem.Enabled = info(i).fe_file > ""
         Hauptfenster.speichern.Enabled = info(i).fe_file > ""
         ansicht_neu()
-        rette_fenster(i, info(i).fe_undozaehler + 1)
+        If retten Then rette_fenster(i, info(i).fe_undozaehler + 1)
     End Sub
 
     ''' <summary>
@@ -252,8 +253,10 @@ Partial Public Class Bildfenster
                 bildpunkte.Add(New PointF(e.X, e.Y))
             ElseIf .normal.Checked Or .heften.Checked Then
                 If neubild_geholt And .heften.Checked Then
+                    ' Attaching takes an undo snapshot; cancelling leaves the picture as it was.
+                    Dim stand As Integer = info(i).fe_undozaehler
                     anheften.ShowDialog()
-                    ansicht_neu()
+                    If info(i).fe_undozaehler > stand Then bild_geändert(False) Else ansicht_neu()
                 Else
                     ' Picks up the selection (or the whole picture): it can be put down in a
                     ' window or dragged into the layout, which reads neubildinfo and moffsetx/y.

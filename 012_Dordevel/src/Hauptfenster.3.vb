@@ -14,7 +14,7 @@ Partial Class Hauptfenster
             .fe_height = neu.Height
             .fe_geändert = True
             erneuere_layer(aktuelles_fenster, alt, "anheften")
-            rette_fenster(aktuelles_fenster, .fe_undozaehler + 1)
+            malfenster().bild_geändert()
         End With
         restauriere_fenster(aktuelles_fenster, info(aktuelles_fenster).fe_undozaehler)
     End Sub
@@ -89,6 +89,7 @@ Partial Class Hauptfenster
     ''' Enlarges the canvas by the border arbeitsunterlage asks for, in the background colour.
     ''' </summary>
     Private Sub ArbeitsunterlageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ArbeitsunterlageToolStripMenuItem.Click
+        If MdiChildren.Length = 0 Then Exit Sub
         If arbeitsunterlage.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
         Dim links As Integer = CInt(Val(arbeitsunterlage.links.Text))
         Dim oben As Integer = CInt(Val(arbeitsunterlage.oben.Text))
@@ -106,6 +107,7 @@ Partial Class Hauptfenster
     ''' A vignette over the whole picture, in the width, colour and shape the dialog sets.
     ''' </summary>
     Private Sub VignetteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VignetteToolStripMenuItem.Click
+        If MdiChildren.Length = 0 Then Exit Sub
         info(aktuelles_fenster).fe_vignettenart = ""
         Vignette.ShowDialog()
         With info(aktuelles_fenster)
@@ -119,22 +121,28 @@ Partial Class Hauptfenster
     End Sub
 
     Private Sub ProzentschieberToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProzentschieberToolStripMenuItem.Click
-        prozentschieber.Show()
+        ' The slider zooms the floating piece of the selected layer, or tells that no layer is selected.
+        Dim eb As Integer = If(MdiChildren.Length > 0, malfenster().malebene(), -1)
+        If ebenenmanager.SelectedIndices.Count = 0 OrElse (eb >= 0 AndAlso ebenen(eb).veränderungsbild IsNot Nothing) Then prozentschieber.Show()
     End Sub
 
     Private Sub HerzToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HerzToolStripMenuItem.Click
+        If MdiChildren.Length = 0 Then Exit Sub
         Herz.ShowDialog()
     End Sub
 
     Private Sub SternToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SternToolStripMenuItem.Click
+        If MdiChildren.Length = 0 Then Exit Sub
         stern.ShowDialog()
     End Sub
 
     Private Sub RadToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadToolStripMenuItem.Click
+        If MdiChildren.Length = 0 Then Exit Sub
         rad.ShowDialog()
     End Sub
 
     Private Sub PfeilToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PfeilToolStripMenuItem.Click
+        If MdiChildren.Length = 0 Then Exit Sub
         pfeil.ShowDialog()
     End Sub
 

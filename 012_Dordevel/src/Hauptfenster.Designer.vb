@@ -232,11 +232,13 @@ Partial Class Hauptfenster
         '
         'speichernToolStripMenuItem
         '
+        Me.speichernToolStripMenuItem.Enabled = False
         Me.speichernToolStripMenuItem.Name = "speichernToolStripMenuItem"
         Me.speichernToolStripMenuItem.Text = "Speichern"
         '
         'SpeichernUnterToolStripMenuItem
         '
+        Me.SpeichernUnterToolStripMenuItem.Enabled = False
         Me.SpeichernUnterToolStripMenuItem.Name = "SpeichernUnterToolStripMenuItem"
         Me.SpeichernUnterToolStripMenuItem.Text = "Speichern unter"
         '
@@ -247,11 +249,13 @@ Partial Class Hauptfenster
         '
         'BildDruckenToolStripMenuItem
         '
+        Me.BildDruckenToolStripMenuItem.Enabled = False
         Me.BildDruckenToolStripMenuItem.Name = "BildDruckenToolStripMenuItem"
         Me.BildDruckenToolStripMenuItem.Text = "Bild drucken"
         '
         'AktuellesBildPerEmailSendenToolStripMenuItem
         '
+        Me.AktuellesBildPerEmailSendenToolStripMenuItem.Enabled = False
         Me.AktuellesBildPerEmailSendenToolStripMenuItem.Name = "AktuellesBildPerEmailSendenToolStripMenuItem"
         Me.AktuellesBildPerEmailSendenToolStripMenuItem.Text = "Aktuelles Bild per E-Mail senden"
         '
@@ -267,6 +271,7 @@ Partial Class Hauptfenster
         '
         'SchließenToolStripMenuItem
         '
+        Me.SchließenToolStripMenuItem.Enabled = False
         Me.SchließenToolStripMenuItem.Name = "SchließenToolStripMenuItem"
         Me.SchließenToolStripMenuItem.Text = "Schließen"
         '
@@ -283,16 +288,19 @@ Partial Class Hauptfenster
         '
         'RückgängigToolStripMenuItem
         '
+        Me.RückgängigToolStripMenuItem.Enabled = False
         Me.RückgängigToolStripMenuItem.Name = "RückgängigToolStripMenuItem"
         Me.RückgängigToolStripMenuItem.Text = "Rückgängig"
         '
         'WiederholenToolStripMenuItem
         '
+        Me.WiederholenToolStripMenuItem.Enabled = False
         Me.WiederholenToolStripMenuItem.Name = "WiederholenToolStripMenuItem"
         Me.WiederholenToolStripMenuItem.Text = "Wiederholen"
         '
         'KopierenToolStripMenuItem
         '
+        Me.KopierenToolStripMenuItem.Enabled = False
         Me.KopierenToolStripMenuItem.Name = "KopierenToolStripMenuItem"
         Me.KopierenToolStripMenuItem.Text = "Kopieren"
         '
@@ -313,16 +321,19 @@ Partial Class Hauptfenster
         '
         'LöschenToolStripMenuItem
         '
+        Me.LöschenToolStripMenuItem.Enabled = False
         Me.LöschenToolStripMenuItem.Name = "LöschenToolStripMenuItem"
         Me.LöschenToolStripMenuItem.Text = "Löschen"
         '
         'AllesAuswählenToolStripMenuItem
         '
+        Me.AllesAuswählenToolStripMenuItem.Enabled = False
         Me.AllesAuswählenToolStripMenuItem.Name = "AllesAuswählenToolStripMenuItem"
         Me.AllesAuswählenToolStripMenuItem.Text = "Alles auswählen"
         '
         'Auswahl
         '
+        Me.Auswahl.Enabled = False
         Me.Auswahl.Name = "Auswahl"
         Me.Auswahl.Text = "Auswahl"
         '
@@ -343,6 +354,7 @@ Partial Class Hauptfenster
         '
         'UntermZeigerToolStripMenuItem
         '
+        Me.UntermZeigerToolStripMenuItem.Enabled = False
         Me.UntermZeigerToolStripMenuItem.Name = "UntermZeigerToolStripMenuItem"
         Me.UntermZeigerToolStripMenuItem.Text = "Farbe unterm Zeiger"
         '
@@ -365,11 +377,13 @@ Partial Class Hauptfenster
         'AnsichtToolStripMenuItem
         '
         Me.AnsichtToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AnFensterAnpassenToolStripMenuItem, Me.MalmodusToolStripMenuItem})
+        Me.AnsichtToolStripMenuItem.Enabled = False
         Me.AnsichtToolStripMenuItem.Name = "AnsichtToolStripMenuItem"
         Me.AnsichtToolStripMenuItem.Text = "&Ansicht"
         '
         'BildDrehenToolStripMenuItem
         '
+        Me.BildDrehenToolStripMenuItem.Enabled = False
         Me.BildDrehenToolStripMenuItem.Name = "BildDrehenToolStripMenuItem"
         Me.BildDrehenToolStripMenuItem.Text = "Bild drehen"
         '
@@ -380,81 +394,97 @@ Partial Class Hauptfenster
         '
         'BildSpiegelnToolStripMenuItem
         '
+        Me.BildSpiegelnToolStripMenuItem.Enabled = False
         Me.BildSpiegelnToolStripMenuItem.Name = "BildSpiegelnToolStripMenuItem"
         Me.BildSpiegelnToolStripMenuItem.Text = "Bild spiegeln"
         '
         'BildEinramenToolStripMenuItem
         '
+        Me.BildEinramenToolStripMenuItem.Enabled = False
         Me.BildEinramenToolStripMenuItem.Name = "BildEinramenToolStripMenuItem"
         Me.BildEinramenToolStripMenuItem.Text = "Bild einrahmen"
         '
         'BildEntzerrenToolStripMenuItem
         '
+        Me.BildEntzerrenToolStripMenuItem.Enabled = False
         Me.BildEntzerrenToolStripMenuItem.Name = "BildEntzerrenToolStripMenuItem"
         Me.BildEntzerrenToolStripMenuItem.Text = "Bild entzerren"
         '
         'BildVerzerren
         '
+        Me.BildVerzerren.Enabled = False
         Me.BildVerzerren.Name = "BildVerzerren"
         Me.BildVerzerren.Text = "Bild verzerren"
         '
         'InSchwarzWeißBildWandeln
         '
+        Me.InSchwarzWeißBildWandeln.Enabled = False
         Me.InSchwarzWeißBildWandeln.Name = "InSchwarzWeißBildWandeln"
         Me.InSchwarzWeißBildWandeln.Text = "In Schwarz-Weiß-Bild wandeln"
         '
         'SchwarzweißBildSäubernToolStripMenuItem
         '
+        Me.SchwarzweißBildSäubernToolStripMenuItem.Enabled = False
         Me.SchwarzweißBildSäubernToolStripMenuItem.Name = "SchwarzweißBildSäubernToolStripMenuItem"
         Me.SchwarzweißBildSäubernToolStripMenuItem.Text = "Schwarzweißbild säubern"
         '
         'FarbenErsetzen
         '
+        Me.FarbenErsetzen.Enabled = False
         Me.FarbenErsetzen.Name = "FarbenErsetzen"
         Me.FarbenErsetzen.Text = "Farben ersetzen"
         '
         'farbaendern
         '
+        Me.farbaendern.Enabled = False
         Me.farbaendern.Name = "farbaendern"
         Me.farbaendern.Text = "Farbe ändern"
         '
         'HKG
         '
+        Me.HKG.Enabled = False
         Me.HKG.Name = "HKG"
         Me.HKG.Text = "Helligkeit, Kontrast, Gamma"
         '
         'DatenformatÄndern
         '
+        Me.DatenformatÄndern.Enabled = False
         Me.DatenformatÄndern.Name = "DatenformatÄndern"
         Me.DatenformatÄndern.Text = "Datenformat ändern"
         '
         'TransparenteFarbeFestlegenToolStripMenuItem
         '
+        Me.TransparenteFarbeFestlegenToolStripMenuItem.Enabled = False
         Me.TransparenteFarbeFestlegenToolStripMenuItem.Name = "TransparenteFarbeFestlegenToolStripMenuItem"
         Me.TransparenteFarbeFestlegenToolStripMenuItem.Text = "Transparente Farbe festlegen"
         '
         'LinienVerdickenToolStripMenuItem
         '
+        Me.LinienVerdickenToolStripMenuItem.Enabled = False
         Me.LinienVerdickenToolStripMenuItem.Name = "LinienVerdickenToolStripMenuItem"
         Me.LinienVerdickenToolStripMenuItem.Text = "Linien verdicken"
         '
         'ObjekteImBildFreistellen
         '
+        Me.ObjekteImBildFreistellen.Enabled = False
         Me.ObjekteImBildFreistellen.Name = "ObjekteImBildFreistellen"
         Me.ObjekteImBildFreistellen.Text = "Objekte im Bild freistellen"
         '
         'AusdruckgrößeFestlegen
         '
+        Me.AusdruckgrößeFestlegen.Enabled = False
         Me.AusdruckgrößeFestlegen.Name = "AusdruckgrößeFestlegen"
         Me.AusdruckgrößeFestlegen.Text = "Ausdruckgröße festlegen"
         '
         'AusdruckgrößeFürAlleBilderFestlegenToolStripMenuItem
         '
+        Me.AusdruckgrößeFürAlleBilderFestlegenToolStripMenuItem.Enabled = False
         Me.AusdruckgrößeFürAlleBilderFestlegenToolStripMenuItem.Name = "AusdruckgrößeFürAlleBilderFestlegenToolStripMenuItem"
         Me.AusdruckgrößeFürAlleBilderFestlegenToolStripMenuItem.Text = "Ausdruckgröße für alle Bilder festlegen"
         '
         'GrafikZurFlächenbestimmungÜbergebenToolStripMenuItem
         '
+        Me.GrafikZurFlächenbestimmungÜbergebenToolStripMenuItem.Enabled = False
         Me.GrafikZurFlächenbestimmungÜbergebenToolStripMenuItem.Name = "GrafikZurFlächenbestimmungÜbergebenToolStripMenuItem"
         Me.GrafikZurFlächenbestimmungÜbergebenToolStripMenuItem.Text = "Grafik zur Flächenbestimmung übergeben"
         '
@@ -605,18 +635,21 @@ Partial Class Hauptfenster
         'speichern
         '
         Me.speichern.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.speichern.Enabled = False
         Me.speichern.Name = "speichern"
         Me.speichern.Text = "Speichern"
         '
         'bild_drucken
         '
         Me.bild_drucken.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.bild_drucken.Enabled = False
         Me.bild_drucken.Name = "bild_drucken"
         Me.bild_drucken.Text = "Drucken"
         '
         'druckausgabecopy
         '
         Me.druckausgabecopy.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.druckausgabecopy.Enabled = False
         Me.druckausgabecopy.Name = "druckausgabecopy"
         Me.druckausgabecopy.Text = "Druckausgabe"
         '
@@ -629,36 +662,42 @@ Partial Class Hauptfenster
         'undo
         '
         Me.undo.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.undo.Enabled = False
         Me.undo.Name = "undo"
         Me.undo.Text = "Rückgängig"
         '
         'redo
         '
         Me.redo.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.redo.Enabled = False
         Me.redo.Name = "redo"
         Me.redo.Text = "Wiederholen"
         '
         'kopieren_button
         '
         Me.kopieren_button.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.kopieren_button.Enabled = False
         Me.kopieren_button.Name = "kopieren_button"
         Me.kopieren_button.Text = "Kopieren"
         '
         'ausschneiden_button
         '
         Me.ausschneiden_button.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.ausschneiden_button.Enabled = False
         Me.ausschneiden_button.Name = "ausschneiden_button"
         Me.ausschneiden_button.Text = "Ausschneiden"
         '
         'zoomen
         '
         Me.zoomen.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.zoomen.Enabled = False
         Me.zoomen.Name = "zoomen"
         Me.zoomen.Text = "Zoomen"
         '
         'UnterDemZeiger
         '
         Me.UnterDemZeiger.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.UnterDemZeiger.Enabled = False
         Me.UnterDemZeiger.Name = "UnterDemZeiger"
         Me.UnterDemZeiger.Text = "Farbe"
         '
@@ -683,6 +722,7 @@ Partial Class Hauptfenster
         '
         Me.auswahltool.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.auswahltool.CheckOnClick = True
+        Me.auswahltool.Enabled = False
         Me.auswahltool.Name = "auswahltool"
         Me.auswahltool.Text = "Auswahl"
         '
@@ -690,6 +730,7 @@ Partial Class Hauptfenster
         '
         Me.feste_auswahl_ok.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.feste_auswahl_ok.CheckOnClick = True
+        Me.feste_auswahl_ok.Enabled = False
         Me.feste_auswahl_ok.Name = "feste_auswahl_ok"
         Me.feste_auswahl_ok.Text = "Feste Auswahl"
         '
@@ -697,6 +738,7 @@ Partial Class Hauptfenster
         '
         Me.ellipsenauswahl.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.ellipsenauswahl.CheckOnClick = True
+        Me.ellipsenauswahl.Enabled = False
         Me.ellipsenauswahl.Name = "ellipsenauswahl"
         Me.ellipsenauswahl.Text = "Ellipse"
         '
@@ -704,6 +746,7 @@ Partial Class Hauptfenster
         '
         Me.lasso1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.lasso1.CheckOnClick = True
+        Me.lasso1.Enabled = False
         Me.lasso1.Name = "lasso1"
         Me.lasso1.Text = "Lasso"
         '
@@ -711,6 +754,7 @@ Partial Class Hauptfenster
         '
         Me.normal.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.normal.CheckOnClick = True
+        Me.normal.Enabled = False
         Me.normal.Name = "normal"
         Me.normal.Text = "Verschieben"
         '
@@ -718,6 +762,7 @@ Partial Class Hauptfenster
         '
         Me.heften.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.heften.CheckOnClick = True
+        Me.heften.Enabled = False
         Me.heften.Name = "heften"
         Me.heften.Text = "Heften"
         '
@@ -725,6 +770,7 @@ Partial Class Hauptfenster
         '
         Me.texteingabe.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.texteingabe.CheckOnClick = True
+        Me.texteingabe.Enabled = False
         Me.texteingabe.Name = "texteingabe"
         Me.texteingabe.Text = "Text"
         '
@@ -732,6 +778,7 @@ Partial Class Hauptfenster
         '
         Me.masstabbutton.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.masstabbutton.CheckOnClick = True
+        Me.masstabbutton.Enabled = False
         Me.masstabbutton.Name = "masstabbutton"
         Me.masstabbutton.Text = "Strecke"
         '
@@ -739,6 +786,7 @@ Partial Class Hauptfenster
         '
         Me.Zickzack.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.Zickzack.CheckOnClick = True
+        Me.Zickzack.Enabled = False
         Me.Zickzack.Name = "Zickzack"
         Me.Zickzack.Text = "Zickzack"
         '
@@ -746,6 +794,7 @@ Partial Class Hauptfenster
         '
         Me.bemassung.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.bemassung.CheckOnClick = True
+        Me.bemassung.Enabled = False
         Me.bemassung.Name = "bemassung"
         Me.bemassung.Text = "Bemaßung"
         '
@@ -753,6 +802,7 @@ Partial Class Hauptfenster
         '
         Me.farbtest.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.farbtest.CheckOnClick = True
+        Me.farbtest.Enabled = False
         Me.farbtest.Name = "farbtest"
         Me.farbtest.Text = "Farbtest"
         '
@@ -760,6 +810,7 @@ Partial Class Hauptfenster
         '
         Me.Vignette_E.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.Vignette_E.CheckOnClick = True
+        Me.Vignette_E.Enabled = False
         Me.Vignette_E.Name = "Vignette_E"
         Me.Vignette_E.Text = "Vignette E"
         '
@@ -767,6 +818,7 @@ Partial Class Hauptfenster
         '
         Me.Vignette_R.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.Vignette_R.CheckOnClick = True
+        Me.Vignette_R.Enabled = False
         Me.Vignette_R.Name = "Vignette_R"
         Me.Vignette_R.Text = "Vignette R"
         '
@@ -863,6 +915,7 @@ Partial Class Hauptfenster
         '
         Me.pinsel.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.pinsel.CheckOnClick = True
+        Me.pinsel.Enabled = False
         Me.pinsel.Name = "pinsel"
         Me.pinsel.Text = "Pinsel"
         '
@@ -1141,6 +1194,7 @@ Partial Class Hauptfenster
         '
         Me.klonpinsel.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.klonpinsel.CheckOnClick = True
+        Me.klonpinsel.Enabled = False
         Me.klonpinsel.Name = "klonpinsel"
         Me.klonpinsel.Text = "Klonpinsel"
         '

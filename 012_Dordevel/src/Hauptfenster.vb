@@ -20,9 +20,7 @@ Public Class Hauptfenster
         End If
         registriert = register > "" AndAlso checke_registrierung(register)
         RegistrierungToolStripMenuItem.Enabled = Not registriert
-        SpeichernUnterToolStripMenuItem.Enabled = registriert
         SpeichernUnterAktuellesBildToolStripMenuItem.Enabled = registriert
-        AktuellesBildPerEmailSendenToolStripMenuItem.Enabled = registriert
         If Not registriert Then Text = "Cydanor 2 (nicht registriert)"
 
         ' Helper programs hand files back into tempfolder. Under Mono the names joined with "\"
@@ -74,10 +72,10 @@ Public Class Hauptfenster
     Private Sub lade_einstellungen()
         prini.anzahl_undos = 10
         prini.jpgquality = 90
-        prini.neubild_einheit = "Pixel"
         allgemeines_bildformat = 1
         If Not IO.File.Exists(einstellungsdatei) Then Exit Sub
-        Dim kasten As Object = prini
+        ' A ValueType variable keeps one box; VB copies a boxed structure held in an Object.
+        Dim kasten As ValueType = prini
         For Each zeile As String In IO.File.ReadAllLines(einstellungsdatei)
             Dim teil() As String = zeile.Split(New Char() {"="c}, 2)
             If teil.Length < 2 Then Continue For
@@ -139,6 +137,14 @@ Public Class Hauptfenster
                 FreeImage_Save(FIF.Fif_BMP, FreeImage_ConvertTo24Bits(fi), tempfile, 0)
                 FreeImage_Unload(fi)
             End If
+            ' A file that is no picture gets the picture window's message and no window.
+            Try
+                Image.FromFile(tempfile).Dispose()
+            Catch ex As Exception
+                IO.File.Delete(tempfile)
+                MsgBox("Konnte das Bild nicht laden. " & ex.Message & vbCrLf & "Das Laden wird abgebrochen")
+                Exit Sub
+            End Try
             frischer_file = pfad
             neues_fenster(IO.Path.GetFileName(pfad))
             rette_fenster(aktuelles_fenster, 0)
@@ -169,6 +175,8 @@ Public Class Hauptfenster
     Private Sub neues_bild_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles neues_bild.Click, NeuToolStripMenuItem.Click
         scan_aus(False)
         neuesbild.ShowDialog()
+        ' Once a picture was made, neuesbild offers its entries again (in this run and the next).
+        If prini.neuesbild_width > 0 Then prini.neubild_einheit = neuesbild.einheiten.Text
         scan_aus(True)
     End Sub
 
@@ -221,7 +229,7 @@ Public Class Hauptfenster
     End Sub
 
     Private Sub SpeichernUnterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SpeichernUnterToolStripMenuItem.Click, SpeichernUnterAktuellesBildToolStripMenuItem.Click
-        If Not registriert Then Exit Sub
+        If Not registriert Or MdiChildren.Length = 0 Then Exit Sub
         SaveFileDialog1.Filter = "Cydanor (*.pcz)|*.pcz|Cydanor gepackt (*.ppz)|*.ppz|Bitmap (*.bmp)|*.bmp|JPEG (*.jpg)|*.jpg|PNG (*.png)|*.png|TIFF (*.tif)|*.tif|GIF (*.gif)|*.gif|JNG (*.jng)|*.jng"
         SaveFileDialog1.FilterIndex = Math.Min(allgemeines_bildformat, 8)
         scan_aus(False)
@@ -278,10 +286,12 @@ Public Class Hauptfenster
 #Region "Bearbeiten"
     Private Sub undo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles undo.Click, RückgängigToolStripMenuItem.Click
         restauriere_fenster(aktuelles_fenster, info(aktuelles_fenster).fe_undozaehler - 1)
+        malfenster().bild_geändert(False)
     End Sub
 
     Private Sub redo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles redo.Click, WiederholenToolStripMenuItem.Click
         restauriere_fenster(aktuelles_fenster, info(aktuelles_fenster).fe_undozaehler + 1)
+        malfenster().bild_geändert(False)
     End Sub
 
     ' Edit commands that the picture window's own menu also has run that window's item.
@@ -290,6 +300,7 @@ Public Class Hauptfenster
     End Sub
 
     Private Sub AusschneidenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AusschneidenToolStripMenuItem.Click, ausschneiden_button.Click
+        If MdiChildren.Length = 0 Then Exit Sub
         CType(fensterobjekt(aktuelles_fenster), Bildfenster).InDieZwischenablageToolStripMenuItem1.PerformClick()
     End Sub
 
@@ -336,7 +347,7 @@ Public Class Hauptfenster
             .fe_geändert = True
             Dim f As Single = .fe_ansicht / 100
             erneuere_layer(aktuelles_fenster, New Rectangle(CInt(auswahl.X * f), CInt(auswahl.Y * f), CInt(auswahl.Width * f), CInt(auswahl.Height * f)), "zuschneiden")
-            rette_fenster(aktuelles_fenster, .fe_undozaehler + 1)
+            malfenster().bild_geändert()
         End With
         restauriere_fenster(aktuelles_fenster, info(aktuelles_fenster).fe_undozaehler)
     End Sub
