@@ -35,7 +35,8 @@ Partial Public Class Bildfenster
             If .malgruppe.Visible Then
                 scrollumschalten = True
                 .ebenenmanager.Scrollable = False
-                .ebenenmanager.Focus()
+                ' Not while the layer text tool waits for keys: they go to this window (KeyPress).
+                If Not .textangabe.Checked Then .ebenenmanager.Focus()
                 ' Resets the polyline point index for the new entry.
                 letzter_punkt = -1
                 ' In painting mode these Ifs are independent, so if several tools are checked, the

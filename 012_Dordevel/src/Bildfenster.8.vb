@@ -121,6 +121,8 @@ Partial Public Class Bildfenster
         Dim i As Integer = Val(Tag)
         Dim z As Single = zf()
         Dim g As Graphics = e.Graphics
+        ' A dialog that changed the picture sets erneuert before it refreshes the window.
+        If erneuert And i = aktuelles_fenster Then erneuert = False : ansicht_neu()
         Using stift As New Pen(Color.Black)
             stift.DashStyle = Drawing2D.DashStyle.Dash
             With info(i)
@@ -219,6 +221,17 @@ Partial Public Class Bildfenster
         End If
         If e.Button <> MouseButtons.Left Then Exit Sub
         With Hauptfenster
+            If textstart Then
+                ' bildtext's text is written where the picture is clicked, which ends bildtext: in
+                ' painting mode on the layer painted on (else the base picture), else into the picture.
+                temptext.x = e.X / z : temptext.y = e.Y / z
+                Dim eb As Integer = -1
+                If .malgruppe.Visible And .ebenenmanager.Items.Count > 0 Then eb = If(malebene() >= 0, malebene(), Val(.ebenenmanager.Items(0).SubItems(1).Text))
+                If eb >= 0 Then schreibe_text_neu(temptext, ebenen(eb).bild, 1) Else schreibe_text_neu(temptext, bilder(info(i).fe_bild), 1)
+                bildtext.Close()
+                If eb >= 0 Then ebene_fertig(eb) Else bild_geändert()
+                Exit Sub
+            End If
             If (neubild_geholt Or zwischenablage_geholt) And Not .heften.Checked Then
                 ' A carried or pasted picture is put down where its grip point is.
                 Using gr As Graphics = Graphics.FromImage(bilder(info(i).fe_bild))
@@ -287,7 +300,8 @@ Partial Public Class Bildfenster
         Dim dy As Integer = e.Y - mausyalt
         mausxalt = e.X : mausyalt = e.Y
         If e.Button <> MouseButtons.Left Then
-            If neubild_geholt Or zwischenablage_geholt Or zickzackliste.Count > 0 Or lpoint > 0 Then inhalt.Refresh()
+            If textstart Then temptext.x = e.X / z : temptext.y = e.Y / z
+            If neubild_geholt Or zwischenablage_geholt Or zickzackliste.Count > 0 Or lpoint > 0 Or textstart Then inhalt.Refresh()
             Exit Sub
         End If
         If Hauptfenster.malgruppe.Visible And Not text_verzerrt Then mal_move(e, dx, dy) : Exit Sub
@@ -458,6 +472,39 @@ Partial Public Class Bildfenster
     ''' </summary>
     Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TextBox1.TextChanged
         temptext.inhalt = TextBox1.Text
+        inhalt.Refresh()
+    End Sub
+
+    ''' <summary>
+    ''' bildtext reports here: "Text" when it opens, "Änderung" on each change. Its text, in its
+    ''' font, size, colour and angle, follows the mouse over the picture until a click writes it.
+    ''' </summary>
+    Private Sub nachricht_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles nachricht.TextChanged
+        If nachricht.Text = "" Then Exit Sub
+        If nachricht.Text = "Text" Then AddHandler bildtext.FormClosed, AddressOf bildtext_zu
+        With bildtext.bildtext_eingabe
+            temptext.inhalt = .Text
+            temptext.fontname = .Font.Name
+            temptext.fontgrösse = .Font.Size / info(Val(Tag)).fe_druckmass * 100
+            temptext.fontdarstellung = .Font.Style
+            temptext.farbe = .ForeColor
+            temptext.fontfarbe = New SolidBrush(.ForeColor)
+        End With
+        temptext.winkel = bildtext.textwinkel.Value
+        temptext.x = mausxalt / zf()
+        temptext.y = mausyalt / zf()
+        textstart = True
+        ' Emptied, so that the next "Änderung" is a change again.
+        nachricht.Text = ""
+        inhalt.Refresh()
+    End Sub
+
+    ''' <summary>
+    ''' Closed bildtext leaves nothing to write: "schließen" drops its text.
+    ''' </summary>
+    Private Sub bildtext_zu(ByVal sender As Object, ByVal e As FormClosedEventArgs)
+        textstart = False
+        temptext = Nothing
         inhalt.Refresh()
     End Sub
 #End Region

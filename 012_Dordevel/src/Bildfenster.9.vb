@@ -50,9 +50,9 @@ Partial Public Class Bildfenster
     Private Sub schweben_lassen(ByVal eb As Integer)
         With ebenen(eb)
             If .veränderungsbild IsNot Nothing Then Exit Sub
-            If .auswahl.Width > 0 And .auswahl.Height > 0 Then
+            If (.auswahl.Width > 0 And .auswahl.Height > 0) Or .lassodatenzähler > 0 Then
                 .veränderungsbild = ebenen_ausschnitt(True)
-                .veränderung = .auswahl
+                .veränderung = If(.lassodatenzähler > 0, .lasso_auswahl, .auswahl)
             Else
                 .veränderungsbild = New Bitmap(.bild)
                 Using g As Graphics = Graphics.FromImage(.bild)
@@ -195,6 +195,11 @@ Partial Public Class Bildfenster
         With ebenen(eb)
             If .veränderungsbild IsNot Nothing Then g.DrawImage(.veränderungsbild, .veränderung.X * z, .veränderung.Y * z, .veränderung.Width * z, .veränderung.Height * z)
             If .auswahl.Width > 0 Then g.DrawRectangle(stift, .auswahl.X * z, .auswahl.Y * z, .auswahl.Width * z, .auswahl.Height * z)
+            If .lassodatenzähler > 2 And .veränderungsbild Is Nothing Then
+                Dim rand(0) As PointF
+                passe_lassodaten_an(z, rand, .lassodaten)
+                g.DrawPolygon(stift, rand)
+            End If
         End With
     End Sub
 
@@ -233,6 +238,12 @@ Partial Public Class Bildfenster
             ElseIf .auswählen.Checked Then
                 ebene_absetzen()
                 ebenen(eb).auswahl = New RectangleF(x, y, 0, 0)
+            ElseIf .lasso.Checked Or .lasso1.Checked Then
+                ' A new lasso on the layer, collected while the mouse is dragged.
+                ebene_absetzen()
+                ebenen(eb).lassodaten = ""
+                bildpunkte = New List(Of PointF)
+                bildpunkte.Add(New PointF(e.X, e.Y))
             ElseIf .ebene_verschieben.Checked Then
                 schweben_lassen(eb)
             ElseIf .textangabe.Checked Then
@@ -264,6 +275,8 @@ Partial Public Class Bildfenster
                 ak(letzter_punkt) = New PointF(x, y)
             ElseIf .auswählen.Checked Then
                 ebenen(eb).auswahl = bestimme_rechteck(malstartx / z, malstarty / z, x, y)
+            ElseIf .lasso.Checked Or .lasso1.Checked Then
+                bildpunkte.Add(New PointF(e.X, e.Y))
             ElseIf .ebene_verschieben.Checked And ebenen(eb).veränderungsbild IsNot Nothing Then
                 ebenen(eb).veränderung.Offset(dx / z, dy / z)
                 ebenen(eb).auswahl = ebenen(eb).veränderung
@@ -311,6 +324,21 @@ Partial Public Class Bildfenster
                     ak_sichern()
                 ElseIf .auswählen.Checked Then
                     aktiviere_auswahlbuttons(ebenen(eb).auswahl.Width > 0)
+                ElseIf .lasso.Checked Or .lasso1.Checked Then
+                    ' As in normal mode: smoothed, kept at 100 % in the layer's lassodaten, and
+                    ' as picture points in ausschnittgrenzen_ebene for ebenen_ausschnitt.
+                    Dim geglättet As New List(Of PointF)
+                    glaette(bildpunkte, 3, geglättet)
+                    For Each p As PointF In geglättet
+                        sammle_lassodaten(p.X, p.Y, ebenen(eb).lassodaten, ebenen(eb).lassodatenzähler)
+                    Next
+                    bildpunkte = New List(Of PointF)
+                    If ebenen(eb).lassodatenzähler > 2 Then
+                        passe_lassodaten_an(z, lassodaten_ebene, ebenen(eb).lassodaten)
+                        übertrage_lassodaten(lassodaten_ebene, ausschnittgrenzen_ebene, ebenen(eb).lassodatenzähler)
+                        ebenen(eb).lasso_auswahl = polygon_zu_rechteck(ausschnittgrenzen_ebene)
+                        aktiviere_auswahlbuttons(True)
+                    End If
                 ElseIf .freihand.Checked Or .radiergummi.Checked Or .Sprühdoose.Checked Or .klonpinsel.Checked Then
                     ' The undo snapshot follows once the pen has rested (maltimer).
                     maltimer.Start()

@@ -186,9 +186,10 @@ Partial Class Hauptfenster
 
     ''' <summary>
     ''' Copies the selection of the layers: the base picture alone (OK) or with the checked layers
-    ''' (Yes), as bildauswahl shows them.
+    ''' (Yes), as bildauswahl shows them. Cutting then clears it on those layers: the base picture
+    ''' takes its background colour, a layer above turns transparent there.
     ''' </summary>
-    Private Sub ausschnitt_kopieren_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ausschnitt_kopieren.Click
+    Private Sub ausschnitt_kopieren_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ausschnitt_kopieren.Click, ausschnitt_ausschneiden.Click
         Dim wahl As DialogResult = bildauswahl.ShowDialog()
         If wahl <> Windows.Forms.DialogResult.OK And wahl <> Windows.Forms.DialogResult.Yes Then Exit Sub
         Dim r As Rectangle = info(aktuelles_fenster).fe_auswahl
@@ -196,10 +197,22 @@ Partial Class Hauptfenster
         Using g As Graphics = Graphics.FromImage(zwischenausschnitt)
             For Each nr As Integer In bildauswahl.eb
                 If nr < 0 Then Exit For
-                If nr = bildauswahl.eb(0) Or (wahl = Windows.Forms.DialogResult.Yes And ebenen(nr).check) Then g.DrawImage(ebenen(nr).bild, New Rectangle(0, 0, r.Width, r.Height), r, GraphicsUnit.Pixel)
+                If nr = bildauswahl.eb(0) Or (wahl = Windows.Forms.DialogResult.Yes And ebenen(nr).check) Then
+                    g.DrawImage(ebenen(nr).bild, New Rectangle(0, 0, r.Width, r.Height), r, GraphicsUnit.Pixel)
+                    If sender Is ausschnitt_ausschneiden Then
+                        Using gl As Graphics = Graphics.FromImage(ebenen(nr).bild), leer As New SolidBrush(If(nr = bildauswahl.eb(0), info(aktuelles_fenster).fe_hintergrundfarbe, Color.Transparent))
+                            gl.CompositingMode = Drawing2D.CompositingMode.SourceCopy
+                            gl.FillRectangle(leer, r)
+                        End Using
+                    End If
+                End If
             Next
         End Using
         Clipboard.SetImage(zwischenausschnitt)
+        If sender Is ausschnitt_ausschneiden Then
+            bilder(info(aktuelles_fenster).fe_bild) = New Bitmap(ebenen(bildauswahl.eb(0)).bild)
+            ebenen_geändert()
+        End If
     End Sub
 #End Region
 
@@ -211,7 +224,7 @@ Partial Class Hauptfenster
     ''' not be clicked), so the menu items start this afterwards.
     ''' </summary>
     Private Sub über_hilfsprogramm(ByVal exe As String, ByVal datei As String, ByVal argumente As String)
-        bilder(info(aktuelles_fenster).fe_bild).Save(datei, Imaging.ImageFormat.Bmp)
+        bilder(info(aktuelles_fenster).fe_bild).Save(datei, If(datei.EndsWith(".png"), Imaging.ImageFormat.Png, Imaging.ImageFormat.Bmp))
         ' An old time stamp tells a written result from the untouched hand-over.
         Dim stempel As New Date(2000, 1, 1)
         IO.File.SetLastWriteTimeUtc(datei, stempel)
@@ -235,9 +248,9 @@ Partial Class Hauptfenster
         BeginInvoke(Sub() über_hilfsprogramm("Verzerre.exe", tempfile, ""))
     End Sub
 
-    ' Freisteller reads only picture extensions, so the hand-over is the BMP tempbmp.
+    ' Freisteller reads and writes back by extension; a PNG keeps the cut-out's transparency.
     Private Sub ObjekteImBildFreistellen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ObjekteImBildFreistellen.Click
-        BeginInvoke(Sub() über_hilfsprogramm("Freisteller.exe", tempbmp, Chr(34) & tempbmp & Chr(34)))
+        BeginInvoke(Sub() über_hilfsprogramm("Freisteller.exe", temppng, Chr(34) & temppng & Chr(34)))
     End Sub
 
     ''' <summary>

@@ -595,7 +595,7 @@ Partial Module allgemeines
             If bildtext.Visible And aktiv Then
                 bildtext.Close()
             End If
-            Hauptfenster.ebenenmanager.Focus()
+            If Not .textangabe.Checked Then Hauptfenster.ebenenmanager.Focus()
             .bearbeitung_speichern.Enabled = aktiv
         End With
     End Sub
