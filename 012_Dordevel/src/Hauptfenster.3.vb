@@ -19,32 +19,43 @@ Partial Class Hauptfenster
         restauriere_fenster(aktuelles_fenster, info(aktuelles_fenster).fe_undozaehler)
     End Sub
 
+    ''' <summary>
+    ''' Shows a dialog that reworks the current picture. Mono raises no Load for a dialog shown a
+    ''' second time (its preview was disposed on closing) and no GotFocus in the picture window
+    ''' afterwards: each time a new dialog, and a changed picture makes Speichern usable.
+    ''' </summary>
+    Private Sub bilddialog(ByVal dialog As Form)
+        dialog.ShowDialog()
+        dialog.Dispose()
+        If info(aktuelles_fenster).fe_geändert Then malfenster().bild_geändert(False)
+    End Sub
+
     Private Sub BildEinramenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BildEinramenToolStripMenuItem.Click
-        einramen.ShowDialog()
+        bilddialog(einramen)
     End Sub
 
     Private Sub InSchwarzWeißBildWandeln_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InSchwarzWeißBildWandeln.Click
-        Schwarz_weiss.ShowDialog()
+        bilddialog(Schwarz_weiss)
     End Sub
 
     Private Sub FarbenErsetzen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FarbenErsetzen.Click
-        farben_ersetzen.ShowDialog()
+        bilddialog(farben_ersetzen)
     End Sub
 
     Private Sub farbaendern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles farbaendern.Click
-        farbaenderung.ShowDialog()
+        bilddialog(farbaenderung)
     End Sub
 
     Private Sub HKG_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HKG.Click
-        hkg_form.ShowDialog()
+        bilddialog(hkg_form)
     End Sub
 
     Private Sub DatenformatÄndern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DatenformatÄndern.Click
-        datenformate.ShowDialog()
+        bilddialog(datenformate)
     End Sub
 
     Private Sub BildEntzerrenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BildEntzerrenToolStripMenuItem.Click
-        entzerren_breite_höhe.ShowDialog()
+        bilddialog(entzerren_breite_höhe)
     End Sub
 
     Private Sub BildSpiegelnToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BildSpiegelnToolStripMenuItem.Click

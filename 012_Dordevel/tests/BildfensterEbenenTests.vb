@@ -28,20 +28,27 @@ Public Class BildfensterEbenenTests
     <Fact>
     Public Sub Ansicht_zeigt_das_Bild_nach_dem_Dialog()
         hf.malgruppe.Visible = False
-        schreibe_bild(tempfile, 20, 20, Color.Gray)
-        neues_fenster("")
+        Dim pfad As String = IO.Path.Combine(IO.Path.GetTempPath, "hkg.bmp")
+        schreibe_bild(pfad, 20, 20, Color.Gray)
+        hf.oeffne_bild(pfad)
         Dim f As Bildfenster = fensterobjekt(aktuelles_fenster)
         f.Focus()
-        bei_dialog(Of hkg_form)(Sub(d)
-                                    d.helligkeit_wert.Text = "50"
-                                    ereignis(d.helligkeit, "MouseUp", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
-                                    d.ok.PerformClick()
-                                End Sub)
-        hf.HKG.PerformClick()
-        Application.DoEvents()
-        Dim neu As Color = bilder(info(aktuelles_fenster).fe_bild).GetPixel(15, 15)
-        Assert.NotEqual(Color.Gray.ToArgb, neu.ToArgb)
-        Assert.Equal(neu.ToArgb, CType(f.inhalt.Image, Bitmap).GetPixel(15, 15).ToArgb)
+        ' Twice: the second time is a new dialog; after each the view and Speichern follow.
+        For Each wert As String In New String() {"50", "-30"}
+            Dim alt As Integer = bilder(info(aktuelles_fenster).fe_bild).GetPixel(15, 15).ToArgb
+            bei_dialog(Of hkg_form)(Sub(d)
+                                        d.helligkeit_wert.Text = wert
+                                        ereignis(d.helligkeit, "MouseUp", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+                                        d.ok.PerformClick()
+                                    End Sub)
+            hf.HKG.PerformClick()
+            Application.DoEvents()
+            Dim neu As Color = bilder(info(aktuelles_fenster).fe_bild).GetPixel(15, 15)
+            Assert.NotEqual(alt, neu.ToArgb)
+            Assert.Equal(neu.ToArgb, CType(f.inhalt.Image, Bitmap).GetPixel(15, 15).ToArgb)
+            Assert.True(hf.speichern.Enabled)
+        Next
+        IO.File.Delete(pfad)
     End Sub
 
     ''' <summary>
