@@ -504,6 +504,7 @@ Partial Public Class Bildfenster
     End Sub
 
     Private Sub SpeichernUnter_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SpeichernUnterToolStripMenuItem.Click, SpeichernUnterToolStripMenuItem1.Click
+        If Not registriert Then Exit Sub
         Dim b As Bitmap = auswahl_bild()
         If b Is Nothing Then Exit Sub
         Using d As New SaveFileDialog

@@ -153,6 +153,16 @@ Partial Class Hauptfenster
     Private Sub muster_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Ellipse_s.Click, Rechteck_s.Click, Polygon_s.Click, Kurve_S.Click
         If CType(sender, ToolStripButton).Checked Then Musterwahl.ShowDialog()
     End Sub
+
+    ''' <summary>
+    ''' Line, text and border colour: the drawing reads the button's BackColor. Randfarbe switches
+    ''' the border on and off; its colour is asked when it goes on.
+    ''' </summary>
+    Private Sub farbe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles linienfarbe.Click, textart_farbe.Click, randfarbe.Click
+        If sender Is randfarbe And Not randfarbe.Checked Then Exit Sub
+        ColorDialog1.Color = CType(sender, ToolStripButton).BackColor
+        If ColorDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then CType(sender, ToolStripButton).BackColor = ColorDialog1.Color
+    End Sub
 #End Region
 
 End Class

@@ -101,6 +101,7 @@ Partial Class Hauptfenster
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog()
         Me.SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog()
         Me.PrintDialog1 = New System.Windows.Forms.PrintDialog()
+        Me.ColorDialog1 = New System.Windows.Forms.ColorDialog()
         Me.PrintDocument1 = New System.Drawing.Printing.PrintDocument()
         Me.werkzeugleiste = New System.Windows.Forms.ToolStrip()
         Me.neues_bild = New System.Windows.Forms.ToolStripButton()
@@ -1391,6 +1392,7 @@ Partial Class Hauptfenster
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
     Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
+    Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
     Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
     Friend WithEvents werkzeugleiste As System.Windows.Forms.ToolStrip
     Friend WithEvents neues_bild As System.Windows.Forms.ToolStripButton

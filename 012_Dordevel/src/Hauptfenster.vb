@@ -306,10 +306,11 @@ Public Class Hauptfenster
     End Sub
 
     ''' <summary>
-    ''' Pastes the clipboard picture into the current window, to be placed with the mouse.
+    ''' Pastes the clipboard picture into the current window, to be placed with the mouse. Under
+    ''' Mono the clipboard can report a picture that GetImage doesn't give; then nothing happens.
     ''' </summary>
     Private Sub EinfügenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EinfügenToolStripMenuItem.Click
-        If Not Clipboard.ContainsImage Or MdiChildren.Length = 0 Then Exit Sub
+        If Clipboard.GetImage Is Nothing Or MdiChildren.Length = 0 Then Exit Sub
         zwischenausschnitt = New Bitmap(Clipboard.GetImage)
         neubild_geholt = True
         zwischenablage_geholt = True
@@ -317,7 +318,7 @@ Public Class Hauptfenster
     End Sub
 
     Private Sub EinfügenAlsNeuesBildToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EinfügenAlsNeuesBildToolStripMenuItem.Click
-        If Not Clipboard.ContainsImage Then Exit Sub
+        If Clipboard.GetImage Is Nothing Then Exit Sub
         Clipboard.GetImage.Save(tempfile, Imaging.ImageFormat.Bmp)
         neues_fenster("")
         rette_fenster(aktuelles_fenster, 0)
@@ -348,6 +349,33 @@ Public Class Hauptfenster
             Next
         Next
         DrehenNachBezugslinieToolStripMenuItem.Checked = False
+    End Sub
+
+    ''' <summary>
+    ''' One tool at a time: a tool switched on switches the other tools off. Parallele and
+    ''' Radiergummi change how the chosen painting tool draws, so they stay as they are.
+    ''' </summary>
+    Private Sub werkzeug_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles auswahltool.CheckedChanged, feste_auswahl_ok.CheckedChanged, ellipsenauswahl.CheckedChanged, lasso1.CheckedChanged, normal.CheckedChanged, heften.CheckedChanged, texteingabe.CheckedChanged, masstabbutton.CheckedChanged, Zickzack.CheckedChanged, bemassung.CheckedChanged, farbtest.CheckedChanged, Vignette_E.CheckedChanged, Vignette_R.CheckedChanged, freihand.CheckedChanged, pinsel.CheckedChanged, Sprühdoose.CheckedChanged, linienzug.CheckedChanged, kurve.CheckedChanged, kurve_gefüllt.CheckedChanged, Kurve_S.CheckedChanged, auswählen.CheckedChanged, lasso.CheckedChanged, textangabe.CheckedChanged, eimer.CheckedChanged, kreis.CheckedChanged, Ellipse_s.CheckedChanged, gefüllte_ellipse.CheckedChanged, rechteck.CheckedChanged, Rechteck_s.CheckedChanged, gefülltes_rechteck.CheckedChanged, Poli.CheckedChanged, Polygon_s.CheckedChanged, farbprobe.CheckedChanged, ebene_verschieben.CheckedChanged, klonpinsel.CheckedChanged
+        If Not CType(sender, ToolStripButton).Checked Then Exit Sub
+        For Each leiste As ToolStrip In New ToolStrip() {auswahlwerkzeug, malwerkzeug, wkzg}
+            For Each knopf As ToolStripItem In leiste.Items
+                If knopf IsNot sender And knopf IsNot parallele And knopf IsNot radiergummi And TypeOf knopf Is ToolStripButton Then CType(knopf, ToolStripButton).Checked = False
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Zoomen: the view size in percent, handed to the current window through its neuegröße.
+    ''' </summary>
+    Private Sub zoomen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles zoomen.Click
+        If MdiChildren.Length = 0 Then Exit Sub
+        zahleingabe.Text = "Ansicht zoomen"
+        zahleingabe.überschrift.Text = "Ansichtsgröße"
+        zahleingabe.wert.Text = info(aktuelles_fenster).fe_ansicht.ToString
+        zahleingabe.einheit.Text = "%"
+        If zahleingabe.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+        CType(fensterobjekt(aktuelles_fenster), Bildfenster).neuegröße.Text = ""
+        CType(fensterobjekt(aktuelles_fenster), Bildfenster).neuegröße.Text = zahleingabe.wert.Text
     End Sub
 
     ''' <summary>
