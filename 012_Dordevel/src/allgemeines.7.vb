@@ -218,6 +218,21 @@ Partial Module allgemeines
     End Function 'lässt ein bild drehen, Füllfarbe muss angegeben werden
 
     ''' <summary>
+    ''' The picture mirrored left to right (horizontal) or top to bottom, drawn anew onto three
+    ''' corner points: libgdiplus's RotateFlip leaves a bitmap that was drawn on unchanged (Mono).
+    ''' </summary>
+    Function gespiegelt(ByVal bild As Image, ByVal horizontal As Boolean) As Bitmap
+        Dim w As Integer = bild.Width
+        Dim h As Integer = bild.Height
+        Dim ecken() As PointF = {New PointF(0, h), New PointF(w, h), New PointF(0, 0)}
+        If horizontal Then ecken = New PointF() {New PointF(w, 0), New PointF(0, 0), New PointF(w, h)}
+        gespiegelt = New Bitmap(w, h)
+        Using g As Graphics = Graphics.FromImage(gespiegelt)
+            g.DrawImage(bild, ecken)
+        End Using
+    End Function
+
+    ''' <summary>
     ''' True makes the scanner and text editor topmost, ticks layout1.oben and focuses the window
     ''' current after the dialog; False undoes the first three. PerformClick runs only when the box
     ''' differs, so each call toggles it at most once.

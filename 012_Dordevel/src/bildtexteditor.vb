@@ -26,9 +26,8 @@ Public Class bildtexteditor
         Dim neue_groesse As Single = allgemeines.neue_fontgröße(f)
 
         'Schriftart/stil
-        Using h As New Font(fontname, neue_groesse, fs, GraphicsUnit.Pixel)
-          .Font = h
-        End Using
+        ' The TextBox keeps its font: Mono measures it again later and throws on a disposed one.
+        .Font = New Font(fontname, neue_groesse, fs, GraphicsUnit.Pixel)
       End Using
 
     End With

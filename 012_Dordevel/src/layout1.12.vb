@@ -437,6 +437,7 @@ Partial Public Class layout1
                     While zählvar <= 5000
                         layout_feld(zählvar).art = ""
                         If layout_feld(zählvar).bild IsNot Nothing Then layout_feld(zählvar).bild.Dispose()
+                        layout_feld(zählvar).bild = Nothing
                         zählvar += 1
                     End While
 
@@ -805,6 +806,7 @@ Partial Public Class layout1
                     While zählvar <= 5000
                         layout_feld(zählvar).art = ""
                         If layout_feld(zählvar).bild IsNot Nothing Then layout_feld(zählvar).bild.Dispose()
+                        layout_feld(zählvar).bild = Nothing
                         zählvar += 1
                     End While
                     male_vorschau()

@@ -107,7 +107,8 @@ Partial Public Class layout1
         If momentane_auflösungx = 0 Then momentane_auflösungx = 96 : momentane_auflösungy = 96
         If druckseite.Width = 0 Then Stelle_Seite_ein()
         'bitmap laden
-        Dim bm As New System.Drawing.Bitmap(CInt(druckseite.Width * fenstermasstab), CInt(druckseite.Height * fenstermasstab), PixelFormat.Format24bppRgb)
+        ' Not Format24bppRgb: Mono shows such a bitmap blank in the PictureBox.
+        Dim bm As New System.Drawing.Bitmap(CInt(druckseite.Width * fenstermasstab), CInt(druckseite.Height * fenstermasstab), PixelFormat.Format32bppArgb)
         ' The preview bitmap is the page size times the zoom, and it is released when the window
         ' closes.
         vorschau.Image = bm
@@ -321,13 +322,13 @@ Partial Public Class layout1
         kl = layout_feld(platz).kleines_bild
         Select Case hor
             Case "horizontal"
-                bm.RotateFlip(RotateFlipType.RotateNoneFlipX)
-                kl.RotateFlip(RotateFlipType.RotateNoneFlipX)
+                bm = gespiegelt(bm, True)
+                kl = gespiegelt(kl, True)
             Case "vertikal"
-                ' A 180 degree rotation followed by a horizontal flip gives a vertical mirror
-                ' image. The size does not change, so breite and höhe are not updated.
-                bm.RotateFlip(RotateFlipType.Rotate180FlipX)
-                kl.RotateFlip(RotateFlipType.Rotate180FlipX)
+                ' A vertical mirror image. The size does not change, so breite and höhe are not
+                ' updated.
+                bm = gespiegelt(bm, False)
+                kl = gespiegelt(kl, False)
         End Select
         layout_feld(platz).bild = bm
         layout_feld(platz).kleines_bild = kl

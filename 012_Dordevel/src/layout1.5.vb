@@ -324,7 +324,8 @@ Partial Public Class layout1
             papierformat.Text = .PaperSize.PaperName
 
             ' Both products must be at least 1, or the Bitmap constructor throws.
-            Dim Temp As New System.Drawing.Bitmap(druckseite.Width * fenstermasstab, druckseite.Height * fenstermasstab, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+            ' Not Format24bppRgb: Mono shows such a bitmap blank in the PictureBox.
+            Dim Temp As New System.Drawing.Bitmap(druckseite.Width * fenstermasstab, druckseite.Height * fenstermasstab, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
             vorschau.Image = Temp
 
         End With

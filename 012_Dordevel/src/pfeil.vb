@@ -138,10 +138,11 @@ Public Class pfeil
                 pathpoints(i).Y = pathpoints(i).Y - path.GetBounds.Y + randbreite + 10
             Next
         Else
-            ' This relies on the path holding exactly the seven polygon points in the same order.
+            ' The path holds the seven polygon points in the same order; under Mono it closes
+            ' with the first point again (8 points), so the index wraps round the seven.
             For i = 0 To pathpoints.Length - 1
-                pathpoints(i).X = points(i).X + randbreite + 10
-                pathpoints(i).Y = points(i).Y + randbreite + 10
+                pathpoints(i).X = points(i Mod points.Length).X + randbreite + 10
+                pathpoints(i).Y = points(i Mod points.Length).Y + randbreite + 10
 
             Next
         End If

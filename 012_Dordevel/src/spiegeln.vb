@@ -38,11 +38,10 @@ Public Class spiegeln
                                 grafik.DrawImage(ebenen(nr).bild, rec, ausschn, GraphicsUnit.Pixel)
                             End Using
                             If horizontal.Checked Then
-                                tb.RotateFlip(RotateFlipType.RotateNoneFlipX)
+                                tb = gespiegelt(tb, True)
                             Else
-                                ' Rotating 180 degrees and then flipping X equals flipping Y, so
-                                ' this branch is the vertical mirror.
-                                tb.RotateFlip(RotateFlipType.Rotate180FlipX)
+                                ' This branch is the vertical mirror.
+                                tb = gespiegelt(tb, False)
                             End If
                             ' Only the bottom layer keeps the background colour; on every higher
                             ' layer all pixels of that colour become transparent so lower layers
@@ -80,9 +79,9 @@ Public Class spiegeln
                                     td.Dispose()
                                 End If
                                 If horizontal.Checked Then
-                                    lndb.RotateFlip(RotateFlipType.RotateNoneFlipX)
+                                    lndb = gespiegelt(lndb, True)
                                 Else
-                                    lndb.RotateFlip(RotateFlipType.Rotate180FlipX)
+                                    lndb = gespiegelt(lndb, False)
                                 End If
                                 If i > 0 Then lndb.MakeTransparent(hc)
                                 sp(i) = New Bitmap(lndb)

@@ -108,8 +108,10 @@ Public Class stapeldruck
 
 
                         'dpi Bild
-                        hauflösung = bildobj.HorizontalResolution
-                        vauflösung = bildobj.VerticalResolution
+                        ' libgdiplus gives 0 dpi for a BMP or a JPEG without density (Windows 96):
+                        ' such a picture prints at screen resolution.
+                        hauflösung = If(bildobj.HorizontalResolution > 0, bildobj.HorizontalResolution, 96)
+                        vauflösung = If(bildobj.VerticalResolution > 0, bildobj.VerticalResolution, 96)
 
                         'Faktor Auflösung berechnen
                         faktorx = hdpi / hauflösung
@@ -225,8 +227,10 @@ Public Class stapeldruck
 
 
                         'dpi Bild
-                        hauflösung = bildobj.HorizontalResolution
-                        vauflösung = bildobj.VerticalResolution
+                        ' libgdiplus gives 0 dpi for a BMP or a JPEG without density (Windows 96):
+                        ' such a picture prints at screen resolution.
+                        hauflösung = If(bildobj.HorizontalResolution > 0, bildobj.HorizontalResolution, 96)
+                        vauflösung = If(bildobj.VerticalResolution > 0, bildobj.VerticalResolution, 96)
 
                         'Faktor Auflösung berechnen
                         faktorx = hdpi / hauflösung
