@@ -84,7 +84,7 @@ Public Class MonoStellenTests
     Public Sub Bild_spiegeln_und_im_Layout_spiegeln()
         ' The picture is black in its top left quarter and red elsewhere.
         Dim f As Bildfenster = fenster(60, 40, True)
-        hf.ebenenmanager.Items(0).Selected = True
+        hf.neueebene.PerformClick()
         hf.auswählen.Checked = True
         ziehen(f, New Point(0, 0), New Point(59, 39))
         hf.auswählen.Checked = False
