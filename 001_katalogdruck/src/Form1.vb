@@ -78,7 +78,7 @@ Public Class Form1
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs) Handles PrintDocument1.PrintPage
         lade_seite(seitenzähler)
-        male_seite(seitenzähler, e)
+        male_seite(seitenzähler, e, True)
         seitenzähler += 1
         e.HasMorePages = seitenzähler < Layoutliste.Items.Count
     End Sub
@@ -130,17 +130,20 @@ Public Class Form1
     ''' Zeichnet die geladene Seite mit dem Druckcode des Layouteditors, darüber die Seitenzahl
     ''' nach den Einstellungen aus Seite_einrichten.
     ''' </summary>
-    Friend Sub male_seite(ByVal nr As Integer, ByVal e As PrintPageEventArgs)
+    Friend Sub male_seite(ByVal nr As Integer, ByVal e As PrintPageEventArgs, Optional ByVal gedruckt As Boolean = False)
         layoutseite.PrintDocument1_PrintPage(layoutseite.PrintDocument1, e)
         If Seiten.Checked Then
             'der Layoutdruck rechnet in Pixeln, MarginBounds ist in Druckereinheiten
             e.Graphics.PageUnit = GraphicsUnit.Display
+            Dim rahmen As RectangleF = e.MarginBounds
+            'Mono setzt gedruckten Text (DrawString) in Punkten statt in der Seiteneinheit: beim Druck in Punkten zeichnen (1/100 Zoll * 0,72), unter Windows dieselbe Stelle
+            If gedruckt Then e.Graphics.PageUnit = GraphicsUnit.Point : rahmen = New RectangleF(rahmen.X * 0.72F, rahmen.Y * 0.72F, rahmen.Width * 0.72F, rahmen.Height * 0.72F)
             Dim format As New StringFormat
             format.Alignment = If(AlignLeft, StringAlignment.Near, If(AlignCenter, StringAlignment.Center, StringAlignment.Far))
             format.LineAlignment = If(AlignTop, StringAlignment.Near, StringAlignment.Far)
             'ohne gewählte Schrift (Mono kennt "Times New Roman" meist nicht) die Standardschrift
             Dim schrift As New Font(If(Selfont, Font.Name), FontSize, TextStyle)
-            e.Graphics.DrawString(VdsCaption & (Schrstart + nr * FontWidth) & NdsCaption, schrift, New SolidBrush(schrfarb), e.MarginBounds, format)
+            e.Graphics.DrawString(VdsCaption & (Schrstart + nr * FontWidth) & NdsCaption, schrift, New SolidBrush(schrfarb), rahmen, format)
         End If
     End Sub
 End Class

@@ -134,4 +134,27 @@ Public Class KatalogdruckTests
             Assert.True(Enumerable.Range(0, 400).Any(Function(x) bild.GetPixel(x, 200).R > 200 AndAlso bild.GetPixel(x, 200).G < 100))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Gedruckte_Seitenzahl_unten_rechts_steht_auf_dem_Blatt()
+        ' Nur echter Druck zeigt es (Mono setzt DrawString auf dem Drucker in Punkten): Druck in eine PostScript-Datei, gs macht ein Bild daraus.
+        Dim f As New katalogdruck.Form1
+        f.Layoutliste.Items.Add(mache_layout("a", Color.Blue))
+        Using beantworte(Sub(d)
+                             Dim einrichten As katalogdruck.Seite_einrichten = d
+                             einrichten.Textfarbe.BackColor = Color.Red
+                             einrichten.Ok.PerformClick()
+                         End Sub)
+            f.Seiten.PerformClick()
+        End Using
+        Dim ps As String = IO.Path.Combine(ordner, "druck.ps"), png As String = IO.Path.Combine(ordner, "druck.png")
+        f.PrintDocument1.PrinterSettings.PrintToFile = True
+        f.PrintDocument1.PrinterSettings.PrintFileName = ps
+        f.PrintDocument1.Print() 'wie Drucken nach OK im Druckdialog, der unter Mono "Print to file" wieder abschaltet
+        Process.Start("gs", "-q -dNOPAUSE -dBATCH -sDEVICE=png16m -r100 -sOutputFile=""" & png & """ """ & ps & """").WaitForExit()
+        ' Seitenrand 1 Zoll: die Zahl steht links oberhalb der Ecke (727, 1069) des Blattes (A4 bei 100 dpi).
+        Using bild As New Bitmap(png)
+            Assert.True(Enumerable.Range(0, 120 * 50).Any(Function(i) bild.GetPixel(607 + i Mod 120, 1019 + i \ 120).R > 200 AndAlso bild.GetPixel(607 + i Mod 120, 1019 + i \ 120).G < 100))
+        End Using
+    End Sub
 End Class
