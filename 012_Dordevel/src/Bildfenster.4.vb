@@ -8,6 +8,11 @@ Partial Public Class Bildfenster
                 ' a solid brush in the chosen text colour.
                 If temptext.inhalt = "" Then 'die Brushgröße auffrischen!
                     temptext.brushbezeichner.art = ""
+                    ' The size chosen in the main window, measured in the chosen font, for this new
+                    ' text, also when no click into the picture came before it.
+                    Using f As New Font(CStr(Hauptfenster.ComboBox1.SelectedItem.Name), 12)
+                        neue_fontgröße(f)
+                    End Using
                 End If
                 temptext.inhalt = bearbeite_text(temptext.inhalt, e.KeyChar)
                 If temptext.inhalt > "" Then 'es gibt einen text

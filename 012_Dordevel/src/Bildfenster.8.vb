@@ -77,10 +77,6 @@ Partial Public Class Bildfenster
         End If
         temptext = Nothing
         TextBox1.Text = ""
-        ' The size chosen in the main window, measured in the chosen font, for the next text.
-        Using f As New Font(CStr(Hauptfenster.ComboBox1.SelectedItem.Name), 12)
-            neue_fontgröße(f)
-        End Using
     End Sub
 
     ''' <summary>
@@ -283,9 +279,12 @@ Partial Public Class Bildfenster
                     neubild_geholt = True
                 End If
             ElseIf .texteingabe.Checked Then
+                ' Focus first: GotFocus puts back the text fields kept at LostFocus. On Windows it
+                ' comes before the click, under Mono only with Focus(), so after it a text put
+                ' down here would be lost.
+                Focus()
                 textfeldnummer = text_unter(e.X, e.Y)
                 If textfeldnummer < 0 Then text_ablegen() : mausx = e.X : mausy = e.Y
-                Focus()
             ElseIf .farbtest.Checked Then
                 colneu = bilder(info(i).fe_bild).GetPixel(Math.Min(e.X / z, info(i).fe_width - 1), Math.Min(e.Y / z, info(i).fe_height - 1))
                 farbinfo.ShowDialog()
