@@ -28,7 +28,7 @@ namespace Eimerfüllung
             string[] Args = Environment.GetCommandLineArgs();
             int QuellX, QuellY;
             Color NeueFarbe;
-            if ((Args.Length > 1))
+            if (Args.Length > 1)
             {
                 QuellX = Conversions.ToInteger(Args[1]);
                 QuellY = Conversions.ToInteger(Args[2]);
@@ -69,10 +69,10 @@ namespace Eimerfüllung
         {
             // The colour at the start pixel is the one the fill replaces; if it already equals the
             // fill colour there is nothing to change and the loop would find no matches.
-            int neuecol = bmp.GetPixel(x, y).ToArgb();
+            int startfarbe = bmp.GetPixel(x, y).ToArgb();
 
-            int alteFarbe = col.ToArgb();
-            if (neuecol == alteFarbe)
+            int fuellfarbe = col.ToArgb();
+            if (startfarbe == fuellfarbe)
             {
                 return;
             }
@@ -82,19 +82,19 @@ namespace Eimerfüllung
 
             // Pixel count; checked so that a width times height overflow throws instead of giving
             // a short buffer.
-            int Flaeche = checked((BreiteBitmap * HoeheBitmap));
+            int Flaeche = checked(BreiteBitmap * HoeheBitmap);
 
             // BitmapData-Objekt zaubern
             BitmapData BilddatenLocked = bmp.LockBits(new Rectangle(0, 0, BreiteBitmap, HoeheBitmap), ImageLockMode.ReadWrite, PixelFormat.Format32bppArgb);
             Stack<int> offset = new Stack<int>();
             // One int per pixel works because LockBits asked for Format32bppArgb, so each pixel is
             // four bytes in the same ARGB layout as ToArgb().
-            int[] ziel = new int[checked((Flaeche - 1 + 1))];        // Bitmapdaten aus "BitmapData" in "ziel" kopieren
+            int[] ziel = new int[Flaeche];        // Bitmapdaten aus "BitmapData" in "ziel" kopieren
             Marshal.Copy(BilddatenLocked.Scan0, ziel, 0, Flaeche);
-            int loc = checked((x + y * BreiteBitmap));         // Ausgangspunkt
+            int loc = x + y * BreiteBitmap;         // Ausgangspunkt
             // Each pixel is recoloured before it is pushed, so it no longer matches and can never
             // be pushed twice; the stack therefore never holds more than the pixel count.
-            ziel[loc] = alteFarbe;                             // Ausgangspunkt optisch als gefärlbt markieren
+            ziel[loc] = fuellfarbe;                             // Ausgangspunkt optisch als gefärlbt markieren
             offset.Push(loc);                                  // Ausgangspunkt zur Verarbeitungsliste (push) anfügen
 
             do
@@ -103,32 +103,32 @@ namespace Eimerfüllung
 
                 // Neighbour above; rows below index BreiteBitmap have none. Example with width 10:
                 // loc 23 is x 3, y 2, and the pixel above is 13.
-                if ((loc >= BreiteBitmap) && ((ziel[checked((loc - BreiteBitmap))] == neuecol)))
+                if (loc >= BreiteBitmap && ziel[loc - BreiteBitmap] == startfarbe)
                 {
-                    ziel[checked((loc - BreiteBitmap))] = alteFarbe;
-                    offset.Push(checked((loc - BreiteBitmap)));
+                    ziel[loc - BreiteBitmap] = fuellfarbe;
+                    offset.Push(loc - BreiteBitmap);
                 }
                 // Neighbour below, only while it stays inside the buffer.
-                if ((checked((loc + BreiteBitmap)) < Flaeche) && (ziel[checked((loc + BreiteBitmap))] == neuecol))
+                if (loc + BreiteBitmap < Flaeche && ziel[loc + BreiteBitmap] == startfarbe)
                 {
-                    ziel[checked((loc + BreiteBitmap))] = alteFarbe;
-                    offset.Push(checked((loc + BreiteBitmap)));
+                    ziel[loc + BreiteBitmap] = fuellfarbe;
+                    offset.Push(loc + BreiteBitmap);
                 }
                 // Left neighbour only when not in column 0, so the fill does not wrap onto the end
                 // of the previous row.
-                if (((loc % BreiteBitmap) > 0) && ziel[checked((loc - 1))] == neuecol)
+                if (loc % BreiteBitmap > 0 && ziel[loc - 1] == startfarbe)
                 {
-                    ziel[checked((loc - 1))] = alteFarbe;
-                    offset.Push(checked((loc - 1)));
+                    ziel[loc - 1] = fuellfarbe;
+                    offset.Push(loc - 1);
                 }
                 // Right neighbour only when not in the last column, so the fill does not wrap onto
                 // the start of the next row.
-                if (((loc % BreiteBitmap) < checked((BreiteBitmap - 1))) && (ziel[checked((loc + 1))] == neuecol))
+                if (loc % BreiteBitmap < BreiteBitmap - 1 && ziel[loc + 1] == startfarbe)
                 {
-                    ziel[checked((loc + 1))] = alteFarbe;
-                    offset.Push(checked((loc + 1)));
+                    ziel[loc + 1] = fuellfarbe;
+                    offset.Push(loc + 1);
                 }
-            } while (!(offset.Count <= 0));
+            } while (offset.Count > 0);
 
             // im Zielbild werden alle gefüllten Flächen mit der neuen Farbe gefärbt
             Marshal.Copy(ziel, 0, BilddatenLocked.Scan0, ziel.Length);
