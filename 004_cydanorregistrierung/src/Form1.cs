@@ -147,40 +147,7 @@ namespace cydanor_registrierung {
         public Form1() : 
                 base() {
             this.Load += new System.EventHandler(this.Form1_Load);
-            __ENCAddToList(this);
             this.InitializeComponent();
-        }
-        
-        private static global::System.Collections.Generic.List<global::System.WeakReference> __ENCList = new global::System.Collections.Generic.List<global::System.WeakReference>();
-        
-        [System.Diagnostics.DebuggerNonUserCode()]
-        private static void __ENCAddToList(object value) {
-            global::System.Collections.Generic.List<global::System.WeakReference> list = global::cydanor_registrierung.Form1.__ENCList;
-            bool lockTaken = false;
-            try {
-                global::System.Threading.Monitor.Enter(list, ref lockTaken);
-                if ((global::cydanor_registrierung.Form1.__ENCList.Count == global::cydanor_registrierung.Form1.__ENCList.Capacity)) {
-                    int num = 0;
-                    int num1 = (global::cydanor_registrierung.Form1.__ENCList.Count - 1);
-                    for (int i = 0; (i <= num1); i = (i + 1)) {
-                        global::System.WeakReference element = global::cydanor_registrierung.Form1.__ENCList[i];
-                        if (element.IsAlive) {
-                            if ((i != num)) {
-                                global::cydanor_registrierung.Form1.__ENCList[num] = global::cydanor_registrierung.Form1.__ENCList[i];
-                            }
-                            num = (num + 1);
-                        }
-                    }
-                    global::cydanor_registrierung.Form1.__ENCList.RemoveRange(num, (global::cydanor_registrierung.Form1.__ENCList.Count - num));
-                    global::cydanor_registrierung.Form1.__ENCList.Capacity = global::cydanor_registrierung.Form1.__ENCList.Count;
-                }
-                global::cydanor_registrierung.Form1.__ENCList.Add(new global::System.WeakReference(value));
-            }
-            finally {
-                if (lockTaken) {
-                    global::System.Threading.Monitor.Exit(list);
-                }
-            }
         }
         
         /// <summary>
