@@ -64,7 +64,7 @@ Partial Public Class layout1
             ' realmasstab; from 1155680 it has the pcz header. From 1155681, text has a brush
             ' descriptor, and from 1155682 shapes have font_textrand. The reads below must follow
             ' this order exactly.
-            If dateikopf >= 1155677 And dateikopf <= 1155682 Then
+            If dateikopf >= layoutkennung And dateikopf <= 1155682 Then
                 layoutkopf.anzahl_einträge = Layoutin.ReadInt32
                 lef = Layoutin.ReadInt32
                 layoutkopf.hintergrundfarbe = Color.FromArgb(lef)
