@@ -826,10 +826,9 @@ Public Class Form1
     End Sub
 
     Private Sub PrintDocument1_PrintPage(sender As Object, e As Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
-        ' e.Graphics belongs to the print controller, which still needs it after this page.
-        Dim g As Graphics = e.Graphics
         Dim druckbild As Bitmap = PictureBox1.Image
-        g.DrawImage(druckbild, New Point(0, 0))
+        ' e.Graphics is not disposed here: the print controller still needs it after this page.
+        e.Graphics.DrawImage(druckbild, New Point(0, 0))
     End Sub
 
     ''' <summary>
