@@ -288,7 +288,8 @@ Partial Public Class Bildfenster
                         ' Speicherinfo auf dem Bild holen:
                         If zw.xaufl <= 0 Then zw.xaufl = momentane_auflösungx
                         If zw.yaufl <= 0 Then zw.yaufl = momentane_auflösungy
-                        ' libgdiplus reports 0 dpi for a file without a stored resolution.
+                        ' A file without a stored resolution (libgdiplus reports 0 dpi) takes the one
+                        ' found above, else 96.
                         If aufl_x <= 0 Then aufl_x = If(zw.xaufl > 0, zw.xaufl, 96)
                         If aufl_y <= 0 Then aufl_y = If(zw.yaufl > 0, zw.yaufl, 96)
                         .fe_xaufl = aufl_x
