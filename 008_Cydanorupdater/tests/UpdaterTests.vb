@@ -54,8 +54,9 @@ Public Class Updatelauf
     End Sub
 
     ' Starts the updater, closes its message boxes till Cydanor 2 is installed, then clicks the button at x (Schließen 171).
+    ' It runs in bin/, as when Cydanor 2 starts it from its own folder: the Cydanor 2 it starts inherits that folder and finds its ./cursors there.
     Public Function Lauf(args As String, x As Integer) As Boolean
-        Dim p As Process = Start("mono", """" & Ordner & "/upd/Cydanor_updater.exe"" " & args)
+        Dim p As Process = Process.Start(New ProcessStartInfo("mono", """" & Ordner & "/upd/Cydanor_updater.exe"" " & args) With {.UseShellExecute = False, .WorkingDirectory = Wurzel & "/bin"})
         Dim fertig As Boolean = False
         For i = 1 To 120
             If p.HasExited Then Exit For
