@@ -7,6 +7,7 @@ Public Class Seite_einrichten
         For i = 0 To installedFonts.Families.Count - 1
             Me.Fonts.Items.Add(installedFonts.Families(i).Name)
         Next
+        installedFonts.Dispose()
         Me.Fonts.SelectedItem = "Times New Roman"
         'Liste Schriftgröße füllen mit Werten von 6 bis 128
         For i = 6 To 128
