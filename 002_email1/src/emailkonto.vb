@@ -27,6 +27,7 @@ Public Class emailkonto
             schluessel = reg.GetValue("sl")
             ' The "sl" value is the combo index: 0 = Keine, 1 = SSL.
             ssl.SelectedIndex = schluessel
+            reg.Close()
         End If
         'Listview alphabetisch ordnen
         Dim listarray(ListView1.Items.Count - 1) As String
@@ -103,6 +104,7 @@ Public Class emailkonto
                                 schluessel = reg.GetValue("sl")
                             Else : schluessel = 0
                             End If
+                            reg.Close()
                             Form1.mailer.Enabled = True
                             Me.Close()
                         Else
