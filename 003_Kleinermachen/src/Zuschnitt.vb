@@ -78,7 +78,7 @@ Public Class Zuschnitt
                 End With
             End If
 
-            If e.Y - Panel1.VerticalScroll.Value - ToolStrip1.Height < 50 Then
+            If e.Y - Panel1.VerticalScroll.Value < 50 Then
                 With Panel1
                     Dim sp As Integer = .VerticalScroll.Value - 20
                     sp = Math.Max(0, sp)
@@ -140,6 +140,7 @@ Public Class Zuschnitt
                         .Width = Math.Max(e.X - .Left, 21)
                         .Height = Math.Max(e.Y - .Top, 21)
                         .Width = Math.Min(.Width, PictureBox1.Image.Width - .Left)
+                        .Height = Math.Min(.Height, PictureBox1.Image.Height - .Top)
 
                     Case "Rechte obere Ecke"
                         .Width = Math.Max(21, e.X - .Left)
@@ -209,7 +210,9 @@ Public Class Zuschnitt
             With e.Graphics
                 Dim Rahmen As New Pen(Color.LightPink, 2)
                 .DrawRectangle(Rahmen, Ausschnitt)
-                .FillRectangle(New SolidBrush(Color.FromArgb(100, Color.LightGray)), Ausschnitt)
+                Dim Fuellung As New SolidBrush(Color.FromArgb(100, Color.LightGray))
+                .FillRectangle(Fuellung, Ausschnitt)
+                Fuellung.Dispose()
                 Rahmen.Dispose()
             End With
         End If
@@ -231,6 +234,7 @@ Public Class Zuschnitt
         With Graphics.FromImage(Image1)
             .DrawImage(PictureBox1.Image, New Rectangle(0, 0, Image1.Width,
                                                         Image1.Height), Ausschnitt, GraphicsUnit.Pixel)
+            .Dispose()
         End With
         PictureBox1.Image = Image1
         ' A zero size hides the frame in Paint; X and Y keep their old values.
@@ -282,7 +286,7 @@ Public Class Zuschnitt
                 If Dr = Windows.Forms.DialogResult.OK And .FileName > "" Then
 
                     Dim Endung As String = Path.GetExtension(.FileName)
-                    ' The extension picks the format; any other extension writes no file.
+                    ' The extension picks the format; any other extension writes no file and leaves the picture unsaved.
                     Select Case Endung.ToUpper
                         Case ".BMP"
                             Bild1.Save(.FileName, Imaging.ImageFormat.Bmp)
@@ -290,6 +294,8 @@ Public Class Zuschnitt
                             Bild1.Save(.FileName, Imaging.ImageFormat.Jpeg)
                         Case ".TIFF", ".TIF"
                             Bild1.Save(.FileName, Imaging.ImageFormat.Tiff)
+                        Case Else
+                            Return
                     End Select
                     Speichern.Enabled = False
                     Gespeichert = True
@@ -311,9 +317,9 @@ Public Class Zuschnitt
             If Ergebnis = MsgBoxResult.Yes Then
                 speichere(PictureBox1.Image)
             End If
-            ' Form1 is closed whether or not the user chose to save.
-            Form1.Close()
         End If
+        ' Form1 is closed whether or not the user chose to save.
+        Form1.Close()
     End Sub
 
     Private Sub Speichern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Speichern.Click
