@@ -7,18 +7,18 @@ Public Class geschwingkeit_einstellen
     End Sub
     Private Sub TextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown
         ' Keys not accepted by nursingle are swallowed.
-        If nursingle(e.KeyCode) = False Then
+        If nursingle(e.KeyCode) = False And nursingle(e.KeyData) = False Then
             e.SuppressKeyPress = True
         End If
-        ' A second numpad separator is blocked once the text holds a comma.
-        If e.KeyCode = Keys.Decimal Then
+        ' A second separator is blocked once the text holds a comma.
+        If e.KeyCode = Keys.Decimal Or e.KeyCode = Keys.Oemcomma Then
             If TextBox1.Text.Contains(",") Then
                 e.SuppressKeyPress = True
             End If
         End If
     End Sub
     Private Sub TextBox1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyUp
-        If TextBox1.Text > "" Then
+        If TextBox1.Text > "" AndAlso IsNumeric(TextBox1.Text) Then
             ' Doubling and clamping to 1..20 keeps the slider within its Minimum and Maximum. With
             ' a comma decimal separator, "3,5" gives 7, "15" gives 20 and "0" gives 1.
             Dim value As Single = Math.Max(1, CSng(TextBox1.Text) * 2)
@@ -49,14 +49,14 @@ Public Class geschwingkeit_einstellen
     End Function
 
     Private Sub ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ok.Click
-        If TextBox1.Text > "" Then
+        If TextBox1.Text > "" AndAlso IsNumeric(TextBox1.Text) Then
             ' Seconds become milliseconds, so "2,5" gives 2500. The new interval applies to the
             ' running slideshow.
-            pause = CSng(TextBox1.Text) * 1000
+            pause = Math.Max(500, CSng(TextBox1.Text) * 1000)
             diashow.fototimer.Interval = pause
             Close()
         Else
-            ' An empty box falls back to the shortest interval, half a second.
+            ' An empty box, or one holding only a comma, falls back to the shortest interval, half a second.
             TextBox1.Text = "0,5"
             pause = CSng(TextBox1.Text) * 1000
             diashow.fototimer.Interval = pause
