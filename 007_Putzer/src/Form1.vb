@@ -195,7 +195,7 @@ Public Class Form1
         Dim g As Graphics = e.Graphics
         Dim b1 As New SolidBrush(Color.White)
         g.FillRectangle(b1, New Rectangle(0, 0, Bereichbox.Width, Bereichbox.Height))
-        Dim p As New Pen(New SolidBrush(Color.Black), 1.0F)
+        Dim p As New Pen(Color.Black, 1.0F)
         g.DrawRectangle(p, 2, 2, Trackx.Value + 1, Tracky.Value + 1)
         b1.Dispose()
         p.Dispose()
