@@ -70,6 +70,7 @@ Public Class Form1
                 Dim bArr(CInt(str.Length - 1)) As Byte
                 Dim temp As String = ""
                 Dim k As Integer = str.Read(bArr, 0, CInt(str.Length))
+                str.Close()
                 For i = 0 To k - 1
                     temp = temp & Chr(bArr(i))
                 Next i
@@ -115,6 +116,7 @@ Public Class Form1
                 Dim objReader As StreamReader
                 objReader = New StreamReader(s1 & "\eimerfuellung.txt")
                 Dim version2 As String = objReader.ReadToEnd
+                objReader.Close()
                 If IO.File.Exists(s1 & "\Eimerfüllung.bak") Then : IO.File.Delete(s1 & "\Eimerfüllung.bak") : End If
                 If version2 <> version Then
                     My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Eimerfuellung.exe", s1 & "\Eimerfüllung.bak", "", "", True, 500, True)
@@ -151,6 +153,7 @@ Public Class Form1
                 Dim objReader As StreamReader
                 objReader = New StreamReader(s1 & "\Verzerre.txt")
                 Dim version2 As String = objReader.ReadToEnd
+                objReader.Close()
                 If IO.File.Exists(s1 & "\Verzerre.bak") Then : IO.File.Delete(s1 & "\Verzerre.bak") : End If
                 If version2 <> version Then
                     My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Verzerre.exe", s1 & "\Verzerre.bak", "", "", True, 500, True)
@@ -187,6 +190,7 @@ Public Class Form1
                 Dim objReader As StreamReader
                 objReader = New StreamReader(s1 & "\Putzer.txt")
                 Dim version2 As String = objReader.ReadToEnd
+                objReader.Close()
                 If IO.File.Exists(s1 & "\Putzer.bak") Then : IO.File.Delete(s1 & "\Putzer.bak") : End If
                 If version2 <> version Then
                     My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Putzer.exe", s1 & "\Putzer.bak", "", "", True, 500, True)
@@ -223,6 +227,7 @@ Public Class Form1
                 Dim objReader As StreamReader
                 objReader = New StreamReader(s1 & "\katalogdruck.txt")
                 Dim version2 As String = objReader.ReadToEnd
+                objReader.Close()
                 If IO.File.Exists(s1 & "\katalogdruck.bak") Then : IO.File.Delete(s1 & "\katalogdruck.bak") : End If
                 If version2 <> version Then
                     My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/katalogdruck_registrierung.exe", s1 & "\katalogdruck_registrierung.bak", "", "", True, 500, True)
@@ -266,6 +271,7 @@ Public Class Form1
                 Dim objReader As StreamReader
                 objReader = New StreamReader(s1 & "\Freisteller.txt")
                 Dim version2 As String = objReader.ReadToEnd
+                objReader.Close()
                 If IO.File.Exists(s1 & "\Freisteller.bak") Then : IO.File.Delete(s1 & "\Freisteller.bak") : End If
                 If version2 <> version Then
                     My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Freisteller.exe", s1 & "\Freisteller.bak", "", "", True, 500, True)
@@ -305,6 +311,7 @@ Public Class Form1
                 Dim objReader As StreamReader
                 objReader = New StreamReader(s1 & "\Flächenberechnung.txt")
                 Dim version2 As String = objReader.ReadToEnd
+                objReader.Close()
                 If IO.File.Exists(s1 & "\Flächenberechnung.bak") Then : IO.File.Delete(s1 & "\Flächenberechnung.bak") : End If
                 If version2 <> version Then
                     My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Flaechenberechnung.exe", s1 & "\Flächenberechnung.bak", "", "", True, 500, True)
@@ -344,6 +351,7 @@ Public Class Form1
                 Dim objReader As StreamReader
                 objReader = New StreamReader(s1 & "\Kleiner_machen.txt")
                 Dim version2 As String = objReader.ReadToEnd
+                objReader.Close()
                 If IO.File.Exists(s1 & "\Kleiner_machen.bak") Then : IO.File.Delete(s1 & "\Kleiner_machen.bak") : End If
                 If version2 <> version Then
                     My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Kleiner_machen.exe", s1 & "\Kleiner_machen.bak", "", "", True, 500, True)
@@ -380,6 +388,7 @@ Public Class Form1
                 Dim objReader As StreamReader
                 objReader = New StreamReader(s1 & "\diashow.txt")
                 Dim version2 As String = objReader.ReadToEnd
+                objReader.Close()
                 If IO.File.Exists(s1 & "\Diashow.bak") Then : IO.File.Delete(s1 & "\Diashow.bak") : End If
                 If version2 <> version Then
                     My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/Diashow.exe", s1 & "\Diashow.bak", "", "", True, 500, True)
@@ -415,6 +424,7 @@ Public Class Form1
                 Dim objReader As StreamReader
                 objReader = New StreamReader(s1 & "\email.txt")
                 Dim version2 As String = objReader.ReadToEnd
+                objReader.Close()
                 If IO.File.Exists(s1 & "\email.bak") Then : IO.File.Delete(s1 & "\email.bak") : End If
                 If IO.File.Exists(s1 & "\help\email_hilfe.bak") Then : IO.File.Delete(s1 & "\help\email_hilfe.bak") : End If
                 If IO.File.Exists(s1 & "\progressbarlong.bak") Then : IO.File.Delete(s1 & "\progressbarlong.bak") : End If
@@ -459,6 +469,7 @@ Public Class Form1
                 Dim objReader As StreamReader
                 objReader = New StreamReader(s1 & "\ordner_drehen.txt")
                 Dim version2 As String = objReader.ReadToEnd
+                objReader.Close()
                 If IO.File.Exists(s1 & "\ordner_drehen.bak") Then : IO.File.Delete(s1 & "\ordner_drehen.bak") : End If
                 If version2 <> version Then
                     My.Computer.Network.DownloadFile(My.Settings.Serveradresse & "cydanor/ordner_drehen.exe", s1 & "\ordner_drehen.bak", "", "", True, 500, True)
@@ -566,6 +577,7 @@ Public Class Form1
             Dim datei As IO.StreamReader
             datei = New IO.StreamReader(Application.StartupPath & "\update_version.txt")
             prg_datei = datei.ReadLine
+            datei.Close()
         Else
             prg_datei = "0.0.0"
         End If
