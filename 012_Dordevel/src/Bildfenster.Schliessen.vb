@@ -193,7 +193,7 @@ Partial Public Class Bildfenster
                     Else
                         aktuelles_fenster = Tag
                         Hauptfenster.SpeichernUnterAktuellesBildToolStripMenuItem.PerformClick()
-                        e.Cancel = False
+                        e.Cancel = info(Val(Tag)).fe_geändert = True Or info(Val(Tag)).fe_gespeichert = False
                     End If
                 End If
                 ' Print scale, selection and zoom are reset for both Yes and No, but not for
