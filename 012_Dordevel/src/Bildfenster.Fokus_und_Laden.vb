@@ -103,7 +103,9 @@ Partial Public Class Bildfenster
                             gr.DrawImage(bm, 0, 0, bm_temp.Width, bm.Height)
                         End Using
                         ' A copy goes to the label because bm_temp is disposed right after.
+                        Dim altbild As Image = .Label5.Image
                         .Label5.Image = bm_temp.Clone
+                        If altbild IsNot Nothing Then altbild.Dispose()
                         bm.Dispose()
                         bm_temp.Dispose()
                     End If
@@ -194,7 +196,7 @@ Partial Public Class Bildfenster
         Dim p As Integer
         Do
             p = Stack.Pop
-            If p > width AndAlso Pixel(p - width) = clr Then 'N
+            If p >= width AndAlso Pixel(p - width) = clr Then 'N
                 Pixel(p - width) = replacementClr
                 Stack.Push(p - width)
             End If
@@ -254,6 +256,7 @@ Partial Public Class Bildfenster
                                     bmtemp = Image.FromFile(tempbmp)
                                 End Using
                             Else
+                                bmtemp.Dispose()
                                 Hauptfenster.Cursor = Cursors.Default
                                 Exit Sub
                             End If
