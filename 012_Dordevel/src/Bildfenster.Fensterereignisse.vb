@@ -35,6 +35,7 @@ Partial Public Class Bildfenster
                                 Using g As Graphics = Graphics.FromImage(Me.inhalt.Image)
                                     Dim myFont As New Font(.fontname, .fontgrösse, .fontdarstellung)
                                     Dim sg As SizeF = g.MeasureString(.inhalt, myFont)
+                                    myFont.Dispose()
                                     .brushbezeichner.ausschnitt.Width = sg.Width
                                     .brushbezeichner.ausschnitt.Height = sg.Height
                                 End Using
@@ -117,9 +118,7 @@ Partial Public Class Bildfenster
                 bildtext_extern(i) = ti_aktuell(i) 'das gleiche Textfeld: wird weiter verändert!
                 'convertiere solidbrushes in normale texte!
                 If TypeOf (ti_aktuell(i).fontfarbe) Is SolidBrush Then
-                    Using b As New SolidBrush(ti_aktuell(i).farbe)
-                        bildtext_extern(i).fontfarbe = b
-                    End Using
+                    bildtext_extern(i).fontfarbe = New SolidBrush(ti_aktuell(i).farbe)
                 End If
             Next
         Else
@@ -410,10 +409,10 @@ Partial Public Class Bildfenster
                                                         gi.DrawClosedCurve(BackPen, pk)
                                                     End If
 
-                                                    BackPen.Dispose()
+                                                    If BackPen IsNot Pens.White Then BackPen.Dispose()
                                                 Else
                                                     gi.DrawCurve(BackPen, pk)
-                                                    BackPen.Dispose()
+                                                    If BackPen IsNot Pens.White Then BackPen.Dispose()
                                                 End If
                                             End If
 
@@ -534,7 +533,7 @@ Partial Public Class Bildfenster
                 Me.inhalt.Refresh()
             End If
         End If
-        inhalt.Cursor = New Cursor(LoadCursorFromFile("cursors/spline1.cur"))
+        inhalt.Cursor = lade_cursor("cursors/spline1.cur")
     End Sub
 
 
