@@ -45,29 +45,28 @@ Partial Public Class Bildfenster
                 ' This overload loads a cursor embedded as a resource next to this type.
                 If .Sprühdoose.Checked Then inhalt.Cursor = New Cursor(Me.GetType(), "Spruehdose_24.cur") : lastcursor = inhalt.Cursor
                 If .linienzug.Checked Then inhalt.Cursor = cur_linienzug : lastcursor = inhalt.Cursor
-                ' This path is relative, so it resolves against the current working directory.
-                If .kurve.Checked Or .kurve_gefüllt.Checked Then inhalt.Cursor = New Cursor(LoadCursorFromFile("cursors/spline1.cur")) : lastcursor = inhalt.Cursor
-                If .Kurve_S.Checked Then inhalt.Cursor = New Cursor(Me.GetType(), "Kurve_s.cur")
-                If .auswählen.Checked Then inhalt.Cursor = New Cursor(LoadCursorFromFile("cursors/aufzieh.cur")) : lastcursor = inhalt.Cursor
+                If .kurve.Checked Or .kurve_gefüllt.Checked Then inhalt.Cursor = lade_cursor("cursors/spline1.cur") : lastcursor = inhalt.Cursor
+                If .Kurve_S.Checked Then inhalt.Cursor = New Cursor(Me.GetType(), "Kurve_s.cur") : lastcursor = inhalt.Cursor
+                If .auswählen.Checked Then inhalt.Cursor = lade_cursor("cursors/aufzieh.cur") : lastcursor = inhalt.Cursor
                 If .ebene_verschieben.Checked Then inhalt.Cursor = Cursors.Arrow : lastcursor = inhalt.Cursor
-                If .textangabe.Checked Then inhalt.Cursor = New Cursor(LoadCursorFromFile("cursors/feder.cur")) : lastcursor = inhalt.Cursor
-                If .eimer.Checked Then inhalt.Cursor = New Cursor(LoadCursorFromFile("cursors/eimer.cur")) : lastcursor = inhalt.Cursor
-                If .kreis.Checked Then inhalt.Cursor = New Cursor(LoadCursorFromFile("cursors/ellipse.cur")) : lastcursor = inhalt.Cursor
+                If .textangabe.Checked Then inhalt.Cursor = lade_cursor("cursors/feder.cur") : lastcursor = inhalt.Cursor
+                If .eimer.Checked Then inhalt.Cursor = lade_cursor("cursors/eimer.cur") : lastcursor = inhalt.Cursor
+                If .kreis.Checked Then inhalt.Cursor = lade_cursor("cursors/ellipse.cur") : lastcursor = inhalt.Cursor
                 If .Ellipse_s.Checked Then inhalt.Cursor = New Cursor(Me.GetType(), "ellipse_schraffiert.cur") : lastcursor = inhalt.Cursor
-                If .gefüllte_ellipse.Checked Then inhalt.Cursor = New Cursor(LoadCursorFromFile("cursors/gefuellte_ellipse.cur")) : lastcursor = inhalt.Cursor
-                If .rechteck.Checked Then inhalt.Cursor = New Cursor(LoadCursorFromFile("cursors/rechteck.cur")) : lastcursor = inhalt.Cursor
-                If .Rechteck_s.Checked Then inhalt.Cursor = New Cursor(Me.GetType(), "Rechteck_schraffiert.cur")
-                If .gefülltes_rechteck.Checked Then inhalt.Cursor = New Cursor(LoadCursorFromFile("cursors/rechteck_gefuellt.cur")) : lastcursor = inhalt.Cursor
+                If .gefüllte_ellipse.Checked Then inhalt.Cursor = lade_cursor("cursors/gefuellte_ellipse.cur") : lastcursor = inhalt.Cursor
+                If .rechteck.Checked Then inhalt.Cursor = lade_cursor("cursors/rechteck.cur") : lastcursor = inhalt.Cursor
+                If .Rechteck_s.Checked Then inhalt.Cursor = New Cursor(Me.GetType(), "Rechteck_schraffiert.cur") : lastcursor = inhalt.Cursor
+                If .gefülltes_rechteck.Checked Then inhalt.Cursor = lade_cursor("cursors/rechteck_gefuellt.cur") : lastcursor = inhalt.Cursor
                 If .farbprobe.Checked Then inhalt.Cursor = New Cursor(Me.GetType(), "pipette.cur") : lastcursor = inhalt.Cursor
-                If .lasso.Checked Then inhalt.Cursor = New Cursor(LoadCursorFromFile("cursors/lasso.cur")) : lastcursor = inhalt.Cursor
+                If .lasso.Checked Then inhalt.Cursor = lade_cursor("cursors/lasso.cur") : lastcursor = inhalt.Cursor
                 If .Poli.Checked Then inhalt.Cursor = New Cursor(Me.GetType(), "poligon.cur") : lastcursor = inhalt.Cursor
-                If .Polygon_s.Checked Then inhalt.Cursor = New Cursor(Me.GetType(), "Poli_gemustert.cur")
+                If .Polygon_s.Checked Then inhalt.Cursor = New Cursor(Me.GetType(), "Poli_gemustert.cur") : lastcursor = inhalt.Cursor
             Else
                 ' Here the first checked tool in the ElseIf chain wins.
                 If .auswahltool.Checked Or .feste_auswahl_ok.Checked Then
                     inhalt.Cursor = Cursors.Cross
                 ElseIf .ellipsenauswahl.Checked Then
-                    inhalt.Cursor = New Cursor(LoadCursorFromFile("cursors/ellipse.cur"))
+                    inhalt.Cursor = lade_cursor("cursors/ellipse.cur")
                 ElseIf .masstabbutton.Checked Then
                     ' momentaner_key picks the vertical (16), horizontal (17) or free distance
                     ' cursor.
@@ -92,17 +91,17 @@ Partial Public Class Bildfenster
                         End If
                     End If
                 ElseIf .lasso1.Checked Then
-                    inhalt.Cursor = New Cursor(LoadCursorFromFile("cursors/lasso.cur"))
+                    inhalt.Cursor = lade_cursor("cursors/lasso.cur")
                 ElseIf .texteingabe.Checked = True Then
-                    inhalt.Cursor = New Cursor(LoadCursorFromFile("cursors/feder.cur")) : lastcursor = inhalt.Cursor
+                    inhalt.Cursor = lade_cursor("cursors/feder.cur") : lastcursor = inhalt.Cursor
                 ElseIf .farbtest.Checked = True Then
                     inhalt.Cursor = New Cursor(Me.GetType(), "pipette.cur") : lastcursor = inhalt.Cursor
                 ElseIf .Zickzack.Checked = True Then
                     inhalt.Cursor = cur_linienzug : lastcursor = inhalt.Cursor
                 ElseIf .Vignette_E.Checked = True Then
-                    inhalt.Cursor = New Cursor(LoadCursorFromFile("cursors/Vignette_Ellipse.cur")) : lastcursor = inhalt.Cursor
+                    inhalt.Cursor = lade_cursor("cursors/Vignette_Ellipse.cur") : lastcursor = inhalt.Cursor
                 ElseIf .Vignette_R.Checked = True Then
-                    inhalt.Cursor = New Cursor(LoadCursorFromFile("cursors/Vignette_Rechteck.cur")) : lastcursor = inhalt.Cursor
+                    inhalt.Cursor = lade_cursor("cursors/Vignette_Rechteck.cur") : lastcursor = inhalt.Cursor
                 Else
                     inhalt.Cursor = Cursors.Default
                 End If

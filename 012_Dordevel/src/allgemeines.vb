@@ -17,6 +17,14 @@ Public Function LoadCursorFromFile(ByVal lpFileName As String) As IntPtr
         geladene_cursor.Add(New Windows.Forms.Cursor(lpFileName))
         Return geladene_cursor(geladene_cursor.Count - 1).Handle
     End Function
+    ''' <summary>
+    ''' Each cursor file is loaded once, from the program's folder, whatever the working folder.
+    ''' </summary>
+    Private cursor_speicher As New Dictionary(Of String, Windows.Forms.Cursor)
+    Public Function lade_cursor(ByVal pfad As String) As Windows.Forms.Cursor
+        If Not cursor_speicher.ContainsKey(pfad) Then cursor_speicher(pfad) = New Windows.Forms.Cursor(LoadCursorFromFile(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, pfad)))
+        Return cursor_speicher(pfad)
+    End Function
     <DllImport("kernel32.dll", SetLastError:=True)> _
       Private Function SetProcessWorkingSetSize(process As IntPtr, _
     minimumWorkingSetSize As Integer, _
