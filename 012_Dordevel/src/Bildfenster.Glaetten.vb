@@ -17,7 +17,7 @@ Partial Public Class Bildfenster
                 Dim summe_x, summe_y As Integer
                 Dim mittel_x, mittel_y As Single
 
-                For x = 1 To bildpunkte.Count - 1 - range Step range
+                For x = 1 To punktesammlung.Count - 1 - range Step range
                     ' The first pass (x = 1) is skipped because it has no full block of
                     ' preceding points. From x = 1 + range on, each pass averages the range
                     ' points just before x. For example, with range 3, x = 4 averages points 1
@@ -26,8 +26,8 @@ Partial Public Class Bildfenster
                         summe_x = 0
                         summe_y = 0
                         For y = x - range To x - 1
-                            summe_x += bildpunkte(y).X
-                            summe_y += bildpunkte(y).Y
+                            summe_x += punktesammlung(y).X
+                            summe_y += punktesammlung(y).Y
                         Next
                         mittel_x = summe_x / range
                         mittel_y = summe_y / range
