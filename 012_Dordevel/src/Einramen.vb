@@ -13,7 +13,7 @@ Public Class einramen
     Private Sub ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ok.Click
         Dim b As Bitmap = bilder(info(aktuelles_fenster).fe_bild)
         Using g As Graphics = Graphics.FromImage(b)
-            Dim stift As Drawing.Pen = New Drawing.Pen(New Drawing.SolidBrush(farbe.BackColor), CSng(Val(TextBox1.Text)))
+            Using stift As Drawing.Pen = New Drawing.Pen(farbe.BackColor, CSng(Val(TextBox1.Text)))
             Dim re As Drawing.Rectangle
 
             ' The pen is centred on the outline, so the rectangle is inset by half its width.
@@ -39,7 +39,7 @@ Public Class einramen
 
 
             b.Dispose()
-            stift.Dispose()
+            End Using
         End Using
         ' The undo step is saved after drawing, so it holds the framed picture.
         rette_fenster(aktuelles_fenster, info(aktuelles_fenster).fe_undozaehler + 1)
