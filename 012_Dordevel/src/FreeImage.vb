@@ -49,7 +49,7 @@ Public Class FreeImage
       Fif_PSD = 20
       Fif_CUT = 21
       Fif_XBM = 22
-      Fif_XPM = 2
+      Fif_XPM = 23
       Fif_GIF = 25
    End Enum
 
