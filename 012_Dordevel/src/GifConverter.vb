@@ -17,7 +17,7 @@ Public Class GifConverter
         Dim SrcPal As ColorPalette = Image.Palette
         Dim DestPal As ColorPalette = Transparent.Palette
 
-        ' Stays 0 when no entry matches, which makes entry 0 transparent. With several matches the
+        ' When no entry matches, no entry is made transparent. With several matches the
         ' last index wins.
         Dim TransIndex As Integer
         Dim GotTrans As Boolean = False
@@ -26,20 +26,23 @@ Public Class GifConverter
 
         For I = 0 To SrcPal.Entries.Length - 1
             Dim CurCol As Color = SrcPal.Entries(I)
-            ' Equals also compares known-colour names, so Color.White does not match an unnamed
+            ' Only ARGB values are compared, so Color.White matches an unnamed
             ' entry with the same ARGB.
-            Dim AB As Integer = IIf(CurCol.Equals(TransparentColor), 0, 255)
+            Dim AB As Integer = IIf(CurCol.ToArgb() = TransparentColor.ToArgb(), 0, 255)
 
             'Set transparent colour
             DestPal.Entries(I) = Color.FromArgb(255, CurCol)
             If AB = 0 Then
                 TransIndex = I
+                GotTrans = True
             End If
         Next
 
         'Reset original transparent colour
-        OldTrans = SrcPal.Entries(TransIndex)
-        DestPal.Entries(TransIndex) = Color.FromArgb(0, OldTrans)
+        If GotTrans Then
+            OldTrans = SrcPal.Entries(TransIndex)
+            DestPal.Entries(TransIndex) = Color.FromArgb(0, OldTrans)
+        End If
         ' The Palette getter returns a copy, so edits apply only once it is assigned back.
         Transparent.Palette = DestPal
 
