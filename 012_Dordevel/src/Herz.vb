@@ -328,6 +328,8 @@ Public Class Herz
             Dim höhetext As String = Höhe.Text.Replace(",", ".")
 
             ' Recomputed on every key release while locked, so the height follows the typed width.
+            ' The height first takes the width's unit so the stored ratio still applies.
+            If Höhebox.SelectedIndex <> Breitebox.SelectedIndex Then Höhebox.SelectedIndex = Breitebox.SelectedIndex
             Höhe.Text = (Val(breitetext) / standardverhältnis).ToString
         End If
     End Sub
@@ -337,6 +339,7 @@ Public Class Herz
             Dim breitetext As String = Breite.Text.Replace(",", ".")
             Dim höhetext As String = Höhe.Text.Replace(",", ".")
 
+            If Breitebox.SelectedIndex <> Höhebox.SelectedIndex Then Breitebox.SelectedIndex = Höhebox.SelectedIndex
             Breite.Text = (Val(höhetext) * standardverhältnis).ToString
         End If
 
