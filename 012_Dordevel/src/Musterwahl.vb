@@ -27,10 +27,11 @@ Public Class Musterwahl
                 ' Image erzeugen und darin zeichnen '
                 Dim bild As New Bitmap(50, 50)
                 Using canvas1 As Graphics = Graphics.FromImage(bild)
-                    canvas1.FillRectangle(New SolidBrush(Color.White), 0, 0, 50, 50)
-                    Dim mybrush As New Drawing2D.HatchBrush(CType(index, HatchStyle), Color.Black, Color.White)
-                    ' Rechteck zeichnen '
-                    canvas1.FillRectangle(mybrush, New Rectangle(0, 0, 50, 50))
+                    canvas1.Clear(Color.White)
+                    Using mybrush As New Drawing2D.HatchBrush(CType(index, HatchStyle), Color.Black, Color.White)
+                        ' Rechteck zeichnen '
+                        canvas1.FillRectangle(mybrush, New Rectangle(0, 0, 50, 50))
+                    End Using
                 End Using
                 ' Bitmap dem Button zuweisen '
                 .Image = bild
@@ -80,16 +81,17 @@ Public Class Musterwahl
 
     Private Sub Vordergrund_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Vordergrund.Click
         ' Vordergrund belegen'
-        ColorDialog1.ShowDialog()
-        ' The slider sets the alpha, replacing the alpha of the picked colour.
-        Vordergrund.BackColor = Color.FromArgb(Vordergrund_t.Value, ColorDialog1.Color)
+        If ColorDialog1.ShowDialog() = DialogResult.OK Then
+            ' The slider sets the alpha, replacing the alpha of the picked colour.
+            Vordergrund.BackColor = Color.FromArgb(Vordergrund_t.Value, ColorDialog1.Color)
+        End If
     End Sub
 
     Private Sub Hintergrund_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Hintergrund.Click
         ' Hintergrund belegen'
-        ColorDialog1.ShowDialog()
-
-        Hintergrund.BackColor = Color.FromArgb(Hintergrund_t.Value, ColorDialog1.Color)
+        If ColorDialog1.ShowDialog() = DialogResult.OK Then
+            Hintergrund.BackColor = Color.FromArgb(Hintergrund_t.Value, ColorDialog1.Color)
+        End If
     End Sub
 
     Private Sub Ausführen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Ausführen.Click
