@@ -14,10 +14,10 @@ Public Class prozentschieber
         If über_balken = False Then
 
             With angabe
-                If .TextLength > 0 Then
+                If .TextLength > 0 AndAlso Single.TryParse(.Text, wert) Then
                     ' The text is in percent and the slider in tenths of a percent, so "150"
                     ' becomes 1500.
-                    wert = CSng(.Text) * 10
+                    wert = wert * 10
                 Else
                     wert = 0
                 End If
@@ -63,6 +63,7 @@ Public Class prozentschieber
         ' ganz_aus marks the case with no layer selected, where temp_bitmap was never created.
         If Not ganz_aus Then
             temp_bitmap.Dispose()
+            temp_bitmap = Nothing
         End If
     End Sub
 
