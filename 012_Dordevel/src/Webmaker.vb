@@ -234,6 +234,7 @@ Public Class webmaker
                                     ' foto1.jpg gets foto1.html.
                                     dateiname = htmpfad.Substring(0, htmpfad.LastIndexOf("."))
                                     newbild.Save(ziel, Imaging.ImageFormat.Jpeg)
+                                    newbild.Dispose()
                                     orgbild.Dispose()
                                     IO.File.Delete(sdame)
 
@@ -242,12 +243,12 @@ Public Class webmaker
                                     Dim html As String = "<!DOCTYPE html PUBLIC '-//W3C//DTD HTML 4.01 Transitional//EN'>" & lb
                                     html &= "<html>" & lb
                                     html &= "<head>" & lb
-                                    html &= "<meta http-equiv='content-type' content='text/html;charset=iso-8859-1'>" & lb
+                                    html &= "<meta http-equiv='content-type' content='text/html;charset=utf-8'>" & lb
                                     html &= "<style type='text/css'>" & lb & ".auto-style1 {text-align: center;}" & lb & "</style>" & lb
                                     html &= "<title>" & htmpfad & "</title>" & lb
                                     html &= "</head>" & lb
                                     html &= "<body bgcolor='#ffffff'>" & lb
-                                    html &= "<p class='auto-style1'><img src='" & htmpfad & "'></p>" & lb
+                                    html &= "<p class='auto-style1'><img src='" & htmpfad.Replace("%", "%25").Replace("#", "%23").Replace("'", "%27") & "'></p>" & lb
                                     html &= "</body>" & lb
                                     html &= "</html>"
 
@@ -264,6 +265,7 @@ Public Class webmaker
                                     htmpfad = ziel.Substring(ziel.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
                                     dateiname = htmpfad.Substring(0, htmpfad.LastIndexOf("."))
                                     newbild.Save(ziel, Imaging.ImageFormat.Jpeg)
+                                    newbild.Dispose()
                                     orgbild.Dispose()
 
                                     Dim lb = vbCrLf
@@ -271,12 +273,12 @@ Public Class webmaker
                                     Dim html As String = "<!DOCTYPE html PUBLIC '-//W3C//DTD HTML 4.01 Transitional//EN'>" & lb
                                     html &= "<html>" & lb
                                     html &= "<head>" & lb
-                                    html &= "<meta http-equiv='content-type' content='text/html;charset=iso-8859-1'>" & lb
+                                    html &= "<meta http-equiv='content-type' content='text/html;charset=utf-8'>" & lb
                                     html &= "<style type='text/css'>" & lb & ".auto-style1 {text-align: center;}" & lb & "</style>" & lb
                                     html &= "<title>" & htmpfad & "</title>" & lb
                                     html &= "</head>" & lb
                                     html &= "<body bgcolor='#ffffff'>" & lb
-                                    html &= "<p class='auto-style1'><img src='" & htmpfad & "'></p>" & lb
+                                    html &= "<p class='auto-style1'><img src='" & htmpfad.Replace("%", "%25").Replace("#", "%23").Replace("'", "%27") & "'></p>" & lb
                                     html &= "</body>" & lb
                                     html &= "</html>"
 
