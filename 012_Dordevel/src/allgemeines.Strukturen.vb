@@ -409,10 +409,13 @@ Partial Module allgemeines
         ' The outline is stroked after the fill so it lies on top of the glyph edges. Half the pen
         ' width falls outside the filled shape.
         If tinf.outlined Then
-            graf.DrawPath(New Pen(Color.Black, CSng(tinf.textrand)), path)
+            Using randstift As New Pen(Color.Black, CSng(tinf.textrand))
+                graf.DrawPath(randstift, path)
+            End Using
         End If
 
         path.Dispose()
+        myBrush.Dispose()
         Fontfamilie.Dispose()
         matix.Dispose()
 
