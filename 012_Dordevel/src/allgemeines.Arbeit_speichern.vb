@@ -11,7 +11,7 @@ Partial Module allgemeines
     ''' <param name="pfad">Speicherplatz-Filename+Pfad</param>
     Public Sub speichere_arbeit(ByVal fenummer As Integer, ByVal pfad As String)
         ' This flag blocks a second save from starting while one is running. It is cleared again
-        ' only at the end of the method.
+        ' at the end of the method, or when the file cannot be opened.
         If retten_verboten = True Then Exit Sub
         retten_verboten = True
         Dim warnung As String
@@ -20,7 +20,13 @@ Partial Module allgemeines
         ' The file name after the last backslash. If there is no backslash, LastIndexOf gives -1,
         ' so the whole path is used.
         warnung = filename.Substring(filename.LastIndexOf("\") + 1)
-        Dim binstream As New FileStream(filename, FileMode.Create)
+        Dim binstream As FileStream
+        Try
+            binstream = New FileStream(filename, FileMode.Create)
+        Catch
+            retten_verboten = False
+            Throw
+        End Try
         Dim bw As New BinaryWriter(binstream)
         Dim tmpbild As String
         tmpbild = temporaire_malebenen & "\temp11.tif"
@@ -277,8 +283,9 @@ Partial Module allgemeines
     ''' <param name="gre">Punkte des Polygons</param>
     Public Function polygon_zu_rechteck(ByVal gre() As PointF) As RectangleF
         Dim i As Integer
-        Dim maxx, maxy As Single
-        ' The minimum starts high and the maximum starts at 0. Example: points (2,3) and (5,1)
+        Dim maxx As Single = -100000000.0!
+        Dim maxy As Single = -100000000.0!
+        ' The minimum starts high and the maximum starts low. Example: points (2,3) and (5,1)
         ' give X=2, Y=1, Width=3, Height=2.
         Dim minx As Single = 100000000.0!
         Dim miny As Single = 100000000.0!
@@ -412,7 +419,8 @@ Partial Module allgemeines
             Dim labynx, labyny As Integer
             labynx = CInt(endx - startx)
             labyny = CInt(endy - starty)
-            Dim newimage As New Bitmap(labynx, labyny)
+            If labynx <= 0 Or labyny <= 0 Then Return (False)
+            Using newimage As New Bitmap(labynx, labyny)
             Dim g As Graphics
             g = Graphics.FromImage(newimage)
 
@@ -426,11 +434,12 @@ Partial Module allgemeines
             End Using
 
             If coorx >= 0 And coorx < newimage.Width And coory >= 0 And coory < newimage.Height Then
-                ' CInt rounds to the nearest whole pixel instead of cutting off the fraction.
-                Return (newimage.GetPixel(CInt(coorx), CInt(coory)).ToArgb = Color.Black.ToArgb)
+                ' The fraction is cut off, so the pixel index stays inside the bitmap.
+                Return (newimage.GetPixel(CInt(Floor(coorx)), CInt(Floor(coory))).ToArgb = Color.Black.ToArgb)
             Else
                 Return (False)
             End If
+            End Using
         Else
             Return (False)
         End If
