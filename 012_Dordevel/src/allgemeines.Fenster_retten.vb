@@ -9,7 +9,6 @@ Partial Module allgemeines
         ' Guard against nested saves. The flag is cleared again at the end of both the success
         ' path and the Catch path.
         If retten_verboten = True Then Exit Sub
-        retten_verboten = True
         If System.IO.Directory.Exists(temporaire_malebenen) = False Then IO.Directory.CreateDirectory(temporaire_malebenen)
         ' Example: window 3 with counter 7 gives "<temporaire_malebenen>\sa3-7.tmp"; an existing
         ' file of that name is overwritten.
@@ -23,6 +22,7 @@ Partial Module allgemeines
 
         Dim f As Bildfenster = fensterobjekt(fenummer)
         f.maltimer.Enabled = False
+        retten_verboten = True
         Try
             With info(fenummer)
                 output.Write(.fe_tag)   ' 0 Bildfenstertag
@@ -218,7 +218,7 @@ Partial Module allgemeines
                                 output.Write(.brushbezeichner.textrand)
                                 ' The brush kind appears a second time here, without the
                                 ' placeholder; the record holds both copies.
-                                output.Write(.brushbezeichner.art)
+                                output.Write(If(.brushbezeichner.art, ""))
                                 output.Write(.outlined)
                                 output.Write(.textrand)
                                 If .brushbezeichner.unterart.GetType.ToString > "" Then
