@@ -15,8 +15,9 @@ Partial Module allgemeines
         retten_verboten = True
         Dim name As String = pfad
         If System.IO.File.Exists(name) = True Then
+            Dim fstream As FileStream = Nothing
             Try
-                Dim fstream As New FileStream(name, FileMode.Open)
+                fstream = New FileStream(name, FileMode.Open)
                 Dim breader As New BinaryReader(fstream)
                 Dim nummer As Integer = breader.ReadInt32
                 Dim bname As String = breader.ReadString
@@ -406,6 +407,7 @@ Partial Module allgemeines
                 End With
 
             Catch ex As Exception
+                If fstream IsNot Nothing Then fstream.Close()
                 MsgBox("Konnte Bild nicht wiederherstellen:" & vbNewLine & ex.ToString, MsgBoxStyle.OkOnly, "Wiederherstellungsfehler")
 
             End Try
