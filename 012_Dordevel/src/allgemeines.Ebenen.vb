@@ -28,12 +28,12 @@ Partial Module allgemeines
                             ' Graphics transforms act about the origin, so the draw position is
                             ' given in the scaled and rotated system. The centre is divided by the
                             ' scale factors and passed through drehe_punkt with the layer angle.
-                            ' Half the image size, divided by the factor, is then subtracted to
+                            ' Half the unscaled image size is then subtracted to
                             ' get the top-left corner. Example: a 100 px wide image stretched to
                             ' 200 px gives xfaktor 2.
-                            Dim punkt As PointF = drehe_punkt((ebenen(fez).veränderung.X + ebenen(fez).veränderungsbild.Width / 2) / xfaktor, (ebenen(fez).veränderung.Y + ebenen(fez).veränderungsbild.Height / 2) / yfaktor, ebenen(fez).drehwinkel)
-                            punkt.X = punkt.X - ((ebenen(fez).veränderungsbild.Width / 2) / xfaktor)
-                            punkt.Y = punkt.Y - ((ebenen(fez).veränderungsbild.Height / 2) / yfaktor)
+                            Dim punkt As PointF = drehe_punkt((ebenen(fez).veränderung.X + ebenen(fez).veränderung.Width / 2) / xfaktor, (ebenen(fez).veränderung.Y + ebenen(fez).veränderung.Height / 2) / yfaktor, ebenen(fez).drehwinkel)
+                            punkt.X = punkt.X - (ebenen(fez).veränderungsbild.Width / 2)
+                            punkt.Y = punkt.Y - (ebenen(fez).veränderungsbild.Height / 2)
                             Dim rectangle As New RectangleF
                             rectangle.X = punkt.X
                             rectangle.Y = punkt.Y
@@ -331,9 +331,9 @@ Partial Module allgemeines
             Next lauf
             Using bmp As Graphics = Graphics.FromImage(bild)
                 For lauf = 0 To 1000
-                    ' Tests > 0, so both unused numbers (-1) and a layer stored in ebenen slot 0
-                    ' are left out.
-                    If tempfe(lauf) > 0 Then
+                    ' Skips layer number 0 and unused numbers (-1); any ebenen slot, including
+                    ' slot 0, is drawn.
+                    If lauf > 0 And tempfe(lauf) >= 0 Then
                         If ebenen(tempfe(lauf)).check Then
                             bmp.DrawImage(ebenen(tempfe(lauf)).bild, New Rectangle(0, 0, rec.Width, rec.Height), rec, GraphicsUnit.Pixel)
                         End If
@@ -558,7 +558,7 @@ Partial Module allgemeines
                                         End If
                                         If .Name = "auswahl_aufheben" Then
                                             .Enabled = True
-                                        Else
+                                        ElseIf .Name <> "ebene_verschieben" Then
                                             .Enabled = False
                                         End If
                                     End With
