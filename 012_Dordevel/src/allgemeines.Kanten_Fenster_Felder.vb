@@ -679,7 +679,9 @@ Partial Module allgemeines
                     graph.FillMode = Drawing2D.FillMode.Winding
                     g.FillPath(br, graph)
                     If textdaten.outlined = True Then
-                        g.DrawPath(New Pen(Color.Black, CSng(textdaten.textrand)), graph)
+                        Using stift As New Pen(Color.Black, CSng(textdaten.textrand))
+                            g.DrawPath(stift, graph)
+                        End Using
 
                     End If
                 Else
@@ -709,11 +711,19 @@ Partial Module allgemeines
                     g.SmoothingMode = SmoothingMode.AntiAlias
                     graph.FillMode = Drawing2D.FillMode.Winding
                     g.FillPath(br, graph)
-                    If ti.outlined = True Then g.DrawPath(New Pen(Color.Black, CSng(textdaten.textrand)), graph)
+                    If ti.outlined = True Then
+                        Using stift As New Pen(Color.Black, CSng(textdaten.textrand))
+                            g.DrawPath(stift, graph)
+                        End Using
+                    End If
                 End If
                 font.Dispose()
+                br.Dispose()
+                col.Dispose()
             End Using
             familie.Dispose()
+            graph.Dispose()
+            matrix.Dispose()
         End If
     End Sub
 
