@@ -160,7 +160,7 @@ Partial Module allgemeines
                 If temptext.brushbezeichner.art = "System.Drawing.Drawing2D.LinearGradientBrush" Then
                     ' A gradient brush needs a rectangle covering the text's outline, so the
                     ' gradient spans the glyphs rather than the whole picture.
-                    Dim brusharea As rechteckf = umhüllung_pfad(temptext.inhalt, f, New Point(temptext.x, temptext.y), temptext.winkel)
+                    Dim brusharea As rechteckf = umhüllung_pfad(temptext.inhalt, f, New Point(hp.X, hp.Y), temptext.winkel)
                     Dim ausschnitt As New Rectangle(brusharea.left, brusharea.top, brusharea.right - brusharea.left, brusharea.bottom - brusharea.top)
                     temptext.brushbezeichner.ausschnitt = ausschnitt
                     temptext.brushbezeichner.outlined = Hauptfenster.Textart_outlined.Checked
@@ -501,6 +501,9 @@ Partial Module allgemeines
 
         Next
 
+        If CInt(rechtmax - p1) <= 0 Or CInt(untenmax - p2) <= 0 Then
+            Return Nothing
+        End If
         Dim tbild As Bitmap = New Bitmap(CInt(rechtmax - p1), CInt(untenmax - p2))
         Dim maskenbild As New Bitmap(CInt(rechtmax - p1), CInt(untenmax - p2))
         Dim ausschnitt As New RectangleF(p1, p2, rechtmax - p1, untenmax - p2)
