@@ -422,6 +422,7 @@ Partial Module allgemeines
         While Not (ok Or t = 16)
             Try
                 ff = New Font(fn, 20, retfos, GraphicsUnit.Pixel)
+                ff.Dispose()
                 ok = True
             Catch ex As Exception
                 retfos = t
@@ -532,7 +533,9 @@ Partial Module allgemeines
             i += 1
         End While
         If i < 5000 Then
+            Dim altbild As Bitmap = ebenen(i).bild
             ebenen(i).bild = New Bitmap(btm)
+            If altbild IsNot Nothing AndAlso altbild IsNot btm Then altbild.Dispose()
         End If
     End Sub
     Public Sub FlushMemory()
