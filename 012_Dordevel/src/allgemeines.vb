@@ -139,10 +139,10 @@ Public Function LoadCursorFromFile(ByVal lpFileName As String) As IntPtr
     Public scrollumschalten As Boolean
 
     ''' <summary>
-    ''' The path is relative, so it resolves against the current working directory.
+    ''' The path is resolved against the program's folder.
     ''' </summary>
-    Public cur_freihand As Windows.Forms.Cursor = New Windows.Forms.Cursor(LoadCursorFromFile("cursors/freihand.cur"))
-    Public cur_linienzug As Windows.Forms.Cursor = New Windows.Forms.Cursor(LoadCursorFromFile("cursors/linienzug.cur"))
+    Public cur_freihand As Windows.Forms.Cursor = lade_cursor("cursors/freihand.cur")
+    Public cur_linienzug As Windows.Forms.Cursor = lade_cursor("cursors/linienzug.cur")
     ''' <summary>
     ''' Twelve slots, 0 to 11, but merke_files writes new names into slots 0 to 10 only.
     ''' </summary>
@@ -363,6 +363,7 @@ Public Function LoadCursorFromFile(ByVal lpFileName As String) As IntPtr
                         Using gr As Graphics = Graphics.FromImage(mm)
                             gr.DrawImage(bmp_source, 0, 0, mm.Width, mm.Height)
                         End Using
+                        bmp_source.Dispose()
                         If löschen Then
                             Using gr As Graphics = Graphics.FromImage(ebenen(listpunkt).bild)
                                 gr.FillPolygon(Brushes.White, ausschnittgrenzen_ebene)
