@@ -99,7 +99,7 @@ Public Class betiteler
                 .Minimum = 0
                 ' Value is set from a count of every file, including skipped ones, so with 5 files
                 ' the bar runs 0 to 4 and is full on the last file.
-                .Maximum = files.Length - 1
+                .Maximum = Math.Max(0, files.Length - 1)
                 .Step = 1
                 .Value = 0
             End With
@@ -108,8 +108,13 @@ Public Class betiteler
                 datentyp = Path.GetExtension(datei).ToUpper
                 ' The extension is upper-cased, so matching ignores case.
                 If datentyp = ".JPG" Or datentyp = ".JPEG" Or datentyp = ".BMP" Or datentyp = ".PNG" Or datentyp = ".TIF" Or datentyp = ".TIFF" Or datentyp = ".GIF" Then
-                    bitma = Image.FromFile(datei)
+                    ' A copy in a drawable format is made, so palette images such as GIF can be
+                    ' drawn on and the source file is closed before saving.
+                    Using src As Image = Image.FromFile(datei)
+                        bitma = New Bitmap(src)
+                    End Using
                     aa = Graphics.FromImage(bitma)
+                    Try
 
                     x = aa.MeasureString(titel.Text, schrift)
 
@@ -162,10 +167,11 @@ Public Class betiteler
                         Case ".GIF"
                             bitma.Save(dateimitpfad, ImageFormat.Gif)
                     End Select
-                    ' Disposing each bitmap releases the source file that Image.FromFile holds
-                    ' open.
-                    aa.Dispose()
-                    bitma.Dispose()
+                    Finally
+                        ' Graphics and bitmap are released even when drawing or saving fails.
+                        aa.Dispose()
+                        bitma.Dispose()
+                    End Try
                 End If
                 ProgressBar1.Value = i
                 i += 1
