@@ -47,6 +47,8 @@ Public Class bildauswahl
 					Dim bmr As New Bitmap(PictureBox2.Width, CInt(PictureBox2.Width * ff))
 					Using g2 As Graphics = Graphics.FromImage(bmr)
 						g2.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
+						dest.Width = PictureBox2.Width
+						dest.Height = PictureBox2.Width * ff
 						
 						Dim i As Integer = 0
 						' Stops at the first negative entry. Checked layers are drawn in list
