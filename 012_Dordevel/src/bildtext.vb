@@ -203,6 +203,7 @@ Public Class bildtext
                         ' "Mg" spans a descender and "M" does not, which matches the "incl.
                         ' Unterlänge" and "nur Oberlänge" menu labels.
                         grösser = bildmass("Mg", schrift, grösser, fontgrösse.Value)
+                        schrift.Dispose()
                         schrift = _
                             New Font(bildschriftfont.Name, grösser, _
                                          neustil(bildschriftfont, font_style), GraphicsUnit.Pixel)
