@@ -34,7 +34,10 @@ Public Class datenformate
             ' FormClosed.
             vorschau.Image.Dispose()
             f = New FileStream(tempfile1, FileMode.Open)
-            bilder(info(aktuelles_fenster).fe_bild) = Bitmap.FromStream(f)
+            Dim speicher1 As New MemoryStream()
+            f.CopyTo(speicher1)
+            speicher1.Position = 0
+            bilder(info(aktuelles_fenster).fe_bild) = Bitmap.FromStream(speicher1)
             f.Close()
             If info(aktuelles_fenster).fe_gif Then
                 If x1 >= 0 And y1 >= 0 Then
@@ -125,7 +128,7 @@ Public Class datenformate
 
     Private Sub datenformate_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Disposing the preview here frees its file so FormClosed can delete the temporary files.
-        vorschau.Image.Dispose()
+        If vorschau.Image IsNot Nothing Then vorschau.Image.Dispose()
     End Sub
 
     ''' <summary>
@@ -142,6 +145,7 @@ Public Class datenformate
         If anzahl_ebenen > 1 Then
             MsgBox("Dieses Bild enthält mehrere Bearbeitungsebenen. Sie können das Basisbild nur ändern, wenn Sie die Ebenen vorher einbinden.", MsgBoxStyle.OkOnly, "Mehrere Ebenen")
             Close()
+            Exit Sub
         End If
         Dim bmp As Bitmap
         If info(aktuelles_fenster).fe_gif Then
@@ -172,7 +176,10 @@ Public Class datenformate
         bmp.Save(tempfile, ImageFormat.Bmp)
         bmp.Dispose()
         Dim datenstrom As New FileStream(tempfile, FileMode.Open)
-        vorschau.Image = Image.FromStream(datenstrom)
+        Dim speicher As New MemoryStream()
+        datenstrom.CopyTo(speicher)
+        speicher.Position = 0
+        vorschau.Image = Image.FromStream(speicher)
         datenstrom.Close()
 
     End Sub
