@@ -63,7 +63,7 @@ Public Class druckgröße
                     Dim momentaner_druckmass As Single = CSng(mm_masstab.Text) / momentale_strecke
                     With info(aktuelles_fenster)
                         ' Unlike the single-line branch, the stored value is also scaled by
-                        ' fe_ansicht percent. The label below still shows the unscaled percentage.
+                        ' fe_ansicht percent. The label below shows this stored percentage.
                         .fe_druckmass = momentaner_druckmass * 100 * .fe_ansicht / 100
                         .fe_linie = CSng(mm_masstab.Text)
                         .fe_geändert = True
@@ -72,7 +72,7 @@ Public Class druckgröße
                     With Hauptfenster.druckausgabe
                         .ForeColor = Color.Black
                         .Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Regular)
-                        .Text = System.Math.Round(momentaner_druckmass * 100, 2).ToString & "%"
+                        .Text = System.Math.Round(info(aktuelles_fenster).fe_druckmass, 2).ToString & "%"
                     End With
                     If echtmass.Text > "" Then
                         If CSng(echtmass.Text) > 0 Then
@@ -187,9 +187,9 @@ Public Class druckgröße
                                     .fe_linie_start = .fe_linie_end
                                 End With
                                 ' The returned value is used as the last index, inclusive, into
-                                ' layerliste. Layers are rescaled only when it is above zero.
+                                ' layerliste. Layers are rescaled only when it is zero or above.
                                 Dim maximum As Integer = finde_layer(layerliste, aktuelles_fenster)
-                                If maximum > 0 Then
+                                If maximum >= 0 Then
                                     Dim bitmap3 As New Bitmap(neubild.Width, neubild.Height)
                                     Using grafik3 As Graphics = Graphics.FromImage(bitmap3)
                                         ' Interpolationsmodus setzen
@@ -261,7 +261,7 @@ Public Class druckgröße
                                     .fe_linie_start = info(aktuelles_fenster).fe_linie_end
                                 End With
                                 Dim maximum As Integer = finde_layer(layerliste, aktuelles_fenster)
-                                If maximum > 0 Then
+                                If maximum >= 0 Then
                                     Dim bitmap3 As New Bitmap(neubild.Width, neubild.Height)
                                     Using grafik3 As Graphics = Graphics.FromImage(bitmap3)
                                         ' Interpolationsmodus setzen
