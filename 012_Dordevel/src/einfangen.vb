@@ -91,7 +91,7 @@ Public Class einfangen
 
     Private Sub loesch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles loesch.Click
         Dim i As Integer = 0
-        While i < 5000
+        While i <= 5000
             With layout_feld(i)
                 If .art > "" Then
 
