@@ -35,6 +35,7 @@ Public Class entzerren_breite_höhe
                     Me.Close()
                 End If
                 breite.Focus()
+                Exit Sub
             End If
         End With
         With höhe
@@ -46,6 +47,7 @@ Public Class entzerren_breite_höhe
                     Me.Close()
                 End If
                 höhe.Focus()
+                Exit Sub
             End If
         End With
         Dim _layer(5000) As Integer
@@ -74,6 +76,7 @@ Public Class entzerren_breite_höhe
                 End Using
                 ' A copy is stored so that neues_bild can still size the layers and be disposed
                 ' afterwards. Keep the dispose after the layer loop.
+                bilder(info(aktuelles_fenster).fe_bild).Dispose()
                 bilder(info(aktuelles_fenster).fe_bild) = New Bitmap(neues_bild)
                 ' The print scale comes from the factor of the axis that kept its size, as a
                 ' percentage.
@@ -82,7 +85,7 @@ Public Class entzerren_breite_höhe
                 info(aktuelles_fenster).fe_geändert = True
                 info(aktuelles_fenster).fe_realmass = 0
                 Dim anzahl As Integer = finde_layer(_layer, aktuelles_fenster)
-                If anzahl > 0 Then 'Nun die evtl. vorhandenen ebenen bearbeiten!
+                If anzahl >= 0 Then 'Nun die evtl. vorhandenen ebenen bearbeiten!
                     Dim neue_ebene = New Bitmap(neues_bild.Width, neues_bild.Height)
                     Using g As Graphics = Graphics.FromImage(neue_ebene)
                         g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
@@ -93,6 +96,7 @@ Public Class entzerren_breite_höhe
                             g.Clear(Color.White)
                             g.DrawImage(ebenen(_layer(i)).bild, 0, 0, neue_ebene.Width, neue_ebene.Height)
                             ' Each layer gets its own copy, not the shared drawing buffer.
+                            ebenen(_layer(i)).bild.Dispose()
                             ebenen(_layer(i)).bild = New Bitmap(neue_ebene)
                             ' The white fill is removed again here. Any pure white pixels inside
                             ' the layer become transparent as well.
@@ -133,18 +137,21 @@ Public Class entzerren_breite_höhe
                     g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
                     g.DrawImage(bilder(info(aktuelles_fenster).fe_bild), Bildausschnitt_ursp)
                 End Using
+                bilder(info(aktuelles_fenster).fe_bild).Dispose()
                 bilder(info(aktuelles_fenster).fe_bild) = New Bitmap(neues_bild)
                 info(aktuelles_fenster).fe_druckmass = verz_breite * 100
                 info(aktuelles_fenster).fe_height = Bildhöhe
                 info(aktuelles_fenster).fe_geändert = True
+                info(aktuelles_fenster).fe_realmass = 0
                 Dim anzahl As Integer = finde_layer(_layer, aktuelles_fenster)
-                If anzahl > 0 Then 'Nun die evtl. vorhandenen ebenen bearbeiten!
+                If anzahl >= 0 Then 'Nun die evtl. vorhandenen ebenen bearbeiten!
                     Dim neue_ebene = New Bitmap(neues_bild.Width, neues_bild.Height)
                     Using g As Graphics = Graphics.FromImage(neue_ebene)
                         g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
                         For i As Integer = 0 To anzahl
                             g.Clear(Color.White)
                             g.DrawImage(ebenen(_layer(i)).bild, 0, 0, neue_ebene.Width, neue_ebene.Height)
+                            ebenen(_layer(i)).bild.Dispose()
                             ebenen(_layer(i)).bild = New Bitmap(neue_ebene)
                             ebenen(_layer(i)).bild.MakeTransparent(Color.White)
                             ebenen(_layer(i)).breite = neues_bild.Width
