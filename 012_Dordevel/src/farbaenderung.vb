@@ -10,7 +10,7 @@ Public Class farbaenderung
 
     Private Sub farbaenderung_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         farbwahl.BackColor = oldcolor
-        bit.Dispose()
+        If IsNothing(bit) = False Then bit.Dispose()
         If IsNothing(rettebit) = False Then rettebit.Dispose()
     End Sub
 
@@ -56,11 +56,13 @@ Public Class farbaenderung
         farbwahl.Enabled = Not CheckBox1.Checked
         TrackBar1.Enabled = Not CheckBox1.Checked
 
+        Dim altcursor As Cursor = PictureBox1.Cursor
         If (CheckBox1.Checked = True) Then
             PictureBox1.Cursor = Cursors.Default
         Else
             PictureBox1.Cursor = New Cursor(Me.GetType(), "pipette.cur")
         End If
+        If altcursor IsNot Cursors.Default AndAlso altcursor IsNot PictureBox1.Cursor Then altcursor.Dispose()
 
     End Sub
 
@@ -135,6 +137,7 @@ Public Class farbaenderung
 
             ' Snapshot of the layer before this recolour. Tolerance changes rebuild from it, so
             ' results never stack on an earlier recolour.
+            If IsNothing(rettebit) = False Then rettebit.Dispose()
             rettebit = New Bitmap(bit)
 
             colorchange()
@@ -159,6 +162,8 @@ Public Class farbaenderung
             PictureBox1.Refresh()
             farbwahl.BackColor = oldcolor
             geklickt = False
+            If IsNothing(rettebit) = False Then rettebit.Dispose()
+            rettebit = Nothing
 
             CheckBox1.CheckState = CheckState.Unchecked
 
@@ -171,9 +176,11 @@ Public Class farbaenderung
         If IsNothing(rettebit) Then Exit Sub
         ' Start again from the unrecoloured snapshot so the new tolerance replaces the previous
         ' result.
+        Dim altbit As Bitmap = bit
         bit = New Bitmap(rettebit)
         colorchange()
         PictureBox1.Image = bit
+        If IsNothing(altbit) = False Then altbit.Dispose()
         PictureBox1.Refresh()
     End Sub
 
