@@ -26,6 +26,7 @@ Public Class farbauswahl
         lyt.ToolStripTransparentbox.Text = frb.A
 
         Using p As Graphics = Graphics.FromImage(lyt.füllfarbe.Image)
+            p.CompositingMode = System.Drawing.Drawing2D.CompositingMode.SourceCopy
             ' The pen is one pixel taller than the swatch image, so a single line through its
             ' middle covers it fully, e.g. height 16 gives width 17 at y 8.
             Dim version As New Pen(frb, lyt.füllfarbe.Image.Height + 1)
