@@ -4,6 +4,7 @@ Option Explicit On
 Public Class farben_ersetzen
     Dim btm As Bitmap
     Dim firststart As Boolean
+    Dim pipettencursor As Cursor = New Cursor(GetType(farben_ersetzen), "pipette.cur")
 
     Private Sub abbruch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles abbruch.Click
         Me.Close()
@@ -37,6 +38,7 @@ Public Class farben_ersetzen
 
     Private Sub farben_ersetzen_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         btm.Dispose()
+        pipettencursor.Dispose()
 
     End Sub
 
@@ -44,7 +46,7 @@ Public Class farben_ersetzen
         ' The dialog works on a copy. The stored image changes only in ok_Click.
         btm = New Bitmap(bilder(info(aktuelles_fenster).fe_bild))
         PictureBox1.Image = btm
-        PictureBox1.Cursor = New Cursor(Me.GetType(), "pipette.cur")
+        PictureBox1.Cursor = pipettencursor
         firststart = True
     End Sub
 
@@ -202,7 +204,7 @@ Public Class farben_ersetzen
         btm = New Bitmap(bilder(info(aktuelles_fenster).fe_bild))
         PictureBox1.Image = btm
         PictureBox1.Refresh()
-        PictureBox1.Cursor = New Cursor(Me.GetType(), "pipette.cur")
+        PictureBox1.Cursor = pipettencursor
         ToolTip1.SetToolTip(PictureBox1, "Wählen Sie hier mit der Pipette die Farbe aus,die Sie ersetzen wollen." & vbCr & "Wenn die Maus keine Pipettenform hat," & vbCr & "drücken Sie vorher auf den Resetknopf.")
         firststart = True
         pipett.Enabled = True
@@ -214,7 +216,7 @@ Public Class farben_ersetzen
 
         If pipett.Checked = True Then
             ersatzfarbe.Text = "Farbe im" & vbCr & "Bild wählen"
-            PictureBox1.Cursor = New Cursor(Me.GetType(), "pipette.cur")
+            PictureBox1.Cursor = pipettencursor
             If firststart = False Then
                 ToolTip1.SetToolTip(PictureBox1, "Wählen Sie hier mit der Pipette die Ersatzfarbe!")
             End If
@@ -238,7 +240,7 @@ Public Class farben_ersetzen
 
         btm = New Bitmap(bilder(info(aktuelles_fenster).fe_bild))
         PictureBox1.Image = btm
-        PictureBox1.Cursor = New Cursor(Me.GetType(), "pipette.cur")
+        PictureBox1.Cursor = pipettencursor
         firststart = True
         Dim linker_rand As Integer = CInt((Panel1.Width - PictureBox1.Width) / 2)
         linker_rand = System.Math.Max(0, linker_rand)
