@@ -221,7 +221,7 @@ Public Class hkg_form
 
         iwert = Val(helligkeit_wert.Text)
         cwert = Val(kontrast_wert.Text)
-        gwert = gamma_wert.Text
+        gwert = If(gamma_wert.Text = "", gamma.Value / 10, CDbl(gamma_wert.Text))
 
         ' Always starts from the untouched snapshot in tempfile, so the three settings are applied
         ' fresh each time and never stack up. The order is brightness, then contrast, then gamma.
@@ -268,7 +268,10 @@ Public Class hkg_form
             PictureBox1.Image.Dispose()
             stream = New IO.FileStream(tempfile1, IO.FileMode.Open)
 
-            Bilder(info(aktuelles_fenster).fe_bild) = Image.FromStream(stream)
+            Dim speicher As New IO.MemoryStream()
+            stream.CopyTo(speicher)
+            speicher.Position = 0
+            Bilder(info(aktuelles_fenster).fe_bild) = Image.FromStream(speicher)
             stream.Close()
             If info(aktuelles_fenster).fe_gif Then
                 If x1 >= 0 And y1 >= 0 Then
