@@ -18,11 +18,10 @@ Public Class jpeg_quality
 
     Private Sub angabe_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles angabe.TextChanged
         ' Val gives 0 for empty text, so clearing the box moves the slider to 0.
-        Dim l_val As Int32 = Val(angabe.Text)
+        Dim l_val As Int32 = Math.Min(100.0, Val(angabe.Text))
         l_val = Math.Max(0, l_val)
-        ' The slider allows 0 to 100, so the clamp keeps the assignment in range, but typed values
-        ' stop at 99.
-        l_val = Math.Min(99, l_val)
+        ' The slider allows 0 to 100, so the clamp keeps the assignment in range.
+        l_val = Math.Min(100, l_val)
         qualitaet.Value = l_val
     End Sub
 
@@ -51,21 +50,23 @@ Public Class jpeg_quality
         image = FreeImage_Load(FIF.Fif_BMP, tempfile, 0)
         ' FreeImage writes JPEG only from 8-bit grey or 24-bit images.
         If FreeImage_GetBPP(image) <> 24 Then ' Farbtiefe prüfen
-            image = FreeImage_ConvertTo24Bits(image)
+            Dim image24 As FIBITMAP = FreeImage_ConvertTo24Bits(image)
+            FreeImage_Unload(image)
+            image = image24
         End If
         ' FreeImage stores resolution per meter, e.g. 300 dpi / 0.0254 = 11811.
         FreeImage_SetDotsPerMeterX(image, CInt(pju / 0.0254))
         FreeImage_SetDotsPerMeterY(image, CInt(pjo / 0.0254))
         ' FreeImage reads the flags as quality, and 0 means its default setting, not the lowest
-        ' quality.
-        Dim resu As Int32 = FreeImage_Save(FIF.Fif_JPEG, image, aktfilename, qualitaet.Value)
+        ' quality, so at least 1 is passed.
+        Dim resu As Int32 = FreeImage_Save(FIF.Fif_JPEG, image, aktfilename, Math.Max(1, qualitaet.Value))
         FreeImage_Unload(image)
         System.IO.File.Delete(tempfile)
         
         'ST2303
         'Info den Speicherorts als Gespeichert und Ungeändert markieren...
         'Muß nicht, wenn das Layoutfenster aktiv war
-        If aktuelles_fenster <> 551 Then
+        If resu <> 0 AndAlso aktuelles_fenster <> 551 Then
             info(aktuelles_fenster).fe_gespeichert = True
             info(aktuelles_fenster).fe_geändert = False
         End If
