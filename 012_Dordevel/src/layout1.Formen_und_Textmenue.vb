@@ -127,7 +127,9 @@ Partial Public Class layout1
         Dim pfarbe As Color
         ' The transparency box is loaded with the element's current alpha before the colour dialog
         ' opens.
-        pfarbe = (New Pen(layout_feld(aktuelles_layoutelement).farbe)).Color
+        Using p As New Pen(layout_feld(aktuelles_layoutelement).farbe)
+            pfarbe = p.Color
+        End Using
         ToolStripTransparentbox.Text = pfarbe.A.ToString
         ' The dialog is modal. The preview is redrawn afterwards so the new setting shows at once.
         scan_aus(False)
@@ -218,7 +220,8 @@ Partial Public Class layout1
             If layout_feld(0).art > "" Then layout_kopf.anzahl_einträge = 1
         End If
 
-        Dim bildspeicher As New IO.FileStream(file, IO.FileMode.Create)
+        Dim speicherdatei As String = file & ".tmp"
+        Dim bildspeicher As New IO.FileStream(speicherdatei, IO.FileMode.Create)
         Dim bildwriter As New IO.BinaryWriter(bildspeicher)
 
         'Header:
@@ -288,7 +291,9 @@ Partial Public Class layout1
                         fibitmap = FreeImage.FreeImage_Load(FreeImage.FIF.Fif_BMP, tempfile, 0)
                         pc = FreeImage.FreeImage_GetBPP(fibitmap)
                         If pc <> 24 Then
-                            fibitmap = FreeImage.FreeImage_ConvertTo24Bits(fibitmap)
+                            Dim fialt As FreeImage.FIBITMAP = fibitmap
+                            fibitmap = FreeImage.FreeImage_ConvertTo24Bits(fialt)
+                            FreeImage.FreeImage_Unload(fialt)
                         End If
                         ' Dots per inch divided by 0.0254 gives dots per metre, e.g. 300 dpi
                         ' becomes about 11811.
@@ -341,6 +346,7 @@ Partial Public Class layout1
                             bildwriter.Close()
                             bildspeicher.Close()
                             bildspeicher.Dispose()
+                            IO.File.Delete(speicherdatei)
                             IO.File.Delete(tempfile)
                             MsgBox("Eines oder mehrere Bilder des Layouts" + vbCrLf + "konnten nicht gespeichert werden." + vbCrLf + "Das Speichern wurde abgebrochen!")
                             Exit Sub
@@ -461,6 +467,8 @@ Partial Public Class layout1
             .Close()
             .Dispose()
         End With
+        IO.File.Copy(speicherdatei, file, True)
+        IO.File.Delete(speicherdatei)
 
         ' Reached only after every element was written and the file closed.
         layout_gespeichert = True
