@@ -87,8 +87,10 @@ Partial Public Class layout1
                             dateiname = extension_bestimmen(dateiname, "ppv")
                         End If
 
-                        ' FileMode.Create replaces an existing file of the same name.
-                        Dim fs As New System.IO.FileStream(dateiname, IO.FileMode.Create)
+                        ' FileMode.Create replaces an existing file of the same name, so the
+                        ' layout is written beside it first and copied over it once complete.
+                        Dim speicherdatei As String = dateiname & ".tmp"
+                        Dim fs As New System.IO.FileStream(speicherdatei, IO.FileMode.Create)
                         Dim bw As New System.IO.BinaryWriter(fs)
                         ' Identifier at the start of every pcv and ppv file.
                         layout_header.kennung = &H11A261
@@ -153,7 +155,9 @@ Partial Public Class layout1
                                         ' Pictures are brought to 24 bits per pixel before saving,
                                         ' so the JPEG path gets a depth it can encode.
                                         If FreeImage.FreeImage_GetBPP(bmp) <> 24 Then
-                                            bmp = FreeImage.FreeImage_ConvertTo24Bits(bmp)
+                                            Dim bmp24 As FreeImage.FIBITMAP = FreeImage.FreeImage_ConvertTo24Bits(bmp)
+                                            FreeImage.FreeImage_Unload(bmp)
+                                            bmp = bmp24
                                         End If
                                         ' Converts dots per inch to dots per meter. For example,
                                         ' 300 dpi / 0.0254 gives about 11811.
@@ -204,8 +208,10 @@ Partial Public Class layout1
                                             bw.Close()
                                             fs.Close()
                                             fs.Dispose()
+                                            IO.File.Delete(speicherdatei)
                                             IO.File.Delete(tempfile)
                                             MsgBox("Eines oder mehrere Bilder des Layouts" & vbNewLine & "konnten nicht gespeichert werden." & vbNewLine & "Das Speichern wurde abgebrochen!", MsgBoxStyle.OkOnly)
+                                            Exit Sub
                                         End If
                                     End With
 
@@ -319,6 +325,8 @@ Partial Public Class layout1
                         bw.Close()
                         fs.Close()
                         fs.Dispose()
+                        IO.File.Copy(speicherdatei, dateiname, True)
+                        IO.File.Delete(speicherdatei)
                         ' Only set after a layout file has been fully written and closed.
                         layout_gespeichert = True
                     ' Image exports write the rendered preview, not the layout entries, so
@@ -338,7 +346,9 @@ Partial Public Class layout1
                         speicher_vorschau()
                         bmp = FreeImage.FreeImage_Load(FreeImage.FIF.Fif_BMP, tempfile, 0)
                         If FreeImage.FreeImage_GetBPP(bmp) <> 24 Then
-                            bmp = FreeImage.FreeImage_ConvertTo24Bits(bmp)
+                            Dim bmp24 As FreeImage.FIBITMAP = FreeImage.FreeImage_ConvertTo24Bits(bmp)
+                            FreeImage.FreeImage_Unload(bmp)
+                            bmp = bmp24
                         End If
                         FreeImage.FreeImage_SetDotsPerMeterX(bmp, 11811)
                         FreeImage.FreeImage_SetDotsPerMeterY(bmp, 11811)
