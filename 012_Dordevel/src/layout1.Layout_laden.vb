@@ -19,7 +19,7 @@ Partial Public Class layout1
         Dim layout_endzeiger As Integer
         Dim layoutkopf As allgemeines.layout_header
         Dim pczkopf As allgemeines.alter_layoutheader
-        Dim zoomx, zoomy As Single
+        Dim zoomx As Single = 1.0F, zoomy As Single = 1.0F
         Dim headerpos As Integer
         Dim zz As Integer
         Dim pczuebergabekopf As allgemeines.pczheader
@@ -43,6 +43,10 @@ Partial Public Class layout1
         ' loads neither prompt nor become the last layout file.
         Dim endung As Integer = datei.LastIndexOf(".")
         Dim endungname As String = ""
+        Dim meinvaseinstellen As FileAttributes
+        Dim schreibschutz_aufgehoben As Boolean = False
+        Dim layoutfile As FileStream = Nothing
+        Dim Layoutin As BinaryReader = Nothing
 
         Try
             If endung > 0 Then endungname = datei.Substring(endung)
@@ -50,12 +54,13 @@ Partial Public Class layout1
             ' A plain FileMode.Open asks for read and write access, which fails on a read-only
             ' file. The read-only flag is therefore cleared here and restored after the stream is
             ' closed.
-            Dim meinvaseinstellen As FileAttributes = File.GetAttributes(datei)
+            meinvaseinstellen = File.GetAttributes(datei)
             If (meinvaseinstellen And FileAttributes.ReadOnly) = FileAttributes.ReadOnly Then
                 File.SetAttributes(datei, FileAttributes.Normal)
+                schreibschutz_aufgehoben = True
             End If
-            Dim layoutfile As New FileStream(datei, FileMode.Open)
-            Dim Layoutin As BinaryReader = New BinaryReader(layoutfile)
+            layoutfile = New FileStream(datei, FileMode.Open)
+            Layoutin = New BinaryReader(layoutfile)
 
             Dim dateikopf As Integer = Layoutin.ReadInt32
             ' Values 1155677 to 1155682 mark the current format, and any other value goes to the
@@ -114,6 +119,7 @@ Partial Public Class layout1
                             Layoutin.Close()
                             layoutfile.Close()
                             layoutfile.Dispose()
+                            File.SetAttributes(datei, meinvaseinstellen)
                             Return
                         Else
                             eintragen_ok = MsgBox("Es liegt bereits ein layout vor." & vbCrLf &
@@ -277,6 +283,7 @@ Partial Public Class layout1
                                         .kleines_bild = smallbild.Clone
                                         smallbild.Dispose()
                                     End Using
+                                    originalbild.Dispose()
                                 End Using
 
                                 System.IO.File.Delete(tempfile)
@@ -415,6 +422,7 @@ Partial Public Class layout1
                                                 End Using
                                                 .font_brushbezeichner.Foto = tempbild.Clone
                                                 tempbild.Dispose()
+                                                originalbild.Dispose()
                                             End Using
                                             System.IO.File.Delete(tempfile)
                                     End Select
@@ -700,6 +708,10 @@ Partial Public Class layout1
 
                                             .textinhalt = ""
                                             .herkunft = "5001"
+                                        Else
+                                            prüfe_länge(Layoutin, pczsize - 128)
+                                            Layoutin.BaseStream.Seek(pczsize - 128, SeekOrigin.Current)
+                                            .herkunft = "5001"
                                         End If
                                     Else    ' handelt es sich um Pixelschrift?
                                         .font_name = Trim(layoutname)
@@ -812,8 +824,6 @@ Partial Public Class layout1
                     male_vorschau()
                     vorschau.Refresh()
                     buttons_activate("bewegen")
-                    allgemeines.letzter_layoutfile = datei
-                    KorrigiertesLayout.Enabled = True
                     If endungname <> ".tmp" Then
                         allgemeines.letzter_layoutfile = datei
                         KorrigiertesLayout.Enabled = True
@@ -830,6 +840,9 @@ Partial Public Class layout1
             'wieder zurücksetzen.........
             File.SetAttributes(datei, meinvaseinstellen)
         Catch ex As Exception
+            If Layoutin IsNot Nothing Then Layoutin.Close()
+            If layoutfile IsNot Nothing Then layoutfile.Dispose()
+            If schreibschutz_aufgehoben Then File.SetAttributes(datei, meinvaseinstellen)
             ' Every exception from the load ends here with the same memory message.
             Dim wo As Long
             wo = GC.GetTotalMemory(True)
