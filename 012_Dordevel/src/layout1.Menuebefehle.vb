@@ -95,6 +95,7 @@ Partial Public Class layout1
                     ' The copy is saved to tempfile before neues_fenster is called and deleted
                     ' only after it returns.
                     b.Save(tempfile)
+                    b.Dispose()
                     neues_fenster("")
                     If prini.an_fenster_anpassen = True Then
                         Hauptfenster.AnFensterAnpassenToolStripMenuItem.PerformClick()
@@ -327,6 +328,7 @@ Partial Public Class layout1
                     " übermittelt werden kann. Wollen Sie es trotzdem versuchen?", _
                     MsgBoxStyle.YesNo, "Größenkonflikt")
                 End If
+                s5.Dispose()
                 If rs = MsgBoxResult.Yes Then
                     Using myprozzesie As New Diagnostics.Process
                         myprozzesie.StartInfo.FileName = Application.StartupPath & "\" & "email.exe"
@@ -472,10 +474,9 @@ Partial Public Class layout1
                     ' resolution; the BMP bytes then form the body of the .pcz file.
                     Dim bitm As FreeImage.FIBITMAP = FreeImage.FreeImage_Load(FreeImage.FIF.FIF_BMP, tempfile, 0)
                     ' Dots per metre is dpi / 0.0254, e.g. 300 dpi gives about 11811. The
-                    ' resolution comes from the current window's info, not from the layout
-                    ' element.
-                    FreeImage.FreeImage_SetDotsPerMeterX(bitm, info(aktuelles_fenster).fe_xaufl / 0.0254)
-                    FreeImage.FreeImage_SetDotsPerMeterY(bitm, info(aktuelles_fenster).fe_yaufl / 0.0254)
+                    ' resolution comes from the layout element, as in the header.
+                    FreeImage.FreeImage_SetDotsPerMeterX(bitm, .horizontale_auflösung / 0.0254)
+                    FreeImage.FreeImage_SetDotsPerMeterY(bitm, .vertikale_auflösung / 0.0254)
                     FreeImage.FreeImage_Save(FreeImage.FIF.FIF_BMP, bitm, tempfile, 0)
                     FreeImage.FreeImage_Unload(bitm)
                     Dim s5 As New System.IO.FileStream(tempfile, IO.FileMode.Open)
@@ -506,13 +507,14 @@ Partial Public Class layout1
                     End Using
                     s5.Close()
                     s5.Dispose()
-                    info(aktuelles_fenster).fe_gespeichert = True
-                    info(aktuelles_fenster).fe_geändert = False
+                    If loeschen Then info(aktuelles_fenster).fe_gespeichert = True
+                    If loeschen Then info(aktuelles_fenster).fe_geändert = False
 
                 End With
 
             Case 3 'BMP
                 bild_nach_freeimage.Save(tempfile, Drawing.Imaging.ImageFormat.Bmp)
+                bild_nach_freeimage.Dispose()
                 bild_nach_freeimage = Nothing
                 Dim bitm As FreeImage.FIBITMAP = FreeImage.FreeImage_Load(FreeImage.FIF.FIF_BMP, tempfile, 0)
                 FreeImage.FreeImage_SetDotsPerMeterX(bitm, info(aktuelles_fenster).fe_xaufl / 0.0254)
@@ -533,6 +535,7 @@ Partial Public Class layout1
 
             Case 6
                 bild_nach_freeimage.Save(tempfile, Drawing.Imaging.ImageFormat.Bmp)
+                bild_nach_freeimage.Dispose()
                 bild_nach_freeimage = Nothing
                 Dim bitm As FreeImage.FIBITMAP = FreeImage.FreeImage_Load(FreeImage.FIF.FIF_BMP, tempfile, 0)
                 FreeImage.FreeImage_SetDotsPerMeterX(bitm, info(aktuelles_fenster).fe_xaufl / 0.0254)
@@ -555,6 +558,7 @@ Partial Public Class layout1
                     zbild.Dispose()
                 Else
                     bild_nach_freeimage.Save(tempgif, System.Drawing.Imaging.ImageFormat.Gif)
+                    bild_nach_freeimage.Dispose()
                     bild_nach_freeimage = Nothing
                 End If
                 If filt = 5 Then momentane_art = "PNG" Else momentane_art = "GIF"
