@@ -193,6 +193,9 @@ Partial Public Class layout1
                             End Using
                             ' The clone is what the element keeps. The drawing bitmap is disposed
                             ' right after.
+                            If .kleines_bild IsNot Nothing Then
+                                .kleines_bild.Dispose()
+                            End If
                             .kleines_bild = CType(kleinbild.Clone, Image)
                             kleinbild.Dispose()
                         End If
