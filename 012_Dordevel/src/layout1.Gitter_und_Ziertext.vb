@@ -85,6 +85,7 @@ Partial Public Class layout1
                                 ' Breite & höhe holen
                                 .breite = FreeImage.FreeImage_GetWidth(ret)
                                 .höhe = FreeImage.FreeImage_GetHeight(ret)
+                                FreeImage.FreeImage_Unload(ret)
                                 .herkunft = 500000000
                                 ' pcz-header erzeugen
                                 Dim pcz_header1 As pczheader = New pczheader
@@ -93,8 +94,8 @@ Partial Public Class layout1
                                 pcz_header1.auflösungy = .vertikale_auflösung
                                 pcz_header1.breite = .breite
                                 pcz_header1.höhe = .höhe
-                                ' Limit of 49,000,000 pixels, e.g. 7000 × 7000. The bare Catch
-                                ' below only resets the cursor, so no message is shown.
+                                ' Limit of 49,000,000 pixels, e.g. 7000 × 7000. The Catch
+                                ' below shows this message and resets the cursor.
                                 If pcz_header1.breite * pcz_header1.höhe > 49000000 Then
                                     Throw New Exception("Kein ausreichender Arbeitsspeicher für diese Grafik!")
                                 End If
@@ -171,7 +172,7 @@ Partial Public Class layout1
                                 ' bild2 is breite × druckmasstab / 100 / auflösungskorrektur
                                 ' pixels per side, e.g. 3000 × 50 / 100 / 2 = 750. A side that
                                 ' rounds to 0 makes the Bitmap constructor throw, and the Catch
-                                ' then ends the import without a message.
+                                ' then shows the error and ends the import.
                                 Using g As Graphics = Graphics.FromImage(bild2)
                                     g.DrawImage(.bild, 0, 0, bild2.Width, _
                                                 bild2.Height)
@@ -209,12 +210,14 @@ Partial Public Class layout1
                                     layout_feld(0).art > ""
                             End With
                         Else
+                            FreeImage.FreeImage_Unload(ret)
                             MsgBox("Sie können kein weiteres Objekt mehr in das" + vbCrLf + _
                                    "Layout einfügen.", , "Layoutplätze belegt")
                         End If
-                    Catch
-                        ' Every failure in this branch ends here without a message. The cursor
+                    Catch ex As Exception
+                        ' Every failure in this branch ends here and its message is shown. The cursor
                         ' must be reset here because Exit Sub skips the reset at the end.
+                        MsgBox(ex.Message)
                         Me.Cursor = Cursors.Default
                         Exit Sub
                     End Try
@@ -382,9 +385,12 @@ Partial Public Class layout1
                             MsgBox("Sie können kein weiteres Objekt mehr in das" + vbCrLf + _
                                    "Layout einfügen.", , "Layoutplätze belegt")
                         End If
-                    Catch
+                    Catch ex As Exception
+                        MsgBox(ex.Message)
                         Me.Cursor = Cursors.Default
                         Exit Sub
+                    Finally
+                        File.SetAttributes(dateiname, CType(CInt(archivbit), FileAttributes))
                     End Try
             End Select
             Me.Cursor = Cursors.Default
