@@ -83,7 +83,7 @@ Partial Public Class layout1
                 ' In landscape the axes swap: druckrand.Y gives the left margin and druckrand.X
                 ' gives the top margin.
                 druckseite.Margins.Left = CInt((druckrand.Y / druckseitenfaktory) / momentane_auflösungy)
-                druckseite.Margins.Top = CInt((druckrand.X / druckseitenfaktorx) / momentane_auflösungy)
+                druckseite.Margins.Top = CInt((druckrand.X / druckseitenfaktorx) / momentane_auflösungx)
                 druckseite.Margins.Right = CInt(druckseite.PaperSize.Width - ((druckrand.Height + druckrand.Y) / druckseitenfaktory) / momentane_auflösungy)
                 druckseite.Margins.Bottom = CInt(druckseite.PaperSize.Height - ((druckrand.Width + druckrand.X) / druckseitenfaktorx) / momentane_auflösungx)
             End If
