@@ -3,6 +3,8 @@ Imports Microsoft.Win32
 Partial Public Class layout1
     Inherits System.Windows.Forms.Form
 
+    Private bild_cursor As Cursor
+
     ''' <summary>
     ''' Only one branch runs per press, in this order: pending picture, pending text, drawing tool,
     ''' pipette, then the clicked element. A pending picture or text therefore takes precedence over
@@ -192,6 +194,7 @@ Partial Public Class layout1
             ' colour comes from what is drawn, not from the element's own bitmap.
             Dim temp_bild As New Bitmap(vorschau.Image)
             akt_farbe = temp_bild.GetPixel(e.X, e.Y)
+            temp_bild.Dispose()
             mach_transparent(layout_feld(pipettenbild).kleines_bild, akt_farbe)
             layout_feld(pipettenbild).transparenz = True
             layout_feld(pipettenbild).transparente_farbe = akt_farbe
@@ -373,7 +376,10 @@ Partial Public Class layout1
         If neubild_geholt Then
             ' The cursor is loaded from a resource embedded next to this form's type under the
             ' name bild.cur.
-            vorschau.Cursor = New Cursor(Me.GetType(), "bild.cur") 'muss hier nochmals gemacht werden, sonst geht es nicht bei Layoutstand ohne Bearbeitung. Scroll-Leisten werden sonst nicht bewegt
+            If bild_cursor Is Nothing Then
+                bild_cursor = New Cursor(Me.GetType(), "bild.cur")
+            End If
+            vorschau.Cursor = bild_cursor 'muss hier nochmals gemacht werden, sonst geht es nicht bei Layoutstand ohne Bearbeitung. Scroll-Leisten werden sonst nicht bewegt
         End If
     End Sub
 
