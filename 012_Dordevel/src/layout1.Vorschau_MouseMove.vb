@@ -285,7 +285,7 @@ Partial Public Class layout1
 
                                 Case 5, 6, 7 ' (mitte) oben links, oben rechts, rechts mitte
                                     'Bild dreht sich 
-                                    vorschau.Cursor = New Windows.Forms.Cursor(LoadCursorFromFile("cursors/drehen.cur"))
+                                    vorschau.Cursor = lade_cursor("cursors/drehen.cur")
                                 Case Else
 
                                     'wenn sich Mauszeiger im Bereich des Bildes
@@ -326,7 +326,7 @@ Partial Public Class layout1
 
                         ' The relative .cur path is resolved against the process's current
                         ' directory.
-                        vorschau.Cursor = New Windows.Forms.Cursor(LoadCursorFromFile("cursors/loesch.cur"))
+                        vorschau.Cursor = lade_cursor("cursors/loesch.cur")
 
                     ElseIf textauswahl.Checked = True Then
 
@@ -343,12 +343,12 @@ Partial Public Class layout1
 
             ElseIf RechteckToolStripMenuItem.Checked Then
                 'Cursor auf Rechteck stellen
-                vorschau.Cursor = New Windows.Forms.Cursor(LoadCursorFromFile("cursors/rechteck.cur"))
+                vorschau.Cursor = lade_cursor("cursors/rechteck.cur")
 
             ElseIf GefülltesRechteckToolStripMenuItem.Checked Then
 
                 'Cursor auf gefülltes Rechteck stellen
-                vorschau.Cursor = New Windows.Forms.Cursor(LoadCursorFromFile("cursors/rechteck_gefuellt.cur"))
+                vorschau.Cursor = lade_cursor("cursors/rechteck_gefuellt.cur")
 
             ElseIf RechteckMitMusterToolStripMenuItem.Checked Then
 
@@ -357,17 +357,17 @@ Partial Public Class layout1
 
             ElseIf LinieToolStripMenuItem.Checked Then
                 'Cursor auf Linie stellen
-                vorschau.Cursor = New Windows.Forms.Cursor(LoadCursorFromFile("cursors/linie.cur"))
+                vorschau.Cursor = lade_cursor("cursors/linie.cur")
 
             ElseIf EllipseToolStripMenuItem.Checked Or KreisToolStripMenuItem.Checked Then
 
                 'Cursor auf Ellipse stellen
-                vorschau.Cursor = New Windows.Forms.Cursor(LoadCursorFromFile("cursors/ellipse.cur"))
+                vorschau.Cursor = lade_cursor("cursors/ellipse.cur")
 
             ElseIf GefüllteEllipseToolStripMenuItem.Checked Or GefüllterKreisToolStripMenuItem.Checked Then
 
                 'Cursor auf gefüllte Ellipse stellen
-                vorschau.Cursor = New Windows.Forms.Cursor(LoadCursorFromFile("cursors/gefuellte_ellipse.cur"))
+                vorschau.Cursor = lade_cursor("cursors/gefuellte_ellipse.cur")
 
             ElseIf EllipseMitMusterToolStripMenuItem.Checked Then
 
@@ -400,7 +400,7 @@ Partial Public Class layout1
                 ' in zoomed preview pixels.
                 male_vorschau()
                 'Cursor auf Linie stellen
-                vorschau.Cursor = New Windows.Forms.Cursor(LoadCursorFromFile("cursors/linie.cur"))
+                vorschau.Cursor = lade_cursor("cursors/linie.cur")
                 Using g As Graphics = Graphics.FromImage(vorschau.Image)
 
                     ' Val reads leading digits with a period as the decimal separator. "3,5" gives
@@ -429,7 +429,7 @@ Partial Public Class layout1
             ElseIf RechteckToolStripMenuItem.CheckState = CheckState.Checked Then
                 male_vorschau()
                 'Cursor auf Rechteck stellen
-                vorschau.Cursor = New Windows.Forms.Cursor(LoadCursorFromFile("cursors/rechteck.cur"))
+                vorschau.Cursor = lade_cursor("cursors/rechteck.cur")
 
                 Using g As Graphics = Graphics.FromImage(vorschau.Image)
 
@@ -454,7 +454,7 @@ Partial Public Class layout1
                 male_vorschau()
 
                 'Cursor auf gefülltes Rechteck stellen
-                vorschau.Cursor = New Windows.Forms.Cursor(LoadCursorFromFile("cursors/rechteck_gefuellt.cur"))
+                vorschau.Cursor = lade_cursor("cursors/rechteck_gefuellt.cur")
                 Using g As Graphics = Graphics.FromImage(vorschau.Image)
 
                     ' temp_grafikfarbe is the fill brush here and the pen brush in the outline
@@ -528,6 +528,7 @@ Partial Public Class layout1
                         g.DrawEllipse(p2, startx, starty, eventArgs.X - startx, eventArgs.Y - starty)
 
                     End If
+                    p2.Dispose()
                 End Using
                 vorschau.Refresh()
                 was_verändert = True
@@ -550,7 +551,7 @@ Partial Public Class layout1
                 Else
 
                     'Cursor auf gefüllteEllipse stellen
-                    vorschau.Cursor = New Windows.Forms.Cursor(LoadCursorFromFile("cursors/gefuellte_ellipse.cur"))
+                    vorschau.Cursor = lade_cursor("cursors/gefuellte_ellipse.cur")
                 End If
 
 
@@ -749,8 +750,8 @@ Partial Public Class layout1
 
                                         Case 5 ' (mitte)
 
-                                            .x = eventArgs.X / fenstermasstab
-                                            .y = eventArgs.Y / fenstermasstab
+                                            .x = (eventArgs.X - schiebx) / fenstermasstab
+                                            .y = (eventArgs.Y - schieby) / fenstermasstab
 
                                         ' By the code, case 6 moves the top edge and the right
                                         ' edge, and case 7 moves the left edge and the bottom
