@@ -326,7 +326,9 @@ Partial Public Class layout1
             ' Both products must be at least 1, or the Bitmap constructor throws.
             ' Not Format24bppRgb: Mono shows such a bitmap blank in the PictureBox.
             Dim Temp As New System.Drawing.Bitmap(druckseite.Width * fenstermasstab, druckseite.Height * fenstermasstab, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
+            Dim altesBild As System.Drawing.Image = vorschau.Image
             vorschau.Image = Temp
+            If altesBild IsNot Nothing Then altesBild.Dispose()
 
         End With
 
