@@ -113,6 +113,7 @@ Partial Public Class layout1
                                 ' The font size is scaled by the horizontal factor only. The text
                                 ' origin is converted to an integer Point.
                                 pfad.AddString(infotext.inhalt, font_schrift, infotext.fontdarstellung, infotext.fontgrösse * bildx, New Point(infotext.x * bildx, infotext.y * bildy), StringFormat.GenericDefault)
+                                font_schrift.Dispose()
                                 bildgrafik.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
                                 bildgrafik.TextRenderingHint = TextRenderingHint.AntiAlias
                                 ' An angle of 360 is treated the same as 0, so no transform is
@@ -120,6 +121,7 @@ Partial Public Class layout1
                                 If infotext.winkel <> 0 And infotext.winkel <> 360 Then
                                     ' The rotation pivot is the scaled text origin, so the text
                                     ' turns about its own start point.
+                                    mx.Reset()
                                     mx.RotateAt(infotext.winkel, New Point((infotext.x * bildx), (infotext.y * bildy)))
                                     pfad.Transform(mx)
                                 End If
@@ -128,7 +130,12 @@ Partial Public Class layout1
                                 If infotext.outlined Then
                                     ' The outline is drawn after the fill, so it stays visible on
                                     ' top of the glyphs.
-                                    bildgrafik.DrawPath(New Pen(Color.Black, infotext.textrand), pfad)
+                                    Using randstift As Pen = New Pen(Color.Black, infotext.textrand)
+                                        bildgrafik.DrawPath(randstift, pfad)
+                                    End Using
+                                End If
+                                If font_pinsel IsNot infotext.fontfarbe Then
+                                    font_pinsel.Dispose()
                                 End If
                             Case "linie"
                                 bildxs = layout_feld(i).x * bildx
