@@ -318,7 +318,11 @@ Partial Public Class layout1
                         End If
                         If .drehwinkel = 0 Then
                             e.Graphics.FillPath(fillbrush, path)
-                            If .font_outlined Then e.Graphics.DrawPath(New Pen(Color.Black, .font_textrand * vkorrektur), path)
+                            If .font_outlined Then
+                                Using randstift As New Pen(Color.Black, .font_textrand * vkorrektur)
+                                    e.Graphics.DrawPath(randstift, path)
+                                End Using
+                            End If
                             fillbrush.Dispose()
                         Else
                             matrix.Reset()
@@ -331,7 +335,11 @@ Partial Public Class layout1
                             e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
                             path.FillMode = FillMode.Winding
                             e.Graphics.FillPath(fillbrush, path)
-                            If .font_outlined Then e.Graphics.DrawPath(New Pen(Color.Black, .font_textrand * vkorrektur), path)
+                            If .font_outlined Then
+                                Using randstift As New Pen(Color.Black, .font_textrand * vkorrektur)
+                                    e.Graphics.DrawPath(randstift, path)
+                                End Using
+                            End If
                             fillbrush.Dispose()
                         End If
                         fontfamily.Dispose()
@@ -464,6 +472,8 @@ Partial Public Class layout1
             PrintDocument1.Dispose()
 
         End If
+        path.Dispose()
+        matrix.Dispose()
     End Sub
 #End Region
 End Class
