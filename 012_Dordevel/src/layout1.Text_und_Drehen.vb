@@ -30,37 +30,45 @@ Partial Public Class layout1
                 druckseite.Height = page.PaperSize.Height * momentane_auflösungy * druckseitenfaktory
                 druckseite.Width = page.PaperSize.Width * momentane_auflösungx * druckseitenfaktorx
 
-                ' PaperSize is built in its width/height order and then the two are exchanged. For
-                ' example, a computed 827 x 1169 page becomes 1169 wide and 827 high. The margin
-                ' origin and printable area below get the same exchange, so all three stay
+                ' PaperSize is built in its width/height order and, for landscape, the two are then
+                ' exchanged. For example, a computed 827 x 1169 page becomes 1169 wide and 827 high.
+                ' The margin origin and printable area below get the same exchange, so all three stay
                 ' consistent.
                 Dim hilfsdruckseite As Single = druckseite.Height
-                druckseite.Height = druckseite.Width
-                druckseite.Width = hilfsdruckseite
+                If page.Landscape Then
+                    druckseite.Height = druckseite.Width
+                    druckseite.Width = hilfsdruckseite
+                End If
 
                 druckrand.X = page.Margins.Left * momentane_auflösungx * druckseitenfaktorx
                 druckrand.Y = page.Margins.Top * momentane_auflösungy * druckseitenfaktory
 
                 ' After this exchange X holds the scaled top margin and Y the scaled left margin.
-                hilfsdruckseite = druckrand.X
-                druckrand.X = druckrand.Y
-                druckrand.Y = hilfsdruckseite
+                If page.Landscape Then
+                    hilfsdruckseite = druckrand.X
+                    druckrand.X = druckrand.Y
+                    druckrand.Y = hilfsdruckseite
+                End If
 
                 druckrand.Width = (page.PaperSize.Width - page.Margins.Right - page.Margins.Left) * momentane_auflösungx * druckseitenfaktorx
                 druckrand.Height = (page.PaperSize.Height - page.Margins.Bottom - page.Margins.Top) * momentane_auflösungy * druckseitenfaktory
 
                 ' The printable size is paper minus both margins on each axis, then exchanged like
                 ' the page.
-                hilfsdruckseite = druckrand.Height
-                druckrand.Height = druckrand.Width
-                druckrand.Width = hilfsdruckseite
+                If page.Landscape Then
+                    hilfsdruckseite = druckrand.Height
+                    druckrand.Height = druckrand.Width
+                    druckrand.Width = hilfsdruckseite
+                End If
 
 
                 ' New Bitmap throws if either size rounds to 0, so druckseite must be at least one
                 ' unit in each direction here.
                 Dim ziel As New Bitmap(CInt(druckseite.Width), CInt(druckseite.Height))
 
+                Dim altes_bild As Image = vorschau.Image
                 vorschau.Image = ziel
+                If altes_bild IsNot Nothing Then altes_bild.Dispose()
 
                 male_vorschau()
                 vorschau.Refresh()
@@ -119,7 +127,9 @@ Partial Public Class layout1
             fenstermasstab = Panel1.ClientRectangle.Height / bheight
             prini.layout_masstab = fenstermasstab
             Dim ziel As New Bitmap(CInt(bwidth * fenstermasstab), CInt(bheight * fenstermasstab))
+            Dim altes_bild As Image = vorschau.Image
             vorschau.Image = ziel
+            If altes_bild IsNot Nothing Then altes_bild.Dispose()
             ' The form width follows the page aspect, and the form is placed against the right
             ' screen edge.
             Me.Width = Me.Height * bhr
@@ -138,7 +148,9 @@ Partial Public Class layout1
             fenstermasstab = Panel1.ClientRectangle.Width / bwidth
             prini.layout_masstab = fenstermasstab
             Dim ziel As New Bitmap(CInt(bwidth * fenstermasstab), CInt(bheight * fenstermasstab))
+            Dim altes_bild As Image = vorschau.Image
             vorschau.Image = ziel
+            If altes_bild IsNot Nothing Then altes_bild.Dispose()
             Me.Height = Me.Width / bhr
             Me.Left = 0
             Me.Top = 0
@@ -165,7 +177,9 @@ Partial Public Class layout1
         Dim heigh As Integer = CInt(druckseite.Height)
         Dim widt As Integer = CInt(druckseite.Width)
         Dim ziel As New Bitmap(widt, heigh)
+        Dim altes_bild As Image = vorschau.Image
         vorschau.Image = ziel
+        If altes_bild IsNot Nothing Then altes_bild.Dispose()
         male_vorschau()
     End Sub
 
@@ -526,12 +540,15 @@ Partial Public Class layout1
         quellfenster = fensterobjekt(CInt(Val(layout_feld(platz).herkunft)))
         Dim file_bmp As New Bitmap(layout_feld(platz).bild)
         If layout_feld(platz).drehwinkel <> 0 Then
+            Dim vorher_bmp As Bitmap = file_bmp
             file_bmp = bild_drehen_layout(file_bmp, layout_feld(platz).drehwinkel, layout_feld(platz).transparente_farbe)
+            If vorher_bmp IsNot file_bmp Then vorher_bmp.Dispose()
         End If
 
         ' The bitmap goes to the new window through tempfile. The file is deleted only after
         ' neues_fenster and the optional fit have run.
         file_bmp.Save(tempfile)
+        file_bmp.Dispose()
         neues_fenster("")
         ' The element now refers to the window it was opened in.
         layout_feld(platz).herkunft = aktuelles_fenster.ToString
@@ -608,6 +625,7 @@ Partial Public Class layout1
             layout_feld(0).bild = CType(layout_feld(platz + 1).bild.Clone(), Image)
         End If
         lösche_element(platz + 1)
+        platz = 0
         aktuelles_layoutelement = 0
         male_vorschau()
         vorschau.Refresh()
