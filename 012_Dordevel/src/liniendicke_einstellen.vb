@@ -14,7 +14,7 @@ Public Class liniendicke_einstellen
             NumericUpDown1.Value = .font_size
             ' The preview width is scaled by fenstermasstab, and Math.Max keeps it at least 1
             ' pixel. For example, font_size 2 at scale 0.25 gives 0.5, which is drawn as 1.
-            Dim pe As New Pen(.farbe, Math.Max(1, .font_size * fenstermasstab)) ' will immer mindestens 1 Punkt breit sein
+            Using pe As New Pen(.farbe, Math.Max(1, .font_size * fenstermasstab)) ' will immer mindestens 1 Punkt breit sein
             pe.DashStyle = .r_x 'linienmuster
             br = PictureBox1.Width
             ' Half the box height puts the line through the vertical middle of the preview.
@@ -23,6 +23,7 @@ Public Class liniendicke_einstellen
             PictureBox1.Image = bild
             Using g As Graphics = Graphics.FromImage(PictureBox1.Image)
                 g.DrawLine(pe, 0, ho, br, ho)
+            End Using
             End Using
         End With
     End Sub
@@ -37,13 +38,18 @@ Public Class liniendicke_einstellen
         ' Setting NumericUpDown1.Value in Load can raise this event before the form is shown.
         ' erledigt is set only in Shown, so that early redraw is skipped.
         If erledigt Then
+            Dim altes_bild As Image = bild
+            Dim alte_vorschau As Image = PictureBox1.Image
             bild = New Bitmap(CInt(br), CInt(2 * ho))
             PictureBox1.Image = New Bitmap(bild)
+            If altes_bild IsNot Nothing Then altes_bild.Dispose()
+            If alte_vorschau IsNot Nothing AndAlso alte_vorschau IsNot altes_bild Then alte_vorschau.Dispose()
             Using g As Graphics = Graphics.FromImage(PictureBox1.Image)
                 With layout_feld(aktuelles_layoutelement)
-                    Dim pe As New Pen(.farbe, Math.Max(1, Convert.ToSingle(NumericUpDown1.Value) * fenstermasstab))
+                    Using pe As New Pen(.farbe, Math.Max(1, Convert.ToSingle(NumericUpDown1.Value) * fenstermasstab))
                     pe.DashStyle = .r_x 'linienmuster
                     g.DrawLine(pe, 0, ho, br, ho)
+                    End Using
                 End With
             End Using
         End If
