@@ -166,13 +166,17 @@ Public Class pfeil
             With gr
                 .Clear(info(aktuelles_fenster).fe_hintergrundfarbe)
                 If füllfarbe.Checked Then
-                    .FillPolygon(New SolidBrush(füllfarbe.BackColor), pathpoints)
+                    Using pinsel As New SolidBrush(füllfarbe.BackColor)
+                        .FillPolygon(pinsel, pathpoints)
+                    End Using
                 End If
                 If parallelfarbe.Checked Then .DrawPolygon(pen2, pathpoints)
             End With
         End Using
         path.Dispose()
         mat.Dispose()
+        stift.Dispose()
+        pen2.Dispose()
 
 
         Dim bildbereich As System.Drawing.Rectangle
@@ -194,7 +198,7 @@ Public Class pfeil
         Dim index As Windows.Forms.ListView.SelectedIndexCollection
         index = fenster.ebenenmanager.SelectedIndices
         ' Needs a selected layer. Nothing is placed or remembered unless that layer is checked.
-        If fenster.ebenenmanager.Items(index(0)).Checked Then
+        If index.Count > 0 AndAlso fenster.ebenenmanager.Items(index(0)).Checked Then
             fenster.auswahl_aufheben.PerformClick()
             Dim ebene As Integer
             ' The layer number comes from the second column of the layer list.
