@@ -88,15 +88,15 @@ Public Class rad
     ''' or unparsable text.
     ''' </summary>
     Private Sub rad_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        prini.raddicke = CSng(Me.dicke.Text)
-        prini.radradius = CSng(Me.radius.Text)
-        prini.nabenradius = CSng(Me.nabenradius.Text)
-        prini.nabeninnenradius = CSng(Me.nabeninnenradius.Text)
+        If IsNumeric(Me.dicke.Text) Then prini.raddicke = CSng(Me.dicke.Text)
+        If IsNumeric(Me.radius.Text) Then prini.radradius = CSng(Me.radius.Text)
+        If IsNumeric(Me.nabenradius.Text) Then prini.nabenradius = CSng(Me.nabenradius.Text)
+        If IsNumeric(Me.nabeninnenradius.Text) Then prini.nabeninnenradius = CSng(Me.nabeninnenradius.Text)
         ' CSng comes first so a decimal entry is accepted and rounded.
-        prini.speichenzahl = CInt(CSng(Me.speichenzahl.Text))
-        prini.speichendicke_aussen = CSng(Me.speichendicke_aussen.Text)
-        prini.speichendicke_innen = CSng(Me.speichendicke_innen.Text)
-        prini.drehwinkel = CSng(Me.drehwinkel.Text)
+        If IsNumeric(Me.speichenzahl.Text) Then prini.speichenzahl = CInt(CSng(Me.speichenzahl.Text))
+        If IsNumeric(Me.speichendicke_aussen.Text) Then prini.speichendicke_aussen = CSng(Me.speichendicke_aussen.Text)
+        If IsNumeric(Me.speichendicke_innen.Text) Then prini.speichendicke_innen = CSng(Me.speichendicke_innen.Text)
+        If IsNumeric(Me.drehwinkel.Text) Then prini.drehwinkel = CSng(Me.drehwinkel.Text)
         prini.radfarbe = Me.radfarbe.BackColor
         prini.transparent = Me.transparent.Checked
         prini.radeinheit = Me.einheit.SelectedIndex
@@ -201,6 +201,7 @@ Public Class rad
         speichendicke_aussen.Text = prini.speichendicke_aussen.ToString
         speichendicke_innen.Text = prini.speichendicke_innen.ToString
         drehwinkel.Text = prini.drehwinkel.ToString
+        radfarbe.BackColor = prini.radfarbe
         transparent.Checked = prini.transparent
         unterteilung.Checked = prini.radunterteilung
         reifen.Checked = prini.radbelag
