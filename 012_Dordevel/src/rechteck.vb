@@ -21,12 +21,12 @@ Public Class rechteck
     Private Sub ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ok.Click
         ' Any non-empty text compares greater than "", so both fields must be filled first.
         If breite.Text > "" And höhe.Text > "" Then
-            If CType(breite.Text, Single) <= 0 Then
+            If Not IsNumeric(breite.Text) OrElse CType(breite.Text, Single) <= 0 Then
                 MsgBox("Geben Sie bitte eine Breite größer 0 ein!")
                 breite.Focus()
                 Exit Sub
             End If
-            If CType(höhe.Text, Single) <= 0 Then
+            If Not IsNumeric(höhe.Text) OrElse CType(höhe.Text, Single) <= 0 Then
                 MsgBox("Geben Sie bitte eine Höhe größer 0 ein!")
                 höhe.Focus()
                 Exit Sub
