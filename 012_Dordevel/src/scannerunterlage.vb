@@ -24,8 +24,7 @@ Public Class scannerunterlage
                     rette_fenster(aktuelles_fenster, 0)
                 Catch ex As Exception
                     MsgBox(ex.Message)
-                    EZTwain.CloseSource()
-                    EZTwain.UnloadSourceManager()
+                    Exit Do
                 End Try
             End If
         Loop Until EZTwain.State = 4 Or err <> 0
