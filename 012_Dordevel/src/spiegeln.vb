@@ -75,6 +75,7 @@ Public Class spiegeln
                                         grafik.Clear(hc)
                                         grafik.DrawImage(lndb, 0, 0, lndb.Width, lndb.Height)
                                     End Using
+                                    lndb.Dispose()
                                     lndb = New Bitmap(td)
                                     td.Dispose()
                                 End If
@@ -89,6 +90,10 @@ Public Class spiegeln
                                 lndb.Dispose()
                             Next
                         End If
+                    End If
+                    If sp(0) Is Nothing Then
+                        Me.Close()
+                        Exit Sub
                     End If
                     ' Keep the source window, since after neues_fenster aktuelles_fenster refers
                     ' to the new window.
