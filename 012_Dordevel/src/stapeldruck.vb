@@ -158,7 +158,7 @@ Public Class stapeldruck
                         Dim fileinfo As New pczheader
                         ' The header fields must be read in exactly this order and with these
                         ' types.
-                        Using fs As New IO.FileStream(dateien1(i), IO.FileMode.Open)
+                        Using fs As New IO.FileStream(dateien1(i), IO.FileMode.Open, IO.FileAccess.Read)
                             Using br As IO.BinaryReader = New IO.BinaryReader(fs)
                                 With br
                                     'Druckmaßstab
