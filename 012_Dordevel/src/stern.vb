@@ -4,6 +4,7 @@ Public Class stern
     Dim br_i, hö_i, br_a, hö_a, stw As Integer
     Dim lasteinheit As String
     Dim gesamtbreite, gesamthöhe As Integer
+    Dim mitte_x, mitte_y As Single
 
     Private Sub abbruch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles abbruch.Click
         Me.Close()
@@ -33,6 +34,11 @@ Public Class stern
         End If
         If zacken.Text = "" Then
             MsgBox("Es fehlt eine Angabe für die Anzahl der Zacken des Sterns.", , "Fehlende Angabe")
+            zacken.Focus()
+            Exit Sub
+        End If
+        If CInt(zacken.Text) = 0 Then
+            MsgBox("Der Stern braucht mindestens eine Zacke.", , "Falsche Angabe")
             zacken.Focus()
             Exit Sub
         End If
@@ -137,8 +143,8 @@ Public Class stern
             Case "INCH"
                 fx = 1 / momentane_auflösungx * info(aktuelles_fenster).fe_druckmass / 100
         End Select
-        If prini.stern_radius_aussen_x = 0 Then prini.stern_radius_aussen_x = 200 * fx
-        If prini.stern_radius_aussen_y = 0 Then prini.stern_radius_aussen_y = 200 * fx
+        If prini.stern_radius_aussen_x = 0 Then prini.stern_radius_aussen_x = 200
+        If prini.stern_radius_aussen_y = 0 Then prini.stern_radius_aussen_y = 200
         ' Zero counts as unset. The default of 8 also keeps erzeuge_sternpunkte from dividing by
         ' zero.
         If prini.stern_zackenanzahl = 0 Then prini.stern_zackenanzahl = 8
@@ -164,13 +170,14 @@ Public Class stern
         End If
     End Sub
     ''' <summary>
-    ''' Only the four radii depend on the unit. An empty or non-numeric box makes CSng throw.
+    ''' Only the four radii depend on the unit. An empty or non-numeric box is left as it is.
     ''' </summary>
     Private Sub setze_um(ByVal fx As Single)
-        aussen_x.Text = (CSng(aussen_x.Text) * fx).ToString
-        aussen_y.Text = (CSng(aussen_y.Text) * fx).ToString
-        innen_x.Text = (CSng(innen_x.Text) * fx).ToString
-        innen_y.Text = (CSng(innen_y.Text) * fx).ToString
+        Dim v As Single
+        If Single.TryParse(aussen_x.Text, v) Then aussen_x.Text = (v * fx).ToString
+        If Single.TryParse(aussen_y.Text, v) Then aussen_y.Text = (v * fx).ToString
+        If Single.TryParse(innen_x.Text, v) Then innen_x.Text = (v * fx).ToString
+        If Single.TryParse(innen_y.Text, v) Then innen_y.Text = (v * fx).ToString
     End Sub
     Private Sub masse_einrichten()
         Dim fx As Single
@@ -213,9 +220,8 @@ Public Class stern
     Private Sub erzeuge_sternpunkte()
         Dim i As Single, y As Integer
         Dim w, w1 As Single
-        Dim b As Integer
-        ' 360 / zackenzahl is a Double that is rounded into an Integer step. 8 spikes give 45 and
-        ' 7 give 51. Zero spikes give infinity, which overflows the conversion.
+        Dim b As Single
+        ' 360 / zackenzahl is the step in degrees. 8 spikes give 45 and 7 give about 51.43.
         b = 360 / zackenzahl
         ' Inner points sit halfway between two outer tips, e.g. 22.5° for b = 45.
         Dim startwinkeladd As Single = b / 2
@@ -227,9 +233,7 @@ Public Class stern
         miny = 999999999
         y = 0
         For i = 0 To 359 Step b
-            ' b is rounded, so the loop can run more times than there are spikes. With 7 spikes, b
-            ' = 51 and i runs 0..357, which is 8 passes for 14 slots, so the eighth pass stops
-            ' here.
+            ' The step is not exact, so this guards against a pass beyond the last pair of slots.
             If y + 1 >= points.Length Then Exit For
             w = (i + stw) * Math.PI / 180
             w1 = ((i + startwinkeladd + stw) * Math.PI / 180)
@@ -248,6 +252,8 @@ Public Class stern
         ' Example: br_a = 200 gives minx -200 and maxx 200, so the width is 400.
         gesamtbreite = maxx - minx
         gesamthöhe = maxy - miny
+        mitte_x = (maxx + minx) / 2
+        mitte_y = (maxy + miny) / 2
     End Sub
 
     Private Sub einheiten_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles einheiten.SelectedIndexChanged
@@ -285,9 +291,9 @@ Public Class stern
                 .auswahl_aufheben.PerformClick()
                 Dim bm As New Bitmap(br, hö)
                 Dim f As Bildfenster = fensterobjekt(aktuelles_fenster)
-                Dim cx As Integer = bm.Width / 2
-                Dim cy As Integer = bm.Height / 2
-                ' This shifts the origin-centred points to the bitmap centre in place.
+                Dim cx As Integer = bm.Width / 2 - mitte_x
+                Dim cy As Integer = bm.Height / 2 - mitte_y
+                ' This shifts the points in place so the middle of their extent sits at the bitmap centre.
                 ' erzeuge_sternpunkte must run again before any further male_stern, or the shift
                 ' is applied twice.
                 For i = 0 To points.Length - 1
