@@ -1,9 +1,15 @@
 Public Class transparenz
     Dim farbe As Color
     Dim bi As Image
+    Dim pipette As Cursor
     Private Sub transparenz_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' Release the box's reference first so it no longer paints the image about to be disposed.
+        Dim altbild As Image = PictureBox1.Image
         PictureBox1.Image = Nothing
+        If altbild IsNot Nothing AndAlso altbild IsNot bi Then altbild.Dispose()
+        Cursor = Cursors.Default
+        If pipette IsNot Nothing Then pipette.Dispose()
+        pipette = Nothing
         bi.Dispose()
         bi = Nothing
         ' Image.FromFile keeps the file locked until the image is disposed, so the delete must
@@ -21,10 +27,13 @@ Public Class transparenz
         farbe = b.GetPixel(e.X, e.Y)
         Label1.BackColor = farbe
         b.Dispose()
-        PictureBox1.Image = GifConverter.GetTransparentGif(CType(PictureBox1.Image, Bitmap), farbe)
+        Dim altbild As Image = PictureBox1.Image
+        PictureBox1.Image = GifConverter.GetTransparentGif(CType(altbild, Bitmap), farbe)
+        If altbild IsNot bi AndAlso altbild IsNot PictureBox1.Image Then altbild.Dispose()
     End Sub
     Private Sub PictureBox1_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.MouseEnter
-        Cursor = New Cursor(Me.GetType, "pipette.cur")
+        If pipette Is Nothing Then pipette = New Cursor(Me.GetType, "pipette.cur")
+        Cursor = pipette
     End Sub
     Private Sub PictureBox1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.MouseLeave
         Cursor = Cursors.Default
