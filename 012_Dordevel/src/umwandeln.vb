@@ -527,7 +527,7 @@ Public Class umwandeln
                                         End With
                                     Case "WMF"
                                         Dim dasbild As Image = Image.FromFile(ffile(xx))
-                                        dasbild.Save(neuname, System.Drawing.Imaging.ImageFormat.Tiff)
+                                        dasbild.Save(neuname, System.Drawing.Imaging.ImageFormat.Bmp)
                                         dasbild.Dispose()
                                     Case "JPG", "JPEG", "GIF", "TIF", "TIFF", "PNG", "ICO"
                                         ' Image.FromFile keeps the source file open until Dispose,
@@ -1099,6 +1099,7 @@ Public Class umwandeln
                                 ' unloaded after every file.
                                 FreeImage.FreeImage_Unload(fibild)
                                 FreeImage.FreeImage_Unload(fischwarzweiss)
+                                If gespeichert = False Then Throw New IO.IOException("Schwarz-Weiss Bild " & neuname & " konnte nicht erstellt werden!")
 
                             End If
                             ProgressBar1.Value = xx
@@ -1139,18 +1140,20 @@ Public Class umwandeln
         FolderBrowserDialog1.ShowNewFolderButton = False
         If quellordnertext.Text > "" AndAlso System.IO.Directory.Exists(quellordnertext.Text) = True Then
             Try
-                ' RootFolder takes a special-folder value. If the typed path cannot be used for
-                ' it, the Catch makes the desktop the starting point.
-                FolderBrowserDialog1.RootFolder = quellordnertext.Text
+                ' RootFolder takes a special-folder value, so the desktop stays the root and the
+                ' typed path is preselected within it.
+                FolderBrowserDialog1.RootFolder = Environment.SpecialFolder.Desktop
+                FolderBrowserDialog1.SelectedPath = quellordnertext.Text
             Catch
                 FolderBrowserDialog1.RootFolder = Environment.SpecialFolder.Desktop
             End Try
         Else
             FolderBrowserDialog1.RootFolder = Environment.SpecialFolder.Desktop
         End If
-        ' SelectedPath is copied into the text field whichever button closed the browser.
-        FolderBrowserDialog1.ShowDialog()
-        quellordnertext.Text = FolderBrowserDialog1.SelectedPath
+        ' SelectedPath is copied into the text field only when OK closed the browser.
+        If FolderBrowserDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            quellordnertext.Text = FolderBrowserDialog1.SelectedPath
+        End If
     End Sub
 
     Private Sub zielordner_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles zielordner.Click
