@@ -61,8 +61,10 @@ Public Class wasserzeichen
             gra.Clear(Color.Transparent)
             ' The shadow is drawn first, offset by the spinner value in both directions, so the
             ' text covers it.
-            If NumericUpDown1.Value > 0 Then gra.DrawString("Wasserzeichen", fostart, New SolidBrush(Color.Black), CSng(NumericUpDown1.Value), CSng(NumericUpDown1.Value))
-            gra.DrawString("Wasserzeichen", fostart, New SolidBrush(Color.FromArgb(255, 254, 255, 255)), 0, 0)
+            If NumericUpDown1.Value > 0 Then gra.DrawString("Wasserzeichen", fostart, Brushes.Black, CSng(NumericUpDown1.Value), CSng(NumericUpDown1.Value))
+            Using pinsel As New SolidBrush(Color.FromArgb(255, 254, 255, 255))
+                gra.DrawString("Wasserzeichen", fostart, pinsel, 0, 0)
+            End Using
         End Using
 
         ' Applied after both strings are drawn, so text and shadow share one alpha.
