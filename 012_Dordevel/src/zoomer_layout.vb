@@ -57,9 +57,8 @@ Public Class zoomer_layout
     End Sub
 
     Private Sub angabe_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles angabe.KeyUp
-        If angabe.Text.Length > 0 Then
-            Dim neuerzoom As Single
-            neuerzoom = CSng(angabe.Text)
+        Dim neuerzoom As Single
+        If angabe.Text.Length > 0 AndAlso Single.TryParse(angabe.Text, neuerzoom) Then
             ' Clamping to 0..300 keeps the slider value within 0..3000, the range TrackBar.Value
             ' accepts.
             neuerzoom = Math.Min(300, neuerzoom)
