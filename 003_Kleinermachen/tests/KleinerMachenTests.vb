@@ -103,4 +103,19 @@ Public Class KleinerMachenTests
         Assert.False(z.Zuschneiden.Enabled)
         z.Dispose()
     End Sub
+
+    <Fact>
+    Public Sub Rechte_untere_Ecke_bleibt_im_Bild()
+        Dim z = Zuschnitt(300, 200)
+        Maus(z, "Down", 60, 60)
+        Maus(z, "Move", 160, 120)
+        Maus(z, "Up", 160, 120)
+        ' die rechte untere Ecke weit unter den unteren Rand ziehen
+        Maus(z, "Down", 160, 120)
+        Maus(z, "Move", 200, 900)
+        Maus(z, "Up", 200, 900)
+        z.Zuschneiden.PerformClick()
+        Assert.Equal(New Size(140, 140), z.PictureBox1.Image.Size)
+        z.Dispose()
+    End Sub
 End Class
