@@ -185,6 +185,14 @@ Public Class DiashowTests
         Dim f2 = Starte()
         Assert.Equal(3000, f2.fototimer.Interval)
         Assert.Equal(40, f2.Left)
+        ' 0 seconds gives the shortest pause, half a second.
+        Antworte(Sub(d)
+                     Dim g = DirectCast(d, Global.Diashow.geschwingkeit_einstellen)
+                     g.TextBox1.Text = "0"
+                     g.ok.PerformClick()
+                 End Sub)
+        f2.geschwindigkeit.PerformClick()
+        Assert.Equal(500, f2.fototimer.Interval)
         f2.Close()
     End Sub
 
