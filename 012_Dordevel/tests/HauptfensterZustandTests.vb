@@ -116,6 +116,8 @@ Public Class HauptfensterZustandTests
         ziehen(f, New Point(5, 5), New Point(20, 20))
         hf.spiegeln_horizontal.PerformClick()
         Assert.True(öffnet_fenster(hf.ProzentschieberToolStripMenuItem))
+        ' It opens again after it was closed.
+        Assert.True(öffnet_fenster(hf.ProzentschieberToolStripMenuItem))
 
         Using leer As Hauptfenster = neustart()
             For Each punkt As ToolStripItem In New ToolStripItem() {leer.KopierenToolStripMenuItem, leer.BildDruckenToolStripMenuItem, leer.bild_drucken, leer.speichern, leer.AnsichtToolStripMenuItem, leer.BildVerzerren, leer.farbaendern}
