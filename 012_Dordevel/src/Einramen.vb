@@ -14,31 +14,31 @@ Public Class einramen
         Dim b As Bitmap = bilder(info(aktuelles_fenster).fe_bild)
         Using g As Graphics = Graphics.FromImage(b)
             Using stift As Drawing.Pen = New Drawing.Pen(farbe.BackColor, CSng(Val(TextBox1.Text)))
-            Dim re As Drawing.Rectangle
+                Dim re As Drawing.Rectangle
 
-            ' The pen is centred on the outline, so the rectangle is inset by half its width.
-            ' Example: width 4 on a 100 px picture gives X = Y = 2 and Width 96, so the stroke
-            ' covers 0 to 4 and 96 to 100.
-            re.X = CInt(Math.Max(stift.Width / 2, 0))
-            re.Y = CInt(Math.Max(stift.Width / 2, 0))
-            re.Width = CInt(b.Width - stift.Width)
-            re.Height = CInt(b.Height - stift.Width)
+                ' The pen is centred on the outline, so the rectangle is inset by half its width.
+                ' Example: width 4 on a 100 px picture gives X = Y = 2 and Width 96, so the stroke
+                ' covers 0 to 4 and 96 to 100.
+                re.X = CInt(Math.Max(stift.Width / 2, 0))
+                re.Y = CInt(Math.Max(stift.Width / 2, 0))
+                re.Width = CInt(b.Width - stift.Width)
+                re.Height = CInt(b.Height - stift.Width)
 
-            g.DrawRectangle(stift, re)
+                g.DrawRectangle(stift, re)
 
-            ' A copy is stored because b is this same bitmap and is disposed below.
-            bilder(info(aktuelles_fenster).fe_bild) = CType(b.Clone, Bitmap)
+                ' A copy is stored because b is this same bitmap and is disposed below.
+                bilder(info(aktuelles_fenster).fe_bild) = CType(b.Clone, Bitmap)
 
-            Dim f As Bildfenster = fensterobjekt(aktuelles_fenster)
+                Dim f As Bildfenster = fensterobjekt(aktuelles_fenster)
 
-            Using gx As Graphics = Graphics.FromImage(f.inhalt.Image)
-                ' The picture is scaled to the size of the displayed image.
-                gx.DrawImage(b, 0, 0, f.inhalt.Image.Width, f.inhalt.Image.Height)
-            End Using
-            f.inhalt.Refresh()
+                Using gx As Graphics = Graphics.FromImage(f.inhalt.Image)
+                    ' The picture is scaled to the size of the displayed image.
+                    gx.DrawImage(b, 0, 0, f.inhalt.Image.Width, f.inhalt.Image.Height)
+                End Using
+                f.inhalt.Refresh()
 
 
-            b.Dispose()
+                b.Dispose()
             End Using
         End Using
         ' The undo step is saved after drawing, so it holds the framed picture.

@@ -421,24 +421,24 @@ Partial Module allgemeines
             labyny = CInt(endy - starty)
             If labynx <= 0 Or labyny <= 0 Then Return (False)
             Using newimage As New Bitmap(labynx, labyny)
-            Dim g As Graphics
-            g = Graphics.FromImage(newimage)
+                Dim g As Graphics
+                g = Graphics.FromImage(newimage)
 
-            ' Using disposes the Graphics before the pixel is read, so the fill is finished at
-            ' that point.
-            Using g
-                g.Clear(Color.White)
-                ' The polygon is drawn in black on white, and "inside" means the pixel under the
-                ' point is black.
-                g.FillPolygon(Brushes.Black, grenzenreserv)
-            End Using
+                ' Using disposes the Graphics before the pixel is read, so the fill is finished at
+                ' that point.
+                Using g
+                    g.Clear(Color.White)
+                    ' The polygon is drawn in black on white, and "inside" means the pixel under the
+                    ' point is black.
+                    g.FillPolygon(Brushes.Black, grenzenreserv)
+                End Using
 
-            If coorx >= 0 And coorx < newimage.Width And coory >= 0 And coory < newimage.Height Then
-                ' The fraction is cut off, so the pixel index stays inside the bitmap.
-                Return (newimage.GetPixel(CInt(Floor(coorx)), CInt(Floor(coory))).ToArgb = Color.Black.ToArgb)
-            Else
-                Return (False)
-            End If
+                If coorx >= 0 And coorx < newimage.Width And coory >= 0 And coory < newimage.Height Then
+                    ' The fraction is cut off, so the pixel index stays inside the bitmap.
+                    Return (newimage.GetPixel(CInt(Floor(coorx)), CInt(Floor(coory))).ToArgb = Color.Black.ToArgb)
+                Else
+                    Return (False)
+                End If
             End Using
         Else
             Return (False)

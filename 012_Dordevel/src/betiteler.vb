@@ -116,57 +116,57 @@ Public Class betiteler
                     aa = Graphics.FromImage(bitma)
                     Try
 
-                    x = aa.MeasureString(titel.Text, schrift)
+                        x = aa.MeasureString(titel.Text, schrift)
 
-                    Dim pos As System.Drawing.Point
+                        Dim pos As System.Drawing.Point
 
-                    If Links.Checked = True Then
-                        pos.X = 0
-                    End If
-                    If Mitte.Checked = True Then
-                        ' Points hold whole numbers, so the centre offset is rounded: width 801
-                        ' with text 200 gives X 300.
-                        pos.X = (bitma.Width - x.Width) / 2
-                    End If
-                    If Rechts.Checked = True Then
-                        ' A caption wider than the picture gets a negative X and is cut off on the
-                        ' left.
-                        pos.X = bitma.Width - x.Width
-                    End If
+                        If Links.Checked = True Then
+                            pos.X = 0
+                        End If
+                        If Mitte.Checked = True Then
+                            ' Points hold whole numbers, so the centre offset is rounded: width 801
+                            ' with text 200 gives X 300.
+                            pos.X = (bitma.Width - x.Width) / 2
+                        End If
+                        If Rechts.Checked = True Then
+                            ' A caption wider than the picture gets a negative X and is cut off on the
+                            ' left.
+                            pos.X = bitma.Width - x.Width
+                        End If
 
-                    If Unten.Checked = True Then
-                        ' A multiline title is measured as a whole, so the block still ends at the
-                        ' bottom edge.
-                        pos.Y = bitma.Height - x.Height
-                    End If
-                    If Oben.Checked = True Then
-                        pos.Y = 0
-                    End If
-
-
-                    aa.DrawString(titel.Text, schrift, ff, pos)
-
-                    ' Dateinamen ohne Pfad extrahieren:
-                    dateiohnepfad = datei.Substring(datei.LastIndexOf(IO.Path.DirectorySeparatorChar))
+                        If Unten.Checked = True Then
+                            ' A multiline title is measured as a whole, so the block still ends at the
+                            ' bottom edge.
+                            pos.Y = bitma.Height - x.Height
+                        End If
+                        If Oben.Checked = True Then
+                            pos.Y = 0
+                        End If
 
 
-                    ' The name keeps its leading separator from LastIndexOf, so it joins the
-                    ' target folder with it: "C:\a\b.jpg" becomes "\b.jpg".
-                    dateimitpfad = zielordner.Text & dateiohnepfad
+                        aa.DrawString(titel.Text, schrift, ff, pos)
 
-                    ' save file
-                    Select Case datentyp
-                        Case ".JPG", ".JPEG"
-                            bitma.Save(dateimitpfad, Imaging.ImageFormat.Jpeg)
-                        Case ".BMP"
-                            bitma.Save(dateimitpfad, Imaging.ImageFormat.Bmp)
-                        Case ".PNG"
-                            bitma.Save(dateimitpfad, Imaging.ImageFormat.Png)
-                        Case ".TIF", ".TIFF"
-                            bitma.Save(dateimitpfad, Imaging.ImageFormat.Tiff)
-                        Case ".GIF"
-                            bitma.Save(dateimitpfad, ImageFormat.Gif)
-                    End Select
+                        ' Dateinamen ohne Pfad extrahieren:
+                        dateiohnepfad = datei.Substring(datei.LastIndexOf(IO.Path.DirectorySeparatorChar))
+
+
+                        ' The name keeps its leading separator from LastIndexOf, so it joins the
+                        ' target folder with it: "C:\a\b.jpg" becomes "\b.jpg".
+                        dateimitpfad = zielordner.Text & dateiohnepfad
+
+                        ' save file
+                        Select Case datentyp
+                            Case ".JPG", ".JPEG"
+                                bitma.Save(dateimitpfad, Imaging.ImageFormat.Jpeg)
+                            Case ".BMP"
+                                bitma.Save(dateimitpfad, Imaging.ImageFormat.Bmp)
+                            Case ".PNG"
+                                bitma.Save(dateimitpfad, Imaging.ImageFormat.Png)
+                            Case ".TIF", ".TIFF"
+                                bitma.Save(dateimitpfad, Imaging.ImageFormat.Tiff)
+                            Case ".GIF"
+                                bitma.Save(dateimitpfad, ImageFormat.Gif)
+                        End Select
                     Finally
                         ' Graphics and bitmap are released even when drawing or saving fails.
                         aa.Dispose()

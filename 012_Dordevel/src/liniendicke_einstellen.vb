@@ -15,15 +15,15 @@ Public Class liniendicke_einstellen
             ' The preview width is scaled by fenstermasstab, and Math.Max keeps it at least 1
             ' pixel. For example, font_size 2 at scale 0.25 gives 0.5, which is drawn as 1.
             Using pe As New Pen(.farbe, Math.Max(1, .font_size * fenstermasstab)) ' will immer mindestens 1 Punkt breit sein
-            pe.DashStyle = .r_x 'linienmuster
-            br = PictureBox1.Width
-            ' Half the box height puts the line through the vertical middle of the preview.
-            ho = PictureBox1.Height / 2
-            bild = New Bitmap(CInt(br), CInt(2 * ho))
-            PictureBox1.Image = bild
-            Using g As Graphics = Graphics.FromImage(PictureBox1.Image)
-                g.DrawLine(pe, 0, ho, br, ho)
-            End Using
+                pe.DashStyle = .r_x 'linienmuster
+                br = PictureBox1.Width
+                ' Half the box height puts the line through the vertical middle of the preview.
+                ho = PictureBox1.Height / 2
+                bild = New Bitmap(CInt(br), CInt(2 * ho))
+                PictureBox1.Image = bild
+                Using g As Graphics = Graphics.FromImage(PictureBox1.Image)
+                    g.DrawLine(pe, 0, ho, br, ho)
+                End Using
             End Using
         End With
     End Sub
@@ -47,8 +47,8 @@ Public Class liniendicke_einstellen
             Using g As Graphics = Graphics.FromImage(PictureBox1.Image)
                 With layout_feld(aktuelles_layoutelement)
                     Using pe As New Pen(.farbe, Math.Max(1, Convert.ToSingle(NumericUpDown1.Value) * fenstermasstab))
-                    pe.DashStyle = .r_x 'linienmuster
-                    g.DrawLine(pe, 0, ho, br, ho)
+                        pe.DashStyle = .r_x 'linienmuster
+                        g.DrawLine(pe, 0, ho, br, ho)
                     End Using
                 End With
             End Using
