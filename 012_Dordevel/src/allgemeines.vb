@@ -381,7 +381,6 @@ Public Function LoadCursorFromFile(ByVal lpFileName As String) As IntPtr
                             End Using
                             info(aktuelles_fenster).fe_geändert = True
                             Ebenenbildfenster.inhalt.Refresh()
-                            bmp_source.Dispose()
                         End If
                         Return mm
                     Else
