@@ -391,7 +391,7 @@ Public Class diashow
         btyp = pfad.LastIndexOf(".")
         bildtyp = pfad.Substring(btyp + 1, pfad.Length - btyp - 1)
         bildtyp = bildtyp.ToUpper
-        Using fs As New FileStream(pfad, FileMode.Open)
+        Using fs As New FileStream(pfad, FileMode.Open, FileAccess.Read)
 
             Using br As New BinaryReader(fs)
                 With br
@@ -587,19 +587,29 @@ Public Class diashow
                 fototimer.Enabled = True
 
             Catch ex As Exception
+                ' An unreadable subfolder or an empty folder leaves that one entry as the whole list.
+                a = New String(0) {}
+                bildzähler = 0
                 Dim vbmsb As MsgBoxResult
                 vbmsb = MsgBox(ex.Message & vbNewLine & "Wahrscheinlich wurde der Zugriff auf einen Unterordner verweigert." & vbNewLine & _
                                "Wollen Sie es mit den Hauptverzeichnis alleine versuchen?", MsgBoxStyle.YesNo, "Zugriffsverweigerung")
                 If vbmsb = MsgBoxResult.Yes Then
-                    a = Directory.GetFiles(FolderBrowserDialog1.SelectedPath, "*.*", SearchOption.TopDirectoryOnly)
-                    bildzähler = a.Length - 1
-                    nullstart = True
-                    hole_bild(a(0))
-                    fototimer.Interval = pause
-                    fototimer.Enabled = True
-                    ToolStripProgressBar1.Maximum = a.Length - 1
-                    stopp.Enabled = True
-                    los.Enabled = False
+                    Try
+                        a = Directory.GetFiles(FolderBrowserDialog1.SelectedPath, "*.*", SearchOption.TopDirectoryOnly)
+                        bildzähler = a.Length - 1
+                        nullstart = True
+                        hole_bild(a(0))
+                        fototimer.Interval = pause
+                        fototimer.Enabled = True
+                        ToolStripProgressBar1.Maximum = a.Length - 1
+                        stopp.Enabled = True
+                        los.Enabled = False
+                    Catch ex2 As Exception
+                        ' The same for the top folder alone.
+                        MsgBox(ex2.Message, MsgBoxStyle.OkOnly, "Zugriffsverweigerung")
+                        a = New String(0) {}
+                        bildzähler = 0
+                    End Try
                 End If
             End Try
         Else
