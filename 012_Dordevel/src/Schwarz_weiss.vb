@@ -20,8 +20,9 @@ Public Class Schwarz_weiss
     End Sub
     Private Sub schwarz_weiss_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Image.FromFile keeps its file open until the image is disposed, so this must run before
-        ' FormClosed deletes the temporary files.
-        vorschau.Image.Dispose()
+        ' FormClosed deletes the temporary files. A picture with several layers closes in Load,
+        ' before any preview.
+        If Not vorschau.Image Is Nothing Then vorschau.Image.Dispose()
     End Sub
     Private Sub schwarz_weiss_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim ebenenzaehler, i As Integer
@@ -187,7 +188,7 @@ Public Class Schwarz_weiss
         Dim ergebnis As RGBQUAD
         Dim success As Boolean
 
-        Dim hdib, hdib1 As FIBITMAP
+        Dim hdib, hdib1, geladen As FIBITMAP
         Dim px As Boolean
         Dim py As Boolean
         Dim pz As Boolean
@@ -196,10 +197,11 @@ Public Class Schwarz_weiss
         Dim summe2 As Integer
 
         ' Datei öffnen
-        hdib = FreeImage_Load(FIF.Fif_BMP, tempfile, 0)
+        geladen = FreeImage_Load(FIF.Fif_BMP, tempfile, 0)
         ' GetPixelColor only reads 16, 24 and 32 bit images, so palette images are converted
-        ' first.
-        hdib = FreeImage_ConvertTo24Bits(hdib)
+        ' first. The conversion is a new bitmap, so the loaded one is released.
+        hdib = FreeImage_ConvertTo24Bits(geladen)
+        FreeImage_Unload(geladen)
 
         ' Variablen definieren
         Dim abstand As Integer = Val(kontrasttext.Text)
@@ -289,7 +291,12 @@ Public Class Schwarz_weiss
 
             bildinfo1 = GetInfoFromFile(tempfile1)
             filestreamer = New FileStream(tempfile1, FileMode.Open, FileAccess.Read, FileShare.Read)
-            bilder(info(aktuelles_fenster).fe_bild) = Image.FromStream(filestreamer)
+            ' The picture is read from a copy in memory, which it needs for as long as it lives;
+            ' the file is closed and deleted below.
+            Dim speicher As New MemoryStream()
+            filestreamer.CopyTo(speicher)
+            speicher.Position = 0
+            bilder(info(aktuelles_fenster).fe_bild) = Image.FromStream(speicher)
             If info(aktuelles_fenster).fe_gif = True Then
                 ' After the conversion that pixel is black or white, so every pixel of that result
                 ' colour becomes transparent.
