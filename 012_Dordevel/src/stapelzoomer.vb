@@ -185,7 +185,7 @@ Public Class stapelzoomer
                             End If
                             Select Case endung
                                 Case "PCZ", "PPZ"
-                                    Using pcz As IO.FileStream = New IO.FileStream(allfiles(i), IO.FileMode.Open)
+                                    Using pcz As IO.FileStream = New IO.FileStream(allfiles(i), IO.FileMode.Open, IO.FileAccess.Read)
                                         Using br As IO.BinaryReader = New IO.BinaryReader(pcz)
                                             With br
                                                 ' The header is read field by field in fixed order.
@@ -215,10 +215,9 @@ Public Class stapelzoomer
                                             End With
                                         End Using
                                     End Using
-                                    Using mem As IO.MemoryStream = New IO.MemoryStream( _
-                                        barray)
-                                        origbild = Image.FromStream(mem)
-                                    End Using
+                                    ' The picture reads its stream for as long as it lives,
+                                    ' so the stream stays open with it.
+                                    origbild = Image.FromStream(New IO.MemoryStream(barray))
                                 Case "BMP", "PNG", "TIF", "TIFF", "JPG", "JPEG", "WMF", "ICO", "GIF"
                                     origbild = New Bitmap(allfiles(i))
                             End Select
