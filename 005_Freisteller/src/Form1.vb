@@ -77,7 +77,7 @@ Public Class Form1
             Case ".pcz", ".ppz"
                 Cursor = Cursors.WaitCursor
                 Dim PCZbild() As Byte
-                Using quelle As New FileStream(Pfad, FileMode.Open)
+                Using quelle As New FileStream(Pfad, FileMode.Open, FileAccess.Read)
                     Using br As New BinaryReader(quelle)
                         With br
                             pzh.druckmasstab = Math.Abs(.ReadSingle)

@@ -397,7 +397,7 @@ Public Class Form1
             ' The .bfl layout is an Int32 byte count of the point data, then X and Y of each
             ' corner as Int32 (8 bytes per point), then a BMP image. A count below 8 means no
             ' corners, and the image is not read either.
-            Using stream As New IO.FileStream(fnam, IO.FileMode.Open)
+            Using stream As New IO.FileStream(fnam, IO.FileMode.Open, IO.FileAccess.Read)
                 Dim reader As New IO.BinaryReader(stream)
                 Dim gesamt_l As Integer = reader.ReadInt32
                 If gesamt_l > 7 Then

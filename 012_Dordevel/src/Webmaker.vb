@@ -167,7 +167,7 @@ Public Class webmaker
                                 Case ".PCZ", ".PPZ"
                                     Me.Cursor = Cursors.WaitCursor
                                     Dim pchef As pczheader = New pczheader
-                                    Using e_in = New IO.FileStream(quelle, IO.FileMode.Open)
+                                    Using e_in = New IO.FileStream(quelle, IO.FileMode.Open, IO.FileAccess.Read)
                                         Using reader = New IO.BinaryReader(e_in)
                                             r = reader
                                             ' The fields must be read in exactly this order,

@@ -17,7 +17,7 @@ Partial Module allgemeines
         If System.IO.File.Exists(name) = True Then
             Dim fstream As FileStream = Nothing
             Try
-                fstream = New FileStream(name, FileMode.Open)
+                fstream = New FileStream(name, FileMode.Open, FileAccess.Read)
                 Dim breader As New BinaryReader(fstream)
                 Dim nummer As Integer = breader.ReadInt32
                 Dim bname As String = breader.ReadString

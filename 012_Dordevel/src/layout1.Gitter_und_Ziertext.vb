@@ -232,7 +232,7 @@ Partial Public Class layout1
                     Try
                         Dim buffer() As Byte
                         ' einen Fileinputstream öffnen, um die Daten zu lesen
-                        Using fs As New System.IO.FileStream(dateiname, System.IO.FileMode.Open)
+                        Using fs As New System.IO.FileStream(dateiname, System.IO.FileMode.Open, System.IO.FileAccess.Read)
                             Using reader As New BinaryReader(fs)
                                 Dim ma As IO.BinaryReader
                                 Dim bsize As Integer

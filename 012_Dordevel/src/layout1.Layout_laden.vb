@@ -59,7 +59,7 @@ Partial Public Class layout1
                 File.SetAttributes(datei, FileAttributes.Normal)
                 schreibschutz_aufgehoben = True
             End If
-            layoutfile = New FileStream(datei, FileMode.Open)
+            layoutfile = New FileStream(datei, FileMode.Open, FileAccess.Read)
             Layoutin = New BinaryReader(layoutfile)
 
             Dim dateikopf As Integer = Layoutin.ReadInt32

@@ -133,7 +133,7 @@ Public Class umwandeln
                                         Dim pczbyte() As Byte
                                         With pczheader1
                                             Dim realmassBinaryWriter As System.IO.BinaryReader
-                                            Using fs As New System.IO.FileStream(ffile(xx), System.IO.FileMode.Open)
+                                            Using fs As New System.IO.FileStream(ffile(xx), System.IO.FileMode.Open, System.IO.FileAccess.Read)
                                                 Using streamReader As New System.IO.BinaryReader(fs)
                                                     realmassBinaryWriter = streamReader
                                                     ' A stored negative scale is taken as positive, and
@@ -327,7 +327,7 @@ Public Class umwandeln
                                         Dim pczbyte() As Byte, dasbild1 As Bitmap
                                         With pczheader1
                                             Dim realmassBinaryWriter As System.IO.BinaryReader
-                                            Using fs As New System.IO.FileStream(ffile(xx), System.IO.FileMode.Open)
+                                            Using fs As New System.IO.FileStream(ffile(xx), System.IO.FileMode.Open, System.IO.FileAccess.Read)
                                                 Using streamReader As New System.IO.BinaryReader(fs)
                                                     realmassBinaryWriter = streamReader
                                                     .druckmasstab = Math.Abs(realmassBinaryWriter.ReadSingle())
@@ -478,7 +478,7 @@ Public Class umwandeln
                                         Dim pczbyte() As Byte
                                         With pczheader1
                                             Dim realmassBinaryWriter As System.IO.BinaryReader
-                                            Using fs As New System.IO.FileStream(ffile(xx), System.IO.FileMode.Open)
+                                            Using fs As New System.IO.FileStream(ffile(xx), System.IO.FileMode.Open, System.IO.FileAccess.Read)
                                                 Using streamReader As New System.IO.BinaryReader(fs)
                                                     realmassBinaryWriter = streamReader
                                                     .druckmasstab = Math.Abs(realmassBinaryWriter.ReadSingle())
@@ -574,7 +574,7 @@ Public Class umwandeln
                                         Dim pczbyte() As Byte
                                         With pczheader1
                                             Dim realmassBinaryWriter As System.IO.BinaryReader
-                                            Using fs As New System.IO.FileStream(ffile(xx), System.IO.FileMode.Open)
+                                            Using fs As New System.IO.FileStream(ffile(xx), System.IO.FileMode.Open, System.IO.FileAccess.Read)
                                                 Using streamReader As New System.IO.BinaryReader(fs)
                                                     realmassBinaryWriter = streamReader
                                                     .druckmasstab = Math.Abs(realmassBinaryWriter.ReadSingle())
@@ -661,7 +661,7 @@ Public Class umwandeln
                                         Dim pczbyte() As Byte
                                         With pczheader1
                                             Dim realmassBinaryWriter As System.IO.BinaryReader
-                                            Using fs As New System.IO.FileStream(ffile(xx), System.IO.FileMode.Open)
+                                            Using fs As New System.IO.FileStream(ffile(xx), System.IO.FileMode.Open, System.IO.FileAccess.Read)
                                                 Using streamReader As New System.IO.BinaryReader(fs)
                                                     realmassBinaryWriter = streamReader
                                                     .druckmasstab = Math.Abs(realmassBinaryWriter.ReadSingle())
@@ -735,7 +735,7 @@ Public Class umwandeln
                                         Dim pczbyte() As Byte, dasbild As Bitmap
                                         With pczheader1
                                             Dim realmassBinaryWriter As System.IO.BinaryReader
-                                            Using fs As New System.IO.FileStream(ffile(xx), System.IO.FileMode.Open)
+                                            Using fs As New System.IO.FileStream(ffile(xx), System.IO.FileMode.Open, System.IO.FileAccess.Read)
                                                 Using streamReader As New System.IO.BinaryReader(fs)
                                                     realmassBinaryWriter = streamReader
                                                     .druckmasstab = Math.Abs(realmassBinaryWriter.ReadSingle())
@@ -810,7 +810,7 @@ Public Class umwandeln
                                         Dim pczbyte() As Byte, dasbild As Bitmap
                                         With pczheader1
                                             Dim realmassBinaryWriter As System.IO.BinaryReader
-                                            Using fs As New System.IO.FileStream(ffile(xx), System.IO.FileMode.Open)
+                                            Using fs As New System.IO.FileStream(ffile(xx), System.IO.FileMode.Open, System.IO.FileAccess.Read)
                                                 Using streamReader As New System.IO.BinaryReader(fs)
                                                     realmassBinaryWriter = streamReader
                                                     .druckmasstab = Math.Abs(realmassBinaryWriter.ReadSingle())
@@ -883,7 +883,7 @@ Public Class umwandeln
                                         Dim pczbyte() As Byte, dasbild As Bitmap
                                         With pczheader1
                                             Dim realmassBinaryWriter As System.IO.BinaryReader
-                                            Using fs As New System.IO.FileStream(ffile(xx), System.IO.FileMode.Open)
+                                            Using fs As New System.IO.FileStream(ffile(xx), System.IO.FileMode.Open, System.IO.FileAccess.Read)
                                                 Using streamReader As New System.IO.BinaryReader(fs)
                                                     realmassBinaryWriter = streamReader
                                                     .druckmasstab = Math.Abs(realmassBinaryWriter.ReadSingle())
@@ -952,7 +952,7 @@ Public Class umwandeln
                                         Dim pczbyte() As Byte, dasbild As Bitmap
                                         With pczheader1
                                             Dim realmassBinaryWriter As System.IO.BinaryReader
-                                            Using fs As New System.IO.FileStream(ffile(xx), System.IO.FileMode.Open)
+                                            Using fs As New System.IO.FileStream(ffile(xx), System.IO.FileMode.Open, System.IO.FileAccess.Read)
                                                 Using streamReader As New System.IO.BinaryReader(fs)
                                                     realmassBinaryWriter = streamReader
                                                     .druckmasstab = Math.Abs(realmassBinaryWriter.ReadSingle())
@@ -1035,7 +1035,7 @@ Public Class umwandeln
                                         Dim pczbyte() As Byte
                                         With pczheader1
                                             Dim realmassBinaryWriter As System.IO.BinaryReader
-                                            Using fs As New System.IO.FileStream(ffile(xx), System.IO.FileMode.Open)
+                                            Using fs As New System.IO.FileStream(ffile(xx), System.IO.FileMode.Open, System.IO.FileAccess.Read)
                                                 Using streamReader As New System.IO.BinaryReader(fs)
                                                     realmassBinaryWriter = streamReader
                                                     .druckmasstab = Math.Abs(realmassBinaryWriter.ReadSingle())
