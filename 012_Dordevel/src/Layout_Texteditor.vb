@@ -1,4 +1,8 @@
 Public Class Layout_Texteditor
+    ''' <summary>
+    ''' The ti_temp text the box last took, so only a text changed in the layout replaces it.
+    ''' </summary>
+    Dim übernommener_text As String
     Private Sub Layout_Texteditor_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         layout1.ToolStrip1.Enabled = True
     End Sub
@@ -8,6 +12,7 @@ Public Class Layout_Texteditor
         ' existing element is loaded, or the editor is set up for new text.
         If Not editorbearbeitung And ti_temp.inhalt > "" Then
             TextBox1.Text = ti_temp.inhalt
+            übernommener_text = ti_temp.inhalt
             Try
                 ' Sizes are in pixels, as in the layout. If the family cannot show the stored
                 ' style, the constructor throws, and the fallback below uses the regular style.
@@ -103,10 +108,11 @@ Public Class Layout_Texteditor
 
     Private Sub TextBox1_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.MouseEnter
         Me.Focus()
-        ' Each time the mouse enters while not editing, the text box is overwritten with
-        ' ti_temp.inhalt.
-        If ti_temp.inhalt > "" And editorbearbeitung = False Then
+        ' When the mouse enters while not editing, a text typed in the layout since then
+        ' replaces the box's text.
+        If ti_temp.inhalt > "" And editorbearbeitung = False And ti_temp.inhalt <> übernommener_text Then
             TextBox1.Text = ti_temp.inhalt
+            übernommener_text = ti_temp.inhalt
             Call text_editor_einrichten()
             TextBox1.Refresh()
         End If
@@ -181,7 +187,7 @@ Public Class Layout_Texteditor
         scan_aus(True)
         Datei = OpenFileDialog1.FileName
         If dresult = DialogResult.OK And Datei.Length > 3 Then
-            Dim fs As New System.IO.FileStream(Datei, System.IO.FileMode.Open)
+            Dim fs As New System.IO.FileStream(Datei, System.IO.FileMode.Open, System.IO.FileAccess.Read)
             Dim br As New System.IO.BinaryReader(fs)
             ' An empty file gives an empty array, so the loop never runs and nothing is inserted.
             Dim bytDaten(CInt(fs.Length - 1)) As Byte
