@@ -11,6 +11,10 @@ Public Class Brushmaker
     Dim Hst As System.Drawing.Drawing2D.HatchStyle
     Dim colstart, colend As Color
     Dim Texturebild, Texturebild1 As Bitmap
+    ''' <summary>
+    ''' The texture clone of the last preview paint; the one before it is released.
+    ''' </summary>
+    Dim vorschaufoto As Bitmap
     Dim Anpassung As String
     Dim pe As Pen
     Dim ti As textinfo
@@ -61,7 +65,9 @@ Public Class Brushmaker
                     Case "System.Drawing.TextureBrush"
                         ' A clone is stored so .Foto outlives Texturebild, which Übernehmen_Click
                         ' and the Closing handler dispose.
+                        If Not vorschaufoto Is Nothing Then vorschaufoto.Dispose()
                         .Foto = Texturebild.Clone
+                        vorschaufoto = .Foto
                         Aktuelle_texturebrush = Anpassung
                     Case Else
 
@@ -566,7 +572,7 @@ Public Class Brushmaker
                     'diesemal PCZ aus einem FileStream öffnen.
                     Dim b() As Byte
 
-                    Using Datei As New IO.FileStream(fname, IO.FileMode.Open)
+                    Using Datei As New IO.FileStream(fname, IO.FileMode.Open, IO.FileAccess.Read)
                         Using dateileser As New IO.BinaryReader(Datei)
 
                             ' Fields are read in the file's fixed order, four bytes each, so
@@ -828,7 +834,8 @@ Public Class Brushmaker
         Fo.Dispose()
         If Texturebild1 IsNot Nothing Then Texturebild1.Dispose()
         If Texturebild IsNot Nothing Then Texturebild.Dispose()
-
+        ' The last clone stays with PubBrush.
+        vorschaufoto = Nothing
     End Sub
 
     Private Sub Übernehmen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Übernehmen.Click
