@@ -45,9 +45,6 @@ Public Class Vignette
     Private Sub Farbe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Farbe.Click
         If ColorDialog1.ShowDialog() = DialogResult.OK Then
             Farbe.BackColor = ColorDialog1.Color
-            ' Stored at once, so the picked colour stays in info even if the dialog is then
-            ' cancelled.
-            info(aktuelles_fenster).fe_vignettenfarbe = ColorDialog1.Color
         End If
     End Sub
 
