@@ -35,7 +35,6 @@ Partial Class rechteck
         '
         'ok
         '
-        Me.ok.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.ok.Location = New System.Drawing.Point(250, 20)
         Me.ok.Name = "ok"
         Me.ok.Size = New System.Drawing.Size(78, 23)
