@@ -23,7 +23,7 @@ Public Class DiashowTests
         Dim t As New Timer With {.Interval = 300}
         AddHandler t.Tick, Sub()
                                For Each d As Form In Application.OpenForms
-                                   If Not TypeOf d Is Global.Diashow.diashow Then t.Stop() : aktion(d) : Exit For
+                                   If d.Visible And Not TypeOf d Is Global.Diashow.diashow Then t.Stop() : aktion(d) : Exit For
                                Next
                            End Sub
         t.Start()
@@ -208,6 +208,39 @@ Public Class DiashowTests
                  End Sub)
         f.öffnen.PerformClick()
         Assert.Equal("Diashow (" & b & ")", f.Text)
+        f.Close()
+    End Sub
+
+    ' Chooses the folder in the folder dialog, then clicks the button with that result in the
+    ' message box that follows, and after Yes OK in the message that the folder alone gives.
+    Private Sub Ordner_mit_Antwort(f As Global.Diashow.diashow, pfad As String, antwort As String)
+        Antworte(Sub(d)
+                     f.FolderBrowserDialog1.SelectedPath = pfad
+                     Antworte(Sub(m)
+                                  If antwort = "Yes" Then Antworte(Sub(m2) m2.Controls.OfType(Of Button)().First().PerformClick())
+                                  m.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = antwort).PerformClick()
+                              End Sub)
+                     d.AcceptButton.PerformClick()
+                 End Sub)
+        f.öffnen.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub Leerer_Ordner_mit_Nein_und_mit_Ja()
+        Bild("a.png", 30, 20, Imaging.ImageFormat.Png)
+        Bild("b.png", 30, 20, Imaging.ImageFormat.Png)
+        Bild("c.png", 30, 20, Imaging.ImageFormat.Png)
+        Dim f = Starte()
+        Dim leer As String = Path.Combine(ordner, "leer")
+        Directory.CreateDirectory(leer)
+        ' No: the list is one empty entry, and Weiter finds nothing after it.
+        Ordner_mit_Antwort(f, leer, "No")
+        f.nächster.PerformClick()
+        Assert.False(f.nächster.Enabled)
+        ' Yes: the folder alone is empty as well, which is reported, and the show stays open.
+        Ordner_mit_Antwort(f, leer, "Yes")
+        f.nächster.PerformClick()
+        Assert.True(f.Visible)
         f.Close()
     End Sub
 

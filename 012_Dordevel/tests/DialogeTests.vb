@@ -3,6 +3,13 @@
 Public Class DialogeTests
     Private ReadOnly hf As Hauptfenster = hauptfenster_offen()
 
+    ''' <summary>
+    ''' The buttons of a form, also those in its panels (Mono's colour dialog).
+    ''' </summary>
+    Private Shared Function knöpfe(ByVal k As Control) As IEnumerable(Of Button)
+        Return k.Controls.OfType(Of Button)().Concat(k.Controls.Cast(Of Control)().SelectMany(Function(u) knöpfe(u)))
+    End Function
+
     Private Function bild() As Bitmap
         Return bilder(info(aktuelles_fenster).fe_bild)
     End Function
@@ -45,6 +52,16 @@ Public Class DialogeTests
     Public Sub Vignette_faerbt_den_Rand()
         neues_bildfenster(40, 40)
         hf.Vignette_R.Checked = True
+        ' A colour picked and then cancelled is not kept for the next opening.
+        bei_dialog(Of Vignette)(Sub(d)
+                                    d.ColorDialog1.Color = Color.Lime
+                                    LayoutTests.bei_fenster("DialogForm", Sub(c) knöpfe(c).First(Function(b) b.Text = "OK").PerformClick())
+                                    ereignis(d.Farbe, "Click", EventArgs.Empty)
+                                    d.Abbruch.PerformClick()
+                                End Sub)
+        hf.VignetteToolStripMenuItem.PerformClick()
+        Assert.NotEqual(Color.Lime.ToArgb(), info(aktuelles_fenster).fe_vignettenfarbe.ToArgb())
+        hf.Vignette_R.Checked = True
         bei_dialog(Of Vignette)(Sub(d)
                                     d.Breite.Text = "8"
                                     d.Farbe.BackColor = Color.Blue
@@ -64,6 +81,18 @@ Public Class DialogeTests
         hf.linienfarbe.BackColor = Color.Black
         Assert.Equal(0, bild().GetPixel(15, 15).A)
         Assert.Equal(255, bild().GetPixel(2, 2).A)
+    End Sub
+
+    <Fact>
+    Public Sub Schwarz_weiss_bei_mehreren_Ebenen_meldet_sich_und_schliesst()
+        fenster(20, 20, True)
+        hf.neueebene.PerformClick()
+        hf.neueebene.PerformClick()
+        Dim meldungen As Timer = meldungen_beantworten()
+        hf.InSchwarzWeißBildWandeln.PerformClick()
+        meldungen.Dispose()
+        Assert.Equal(1, meldungen.Tag)
+        hf.malgruppe.Visible = False
     End Sub
 
     <Fact>
@@ -96,11 +125,19 @@ Public Class DialogeTests
     <Fact>
     Public Sub Rechteck_in_cm_wird_feste_Auswahl()
         neues_bildfenster(20, 20)
+        ' An empty height is refused with a message, and the dialog stays open for it.
+        Dim meldungen As Timer = meldungen_beantworten()
         bei_dialog(Of rechteck)(Sub(d)
-                                    d.breite.Text = "2.54" : d.höhe.Text = "5.08"
+                                    d.breite.Text = "2.54" : d.höhe.Text = ""
                                     d.ok.PerformClick()
+                                    bei_dialog(Of rechteck)(Sub(d2)
+                                                                d2.höhe.Text = "5.08"
+                                                                d2.ok.PerformClick()
+                                                            End Sub)
                                 End Sub)
         hf.RechteckToolStripMenuItem.PerformClick()
+        meldungen.Dispose()
+        Assert.Equal(1, meldungen.Tag)
         Assert.Equal(info(aktuelles_fenster).fe_xaufl, prini.feste_breite, 1)
         Assert.True(hf.feste_auswahl_ok.Checked)
         hf.noaction.PerformClick()

@@ -42,7 +42,13 @@ Public Class HauptfensterTests
 
         Dim pcz As String = IO.Path.Combine(ordner, "arbeit.pcz")
         hf.speichere_bild(nr, pcz)
-        hf.oeffne_bild(pcz)
+        ' Another program reading the file at the same time does not keep it from opening.
+        Dim meldungen As Timer = meldungen_beantworten()
+        Using offen As New IO.FileStream(pcz, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
+            hf.oeffne_bild(pcz)
+        End Using
+        meldungen.Dispose()
+        Assert.Equal(0, meldungen.Tag)
         Assert.NotEqual(nr, aktuelles_fenster)
         Dim b As Bitmap = bilder(info(aktuelles_fenster).fe_bild)
         Assert.Equal(New Size(40, 30), b.Size)

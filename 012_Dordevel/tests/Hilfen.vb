@@ -40,4 +40,23 @@ Module Hilfen
                              End Sub
         uhr.Start()
     End Sub
+
+    ''' <summary>
+    ''' Answers every message box with its first button until the returned timer is disposed; its
+    ''' Tag counts the boxes.
+    ''' </summary>
+    Public Function meldungen_beantworten() As Timer
+        Dim uhr As New Timer With {.Interval = 50, .Tag = 0}
+        AddHandler uhr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms
+                                     If f.Visible AndAlso f.GetType().Name = "MessageBoxForm" Then
+                                         uhr.Tag += 1
+                                         f.Controls.OfType(Of Button)().First().PerformClick()
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        uhr.Start()
+        Return uhr
+    End Function
 End Module

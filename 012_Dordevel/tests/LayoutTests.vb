@@ -18,7 +18,7 @@ Public Class LayoutTests
     ''' <summary>
     ''' Acts on the next visible form whose type has that name (Mono's own dialogs are not public).
     ''' </summary>
-    Private Shared Sub bei_fenster(ByVal typname As String, ByVal aktion As Action(Of Form))
+    Friend Shared Sub bei_fenster(ByVal typname As String, ByVal aktion As Action(Of Form))
         Dim uhr As New Timer With {.Interval = 50}
         AddHandler uhr.Tick, Sub()
                                  For Each f As Form In Application.OpenForms
@@ -239,5 +239,39 @@ Public Class LayoutTests
         Assert.Equal(Int(400 / schritt) * schritt, layout_feld(1).x, 3)
         Assert.True(f.Visible)
         f.gitter.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub Texteditor_behaelt_Eingaben_und_laedt_eine_offene_Datei()
+        Dim f As layout1 = Dordevel.My.MyProject.Forms.layout1
+        If Not f.Visible Then f.Show()
+        leeren(f)
+        f.textauswahl.PerformClick()
+        f.vorschau.Focus()
+        For Each c As Char In "Hallo"
+            auslösen(f, "KeyPress", New KeyPressEventArgs(c))
+        Next
+        f.editorgruppe.PerformClick()
+        Dim ed As Layout_Texteditor = Dordevel.My.MyProject.Forms.Layout_Texteditor
+        Assert.Equal("Hallo", ed.TextBox1.Text)
+        ' Typed in the editor, the text stays when the mouse leaves and comes back; a text typed
+        ' in the layout meanwhile replaces it.
+        ed.TextBox1.Text = "Hallo Welt"
+        auslösen(ed.TextBox1, "MouseEnter", EventArgs.Empty)
+        Assert.Equal("Hallo Welt", ed.TextBox1.Text)
+        f.vorschau.Focus()
+        auslösen(f, "KeyPress", New KeyPressEventArgs("!"c))
+        auslösen(ed.TextBox1, "MouseEnter", EventArgs.Empty)
+        Assert.Equal("Hallo!", ed.TextBox1.Text)
+        ' A file that another program reads at the same time is loaded too.
+        Dim datei As String = IO.Path.Combine(ordner, "text.txt")
+        IO.File.WriteAllText(datei, "abc")
+        ed.TextBox1.Text = ""
+        Using offen As New IO.FileStream(datei, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
+            bei_dateidialog(ed.OpenFileDialog1, datei)
+            ed.laden.PerformClick()
+        End Using
+        Assert.Equal("abc", ed.TextBox1.Text)
+        ed.Close()
     End Sub
 End Class
