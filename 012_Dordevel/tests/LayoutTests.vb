@@ -273,5 +273,6 @@ Public Class LayoutTests
         End Using
         Assert.Equal("abc", ed.TextBox1.Text)
         ed.Close()
+        maus(f, "MouseDown", 500, 600)
     End Sub
 End Class
