@@ -83,22 +83,10 @@ Public Class HauptfensterZustandTests
         Dim frei As Integer = freies_fenster()
         Dim kein_bild As String = IO.Path.Combine(ordner, "kein_bild.png")
         IO.File.WriteAllText(kein_bild, "kein Bild")
-        Dim gemeldet As Boolean = False
-        Dim uhr As New Timer With {.Interval = 50}
-        AddHandler uhr.Tick, Sub()
-                                 For Each f As Form In Application.OpenForms
-                                     If f.Visible AndAlso f.GetType().Name = "MessageBoxForm" Then
-                                         uhr.Stop()
-                                         gemeldet = True
-                                         f.Controls.OfType(Of Button)().First().PerformClick()
-                                         Exit For
-                                     End If
-                                 Next
-                             End Sub
-        uhr.Start()
+        Dim meldungen As Timer = meldungen_beantworten()
         hf.oeffne_bild(kein_bild)
-        uhr.Dispose()
-        Assert.True(gemeldet)
+        meldungen.Dispose()
+        Assert.Equal(1, meldungen.Tag)
         Assert.Equal(fenster, hf.MdiChildren.Length)
         Assert.Equal(frei, freies_fenster())
         Assert.DoesNotContain(kein_bild, lastfiles)
