@@ -68,9 +68,6 @@ Public Class diashow
                     Case "PCZ", "PPZ"
 
                         Try
-                            If Not bild Is Nothing Then
-                                bild.Dispose()
-                            End If
                             lade_picformat(pfad)
 
                             Dim bild1 As System.Drawing.Bitmap
@@ -78,6 +75,10 @@ Public Class diashow
                             ' into a new Bitmap and disposing bild1 releases it, so the
                             ' File.Delete below can succeed.
                             bild1 = System.Drawing.Image.FromFile(tfile)
+                            ' The shown picture is released only once the new one has loaded.
+                            If Not bild Is Nothing Then
+                                bild.Dispose()
+                            End If
                             bild = New System.Drawing.Bitmap(bild1)
                             passe_bild_an(bild)
                             bild1.Dispose()
@@ -99,13 +100,15 @@ Public Class diashow
                     Case "BMP", "JPG", "JPEG", "TIF", "TIFF", "WMF", "PNG", "GIF"
 
                         Try
-                            If Not bild Is Nothing Then
-                                bild.Dispose()
-                            End If
                             ' This bitmap keeps pfad locked until disposed. That is why löschen
                             ' disposes bild before deleting and drehe_bild copies and disposes it
                             ' before saving over the same path.
-                            bild = System.Drawing.Image.FromFile(pfad)
+                            Dim geladen As Bitmap = System.Drawing.Image.FromFile(pfad)
+                            ' The shown picture is released only once the new one has loaded.
+                            If Not bild Is Nothing Then
+                                bild.Dispose()
+                            End If
+                            bild = geladen
                             passe_bild_an(bild)
                             actualpath = pfad
                             If nullstart Then
@@ -630,13 +633,13 @@ Public Class diashow
             Dim vbmsb As MsgBoxResult
             vbmsb = MsgBox("Wollen Sie das Bild unwiederbringlich von Ihrer Festplatte löschen?", MsgBoxStyle.YesNo, "LÖSCHEN??")
             If vbmsb = MsgBoxResult.Yes Then
-                ' Releases the lock FromFile holds on actualpath. Delete errors are ignored, and
-                ' the timer goes back to its previous state.
+                ' Releases the lock FromFile holds on actualpath. A file that can't be deleted is
+                ' loaded again, and the timer goes back to its previous state.
                 bild.Dispose()
                 Try
                     File.Delete(actualpath)
                 Catch
-
+                    hole_bild(actualpath)
                 End Try
 
             End If

@@ -102,6 +102,23 @@ Public Class DiashowTests
     End Sub
 
     <Fact>
+    Public Sub Drehen_nach_einem_letzten_Bild_das_nicht_laedt()
+        Dim p As String = Bild("a.png", 40, 20, Imaging.ImageFormat.Png)
+        ' In a subfolder, so that it comes after a.png.
+        Directory.CreateDirectory(Path.Combine(ordner, "unter"))
+        File.WriteAllText(Path.Combine(ordner, "unter", "b.jpg"), "kein Bild")
+        Dim f = Starte()
+        f.anfang.PerformClick()
+        f.nächster.PerformClick()
+        Assert.Equal("Diashow (" & p & ")", f.Text)
+        f.rechtsherum.PerformClick()
+        Using b As New Bitmap(New MemoryStream(File.ReadAllBytes(p)))
+            Assert.Equal(New Size(20, 40), b.Size)
+        End Using
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub Links_drehen_schreibt_pcz_mit_Kopf_neu()
         Dim bmp As String = Bild("x.bmp", 40, 20, Imaging.ImageFormat.Bmp)
         Dim p As String = Path.Combine(ordner, "a.pcz")
