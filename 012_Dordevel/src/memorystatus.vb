@@ -9,17 +9,17 @@ Public Class MemoryStatus
 
     ''' <summary>
     ''' The call fills this structure by reference as one block. Field order must therefore match
-    ''' the native structure.
+    ''' the native structure, whose byte counts are pointer-sized and unsigned.
     ''' </summary>
     Private Structure MEMORYSTATUS_INFO
         Dim dwLength As Integer
         Dim dwMemoryLoad As Integer
-        Dim dwTotalPhys As Integer
-        Dim dwAvailPhys As Integer
-        Dim dwTotalPageFile As Integer
-        Dim dwAvailPageFile As Integer
-        Dim dwTotalVirtual As Integer
-        Dim dwAvailVirtual As Integer
+        Dim dwTotalPhys As UIntPtr
+        Dim dwAvailPhys As UIntPtr
+        Dim dwTotalPageFile As UIntPtr
+        Dim dwAvailPageFile As UIntPtr
+        Dim dwTotalVirtual As UIntPtr
+        Dim dwAvailVirtual As UIntPtr
     End Structure
 
     ''' <summary>
@@ -46,34 +46,34 @@ Public Class MemoryStatus
             Return m_ms.dwMemoryLoad
         End Get
     End Property
-    Public Shared ReadOnly Property TotalPhysical() As Integer
+    Public Shared ReadOnly Property TotalPhysical() As ULong
         Get
-            Return m_ms.dwTotalPhys
+            Return m_ms.dwTotalPhys.ToUInt64
         End Get
     End Property
-    Public Shared ReadOnly Property AvaliablePhysical() As Integer
+    Public Shared ReadOnly Property AvaliablePhysical() As ULong
         Get
-            Return m_ms.dwAvailPhys
+            Return m_ms.dwAvailPhys.ToUInt64
         End Get
     End Property
-    Public Shared ReadOnly Property TotalPageFile() As Integer
+    Public Shared ReadOnly Property TotalPageFile() As ULong
         Get
-            Return m_ms.dwTotalPageFile
+            Return m_ms.dwTotalPageFile.ToUInt64
         End Get
     End Property
-    Public Shared ReadOnly Property AvailablePageFile() As Integer
+    Public Shared ReadOnly Property AvailablePageFile() As ULong
         Get
-            Return m_ms.dwAvailPageFile
+            Return m_ms.dwAvailPageFile.ToUInt64
         End Get
     End Property
-    Public Shared ReadOnly Property TotalVirtual() As Integer
+    Public Shared ReadOnly Property TotalVirtual() As ULong
         Get
-            Return m_ms.dwTotalVirtual
+            Return m_ms.dwTotalVirtual.ToUInt64
         End Get
     End Property
-    Public Shared ReadOnly Property AvailableVirtual() As Integer
+    Public Shared ReadOnly Property AvailableVirtual() As ULong
         Get
-            Return m_ms.dwAvailVirtual
+            Return m_ms.dwAvailVirtual.ToUInt64
         End Get
     End Property
 End Class
