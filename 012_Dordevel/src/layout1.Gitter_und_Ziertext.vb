@@ -134,10 +134,6 @@ Partial Public Class layout1
                                 ' schreiben :
                                 For counter = 0 To 1000
                                     If ti_aktuell(counter).inhalt > "" Then
-                                        ' outlined stays True in ti_aktuell after this loop, so
-                                        ' the small-image pass below also draws these layers
-                                        ' outlined. The PCZ/PPZ branch does not set it.
-                                        ti_aktuell(counter).outlined = True
                                         schreibe_text_neu(ti_aktuell(counter), _
                                                           .bild, 1, 1)
                                     End If

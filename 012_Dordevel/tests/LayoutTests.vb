@@ -222,6 +222,26 @@ Public Class LayoutTests
     End Sub
 
     <Fact>
+    Public Sub Bild_aus_Datei_laesst_den_Text_im_Bildfenster_ohne_Rand()
+        Dim bf As Bildfenster = fenster(120, 60, False)
+        hf.Textart_outlined.Checked = False
+        hf.texteingabe.Checked = True
+        bf.Focus()
+        Mausereignisse.maus(bf, "MouseDown", 10, 10)
+        tippen(bf, "WW")
+        hf.textgroessen.Focus()
+        Mausereignisse.maus(bf, "MouseDown", 60, 40)
+        Dim f As layout1 = Dordevel.My.MyProject.Forms.layout1
+        If Not f.Visible Then f.Show()
+        leeren(f)
+        Dim bmp As String = IO.Path.Combine(ordner, "zum_text.bmp")
+        schreibe_bild(bmp, 30, 20, Color.Red)
+        bei_dateidialog(f.OpenFileDialog1, bmp)
+        f.EinzelnesBildAusDateiZumLayoutHinzufügenToolStripMenuItem.PerformClick()
+        Assert.False(ti_aktuell.First(Function(t) t.inhalt = "WW").outlined)
+    End Sub
+
+    <Fact>
     Public Sub Gitter_ohne_Groesse_zeichnet_nichts_bis_zur_Eingabe_und_richtet_dann_aus()
         Dim f As layout1 = layout_mit_drei_elementen()
         gitterbreite = 0
